@@ -1,0 +1,55 @@
+Imports System.ComponentModel.DataAnnotations
+Imports System.Runtime.Serialization
+
+<DataContract>
+Public Class ClienteEnActualizadorV1
+	Inherits PelmeRiaPCLDTOV1
+
+	<DataMember()>
+	Public Property Nombre As String
+
+	''' <summary>
+	''' DataContractSerializer does not run this initializer, so a received instance may hold
+	''' Nothing here.
+	''' </summary>
+	<DataMember()>
+	Public Property ClienteProgramaList As New List(Of ClienteProgramaEnActualizadorV1)
+
+	<DataMember()>
+	Public Property BloquearActualizacion As Boolean
+
+End Class
+
+Public Class ClienteProgramaEnActualizadorV1
+	Inherits PelmeRiaPCLDTOV1
+
+	<DataMember()>
+	Public Property Nombre As String
+
+	<DataMember()>
+	Public Property Tipo As String
+
+	<DataMember()>
+	Public Property NombreBD As String
+
+	Public Property TempVersionCodigo As Integer?
+
+	Public Property TempIDVersionBD As Integer?
+
+	<Display(Name:="Versión")>
+	Public Property TempVersionString As String
+		Get
+			' Without a code the text is Nothing.
+			Return If(TempVersionCodigo.HasValue, PelmeRiaPCLUtilidades.ConvertirEnVersionString(TempVersionCodigo.Value), Nothing)
+		End Get
+		Set(value As String)
+			' Nothing or an empty string clears the code instead of being passed to the converter.
+			If String.IsNullOrEmpty(value) Then
+				TempVersionCodigo = Nothing
+			Else
+				TempVersionCodigo = PelmeRiaPCLUtilidades.ConvertirEnVersionCodigo(value)
+			End If
+		End Set
+	End Property
+
+End Class

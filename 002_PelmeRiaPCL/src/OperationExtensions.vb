@@ -1,0 +1,122 @@
+Public Module OperationExtensions
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function VersionHorizonPrompt(ByVal operation As IOperation, ByVal sync As Boolean, ByVal db As PelmeRiaPCLDBContext) As VersionHorizonPrompt
+        Return New VersionHorizonPrompt(operation, sync, db)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddPromptEvaluator(Of T As Prompt)(ByVal pPrompt As T, ByVal pEvaluator As Func(Of Object, Object, Task(Of String))) As T
+        ' Evaluators run in the order added, and the prompt is returned for chaining.
+        pPrompt.Evaluators.Add(pEvaluator)
+        Return pPrompt
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AssignPrompt(Of T As Prompt)(ByVal prompt As T, Optional ByVal responded As Boolean = False) As T
+        ' Blocks the calling thread until the check finishes. Returns the prompt it was given,
+        ' not the caller's answer.
+        AssignPromptAsync(prompt.Operation, True, prompt, responded).GetAwaiter().GetResult()
+        Return prompt
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function SerializePrompt(Of T As Prompt)(ByVal prompt As T) As String
+        Return Newtonsoft.Json.JsonConvert.SerializeObject(prompt)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function DeserializePrompt(Of T As Prompt)(ByVal prompt As T, ByVal json As String) As T
+        ' Returns a new instance. The receiver only fixes T and is left unchanged.
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of T)(json)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function WithFault(Of T As Input)(ByVal input As T, ByVal fault As String) As T
+        input.Fault = fault
+        Return input
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function Assign(Of T As Input)(ByVal input As T, Optional ByVal responded As Boolean = False) As T
+        Return AssignAsync(Of T)(input, True, responded).GetAwaiter().GetResult()
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddEvaluator(Of T As Input)(ByVal input As T, ByVal evaluator As Func(Of Object, Object, Task(Of String))) As T
+        input.Evaluators.Add(evaluator)
+        Return input
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function CreateInputContainer(Of T As Input)(ByVal input As T) As InputContainer
+        Return New InputContainer With {
+            .Identifier = input.Identifier,
+            .Name = input.GetType().Name,
+            .SerializedInput = SerializeInput(Of T)(input)
+        }
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function SerializeInput(Of T As Input)(ByVal input As T) As String
+        Return Newtonsoft.Json.JsonConvert.SerializeObject(input)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function DeserializeInput(Of T As Input)(ByVal input As T, ByVal json As String) As T
+        Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of T)(json)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Async Function AssignPromptAsync(Of TOperation As IOperation, TPrompt As Prompt)(Operation As TOperation, sync As Boolean, prompt As TPrompt, Optional responded As Boolean = False) As Task(Of TOperation)
+        ' The request carries the caller's answers. A request sent without any gets an empty
+        ' list so the lookup below can run. The request itself must not be Nothing.
+        If Operation.GetBaseRequest.PromptContainers Is Nothing Then
+            Operation.GetBaseRequest.PromptContainers = New List(Of PromptContainer)
+        End If
+        Dim _prompt As TPrompt = Nothing
+        ' Answers are matched by identifier with a null-safe ordinal comparison. If several
+        ' share one identifier, the first wins.
+        Dim _promptContainer = Operation.GetBaseRequest.PromptContainers.Where(Function(x As PromptContainer) Equals(x.Identifier, prompt.Identifier)).FirstOrDefault()
+        ' With responded set and no answer from the caller, the local prompt is evaluated as
+        ' if it were the answer.
+        If _promptContainer Is Nothing AndAlso responded Then
+            _promptContainer = New PromptContainer With {
+                    .Identifier = prompt.Identifier,
+                    .Name = GetType(TPrompt).Name,
+                    .SerializedPrompt = SerializePrompt(prompt)
+                }
+        End If
+        If Not _promptContainer Is Nothing Then
+            _prompt = Newtonsoft.Json.JsonConvert.DeserializeObject(Of TPrompt)(_promptContainer.SerializedPrompt)
+            ' Evaluators run in the order added, each given the answer first and the local
+            ' prompt second. Each result overwrites Fault, and the first non-empty one ends
+            ' the loop.
+            For Each _evaluator As Func(Of Object, Object, Task(Of String)) In prompt.Evaluators
+                prompt.Fault = Await _evaluator.Invoke(_prompt, prompt)
+                If prompt.Fault.IsNullOrEmpty = False Then
+                    Exit For
+                End If
+            Next
+        End If
+        ' The prompt is pending when nothing was answered or an evaluator rejected the answer.
+        If _prompt Is Nothing OrElse prompt.Fault.IsNullOrEmpty = False Then
+            ' Reusing the entry with the same identifier keeps one outgoing container per
+            ' prompt when it is assigned again.
+            Dim _promptContainerReal As PromptContainer = Operation.PromptContainers.Where(Function(x As PromptContainer) Equals(x.Identifier, prompt.Identifier)).FirstOrDefault()
+            If _promptContainerReal Is Nothing Then
+                ' Name is the declared type TPrompt, not the runtime type.
+                _promptContainerReal = New PromptContainer With {
+                .Identifier = prompt.Identifier,
+                .Name = GetType(TPrompt).Name
+            }
+                Operation.PromptContainers.Add(_promptContainerReal)
+            End If
+            ' This is serialized after evaluation, so the fault text goes back to the caller
+            ' with the prompt.
+            _promptContainerReal.SerializedPrompt = SerializePrompt(prompt)
+        End If
+        Return Operation
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Async Function AssignPromptAsync(Of T As Prompt)(ByVal prompt As T, ByVal sync As Boolean, Optional ByVal responded As Boolean = False) As Task(Of T)
+        Await prompt.Operation.AssignPromptAsync(sync, prompt, responded)
+        Return prompt
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Async Function AssignAsync(Of T As Input)(ByVal input As T, ByVal sync As Boolean, Optional ByVal responded As Boolean = False) As Task(Of T)
+        ' Appends a container on every call without checking the identifier, then checks the
+        ' group's form prompt again.
+        input.InputGroup.InputContainers.Add(input.CreateInputContainer)
+        Await input.InputGroup.FormPrompt.AssignPromptAsync(sync, responded)
+        Return input
+    End Function
+End Module

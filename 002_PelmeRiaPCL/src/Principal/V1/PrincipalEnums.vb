@@ -1,0 +1,28 @@
+Imports System.Runtime.Serialization
+
+Namespace Principal.V1
+Public Class PrincipalEnums
+    <DataContract()>
+    Public Enum RalraLorServiceCooperativas As Int16
+        <EnumMember()> Ixterex = 0
+        <EnumMember()> Galtalor = 1
+        <EnumMember()> Briletia = 2
+        <EnumMember()> LanvoLix = 3
+    End Enum
+    <DataContract()>
+    Public Enum RalraLorServiceEstados As Int16
+        ''' <summary>
+        ''' Anulado is the only negative value.
+        ''' </summary>
+        <EnumMember()> Anulado = -1
+        <EnumMember()> Solicitado = 0
+        <EnumMember()> CodigoConfirmado = 1
+        <EnumMember()> EnVerificacion = 2
+    End Enum
+    <DataContract()>
+    Public Enum RalraLorServiceTipoDocumento As Int16
+        <EnumMember()> RUC = 0
+        <EnumMember()> CI = 1
+    End Enum
+End Class
+End Namespace

@@ -1,0 +1,9 @@
+Imports System.Runtime.Serialization
+
+<DataContract()> _
+Public Class RespuestaNuevoClienteV1
+	Inherits PelmeRiaRespuestaV1
+
+	<DataMember> Public Property Cliente As ClienteEnClientesViewV1
+
+End Class

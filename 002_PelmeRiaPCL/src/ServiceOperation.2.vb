@@ -1,0 +1,26 @@
+Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicitudV1, TResponse As PelmeRiaRespuestaV1)
+  Inherits Operation(Of TRequest, TResponse)
+  Implements IServiceOperation
+
+  ''' <summary>
+  ''' Web connections call Method when sync is set and AsyncMethod otherwise; ProcessAsync serves
+  ''' local connections.
+  ''' </summary>
+  Public MustOverride Property Method As Func(Of TResponse)
+  Public MustOverride Property AsyncMethod As Func(Of Task(Of TResponse))
+  Public MustOverride Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+  Public Property Connection As String Implements IServiceOperation.Connection
+  Public Property TimeoutInSeconds As Integer = 15 Implements IServiceOperation.TimeoutInSeconds
+
+  ''' <summary>
+  ''' This blocks the caller until the synchronous path finishes.
+  ''' </summary>
+  Public Function Execute() As TResponse
+    Return ExecuteAsync(True).GetAwaiter.GetResult
+  End Function
+
+  Public Property Cliente As Cliente
+  Public Property NombreDispositivo As String
+  Public Property NombreAplicacion As String
+  Public Property VersionAplicacion As String
+End Class
