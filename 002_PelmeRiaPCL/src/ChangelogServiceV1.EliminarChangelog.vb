@@ -35,6 +35,7 @@ Public Class OperacionEliminarChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaEliminarChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_10 Then
         ' There is no validation step. When sync is False, nothing is looked up or deleted.
         If Not sync Then Exit Function
 
@@ -62,5 +63,8 @@ Public Class OperacionEliminarChangelogV1
         ' The response type declares no members of its own, so only base response data is
         ' returned.
         Response = New RespuestaEliminarChangelogV1
+#Else
+        Throw New NotImplementedException("ISSUE_10 changelog operations")
+#End If
     End Function
 End Class

@@ -37,6 +37,7 @@ Public Class OperacionModificarChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaModificarChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_10 Then
         ' The entity is loaded before validation so the lambda can write the new version code
         ' straight into it.
         Dim changelog As Changelog = Await GetChangelog(Request.ID, db)
@@ -79,6 +80,9 @@ Public Class OperacionModificarChangelogV1
             .Changelog = (Await db.Changelogs.ObtenerChangelogs(changelog.ID)).First
         }
 
+#Else
+        Throw New NotImplementedException("ISSUE_10 changelog operations")
+#End If
     End Function
 End Class
 

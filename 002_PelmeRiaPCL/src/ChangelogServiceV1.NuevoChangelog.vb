@@ -47,6 +47,7 @@ Public Class OperacionNuevoChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaNuevoChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_10 Then
         Dim changelog As New Changelog
         ' The lambda writes the parsed code into the outer changelog. A version text that fails to
         ' convert is reported as "Versión no válida" instead of throwing.
@@ -97,6 +98,9 @@ Public Class OperacionNuevoChangelogV1
             .Changelog = (Await db.Changelogs.ObtenerChangelogs(changelogEntry.Entity.ID)).First
         }
 
+#Else
+        Throw New NotImplementedException("ISSUE_10 changelog operations")
+#End If
     End Function
 End Class
 

@@ -47,10 +47,14 @@ Public Class OperacionObtenerChangelogsV1
     ''' Reads straight from db whatever the value of sync, and puts the list into Response.
     ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_10 Then
         Dim changelogList = Await db.Changelogs.ObtenerChangelogs(Request.IDList)
         Response = New RespuestaObtenerChangelogsV1 With {
             .ChangelogList = changelogList
         }
+#Else
+        Throw New NotImplementedException("ISSUE_10 changelog operations")
+#End If
     End Function
 End Class
 

@@ -8,6 +8,10 @@ Imports System.Security.Cryptography
 Partial Public Class OperacionModificarClienteV1
     Inherits PelmeRiaOperacionV1(Of SolicitudModificarClienteV1, RespuestaModificarClienteV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionModificarClienteV1.ProcessAsync: issue 9")
+    End Function
+
     ''' <summary>
     ''' This is the blocking call. The lambda reads Me.Request on every call, so changing
     ''' Request between calls changes what is sent.
@@ -81,6 +85,10 @@ End Class
 Partial Public Class OperacionEliminarClienteV1
     Inherits PelmeRiaOperacionV1(Of SolicitudEliminarClienteV1, RespuestaEliminarClienteV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionEliminarClienteV1.ProcessAsync: issue 9")
+    End Function
+
     Public Overrides Property Method As Func(Of RespuestaEliminarClienteV1) = Function() Client.EliminarClienteV1(Me.Request)
 
     ''' <summary>
@@ -147,6 +155,10 @@ End Class
 ''' </summary>
 Partial Public Class OperacionNuevoClienteProgramaV1
     Inherits PelmeRiaOperacionV1(Of SolicitudNuevoClienteProgramaV1, RespuestaNuevoClienteProgramaV1)
+
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionNuevoClienteProgramaV1.ProcessAsync: issue 9")
+    End Function
 
     Public Overrides Property Method As Func(Of RespuestaNuevoClienteProgramaV1) = Function() Client.NuevoClienteProgramaV1(Me.Request)
 
@@ -217,6 +229,10 @@ End Class
 ''' </summary>
 Partial Public Class OperacionModificarClienteProgramaV1
     Inherits PelmeRiaOperacionV1(Of SolicitudModificarClienteProgramaV1, RespuestaModificarClienteProgramaV1)
+
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionModificarClienteProgramaV1.ProcessAsync: issue 9")
+    End Function
 
     Public Overrides Property Method As Func(Of RespuestaModificarClienteProgramaV1) = Function() Client.ModificarClienteProgramaV1(Me.Request)
 

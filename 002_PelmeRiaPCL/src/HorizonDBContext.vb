@@ -72,7 +72,7 @@ Public Class HorizonDBContext
 
     Private Shared Sub ConfigureSoftDeleteFilter(builder As ModelBuilder)
         ' Every mapped entity whose CLR type implements IRStatus is covered.
-        For Each entityType In builder.Model.GetEntityTypes().Where(Of IMutableEntityType)(Function(x) GetType(IRStatus).IsAssignableFrom(x.ClrType))
+        For Each entityType In builder.Model.GetEntityTypes().Where(Function(x) GetType(IRStatus).IsAssignableFrom(x.ClrType))
             Dim parameter = Expressions.Expression.Parameter(entityType.ClrType)
             ' Builds x => x.RStatus <> 0. Rows with RStatus 0 are hidden from every query and
             ' Include on that set. The constant is Short, so RStatus must be Short or building

@@ -3,6 +3,10 @@ Imports System.ComponentModel
 Partial Public Class OperacionEliminarVersionHorizonV1
     Inherits PelmeRiaOperacionV1(Of SolicitudEliminarVersionHorizonV1, RespuestaEliminarVersionHorizonV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionEliminarVersionHorizonV1.ProcessAsync: issue 10")
+    End Function
+
     ''' <summary>
     ''' Request is read when the delegate runs, not when the property is set, so a Request
     ''' assigned after construction is the one sent.

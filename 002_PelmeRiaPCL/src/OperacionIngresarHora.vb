@@ -28,6 +28,7 @@ Public Class OperacionIngresarHora
     End Sub
 
     Public Overrides Async Function ProcesarAsync(ByVal [sync] As Boolean) As Task
+#If ISSUE_14 Then
         Dim _Titulo = ObtenerPeticionTitulo.Asignar(Me).Texto
         ' A null initial time falls back to 12:00; its 1/1/0001 date part is irrelevant because
         ' only Hour and Minute are read.
@@ -54,6 +55,9 @@ Public Class OperacionIngresarHora
         End Try
 
         Respuesta.Completado = True
+#Else
+        Throw New NotImplementedException("ISSUE_14 V1 date/time operations")
+#End If
     End Function
 
 

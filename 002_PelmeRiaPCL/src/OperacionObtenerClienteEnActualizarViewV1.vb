@@ -14,6 +14,7 @@ Public Class OperacionObtenerClienteEnActualizarViewV1
        ''' </summary>
        ''' <param name="db">Contexto de la base de datos en el servidor</param>
        Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As System.Threading.Tasks.Task
+#If ISSUE_9 Then
            'Inicializo la respuesta
            Response = New RespuestaObtenerClienteEnActualizarViewV1()
 
@@ -23,6 +24,9 @@ Public Class OperacionObtenerClienteEnActualizarViewV1
            'Fijo las propiedades del objeto respuesta
            Response.Exitosa = True
 
+#Else
+           Throw New NotImplementedException("ISSUE_9 client operations")
+#End If
        End Function
 
 End Class

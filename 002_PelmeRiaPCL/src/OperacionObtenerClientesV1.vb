@@ -15,6 +15,7 @@ Public Class OperacionObtenerClientesV1
        ''' </summary>
        ''' <param name="db">Contexto de la base de datos en el servidor</param>
        Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As System.Threading.Tasks.Task
+#If ISSUE_9 Then
            'Inicializo la respuesta
            Response = New RespuestaObtenerClientesV1()
 
@@ -48,6 +49,9 @@ Public Class OperacionObtenerClientesV1
 		'Fijo las propiedades del objeto respuesta
            Response.Exitosa = True
 
+#Else
+           Throw New NotImplementedException("ISSUE_9 client operations")
+#End If
        End Function
 
 End Class

@@ -32,6 +32,7 @@ Public Class OperacionObtenerInformacionesActualizarViewV1
     ''' sync picks blocking or awaited database calls.
     ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_3 Then
 
         Dim clienteActual = Await db.Cliente.FirstOrDefaultAsyncSync(sync)
         Dim lista = Await ClienteProgramaEnActualizadorV1.ListarAsync(sync, db)
@@ -41,5 +42,8 @@ Public Class OperacionObtenerInformacionesActualizarViewV1
         Me.Response.ExitoConsulta = True
         Me.Response.ClienteProgramaList = lista
 
+#Else
+        Throw New NotImplementedException("ISSUE_3 launcher start")
+#End If
     End Function
 End Class

@@ -24,6 +24,7 @@ Public Class OperacionObtenerMetodosAprobacionRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerMetodosAprobacionRalraLorV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_13 Then
         Try
             Await AutenticarClienteAsync(sync, db)
 
@@ -69,6 +70,9 @@ Public Class OperacionObtenerMetodosAprobacionRalraLorV1
         Catch e As Exception
             Throw
         End Try
+#Else
+        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
+#End If
     End Function
 
 End Class

@@ -10,6 +10,7 @@ Public Class OperacionObtenerTipoCambioV1
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerTipoCambioV1)) = Function() Task(Of RespuestaObtenerTipoCambioV1).Factory.FromAsync(AddressOf Client.BeginObtenerTipoCambioV1, AddressOf Client.EndObtenerTipoCambioV1, Request, Nothing)
 
     Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_11 Then
         Dim Response As New RespuestaObtenerTipoCambioV1
 
         Dim TipoCambio As TipoCambio
@@ -38,6 +39,9 @@ Public Class OperacionObtenerTipoCambioV1
         End If
 
         Me.Response = Response
+#Else
+        Throw New NotImplementedException("ISSUE_11 exchange rates")
+#End If
     End Function
 
 End Class

@@ -10,6 +10,7 @@ Public Class OperacionObtenerTipoCambioV2
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerTipoCambioV2)) = Function() Task(Of RespuestaObtenerTipoCambioV2).Factory.FromAsync(AddressOf Client.BeginObtenerTipoCambioV2, AddressOf Client.EndObtenerTipoCambioV2, Request, Nothing)
 
     Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_11 Then
         Dim Response As New RespuestaObtenerTipoCambioV2
         Dim Moneda As String = Request.Moneda
         If Moneda = Nothing Then
@@ -58,6 +59,9 @@ Public Class OperacionObtenerTipoCambioV2
         End If
 
         Me.Response = Response
+#Else
+        Throw New NotImplementedException("ISSUE_11 exchange rates")
+#End If
     End Function
 
 End Class

@@ -36,6 +36,10 @@ End Class
 Partial Public Class OperacionObtenerVersionesHorizonEnActualizarViewV1
     Inherits PelmeRiaOperacionV1(Of SolicitudObtenerVersionesHorizonEnActualizarViewV1, RespuestaObtenerVersionesHorizonEnActualizarViewV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionObtenerVersionesHorizonEnActualizarViewV1.ProcessAsync: issue 10")
+    End Function
+
     ''' <summary>
     ''' Request is read only when the delegate is invoked, so the value set by With after
     ''' construction is used.

@@ -36,6 +36,10 @@ End Class
 Partial Public Class OperacionObtenerVersionesHorizonEnVersionesViewV1
     Inherits PelmeRiaOperacionV1(Of SolicitudObtenerVersionesHorizonEnVersionesViewV1, RespuestaObtenerVersionesHorizonEnVersionesViewV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionObtenerVersionesHorizonEnVersionesViewV1.ProcessAsync: issue 10")
+    End Function
+
     ''' <summary>
     ''' The lambda reads Request when it runs. That is why setting Request through With, which
     ''' happens after the property initializers, still takes effect.

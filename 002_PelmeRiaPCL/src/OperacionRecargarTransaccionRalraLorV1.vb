@@ -23,6 +23,7 @@ Public Class OperacionRecargarTransaccionRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaRecargarTransaccionRalraLorV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_13 Then
         Try
             Await AutenticarClienteAsync(sync, db)
 
@@ -66,6 +67,9 @@ Public Class OperacionRecargarTransaccionRalraLorV1
         Catch e As Exception
             Throw
         End Try
+#Else
+        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
+#End If
     End Function
 
 End Class

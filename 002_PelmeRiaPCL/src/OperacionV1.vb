@@ -100,7 +100,7 @@ Public MustInherit Class OperacionV1(Of TRespuesta As RespuestaV1)
         ' With no ProcesadorMensajes, messages are silently dropped. The same applies to Detallar,
         ' Informar and Excepcion.
         If ProcesadorMensajes IsNot Nothing Then
-            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Protocolar, message))
+            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Protocolo, message))
         End If
     End Sub
 
@@ -110,7 +110,7 @@ Public MustInherit Class OperacionV1(Of TRespuesta As RespuestaV1)
     '''<param name="message">Mensaje a protocolizar</param>
     Public Sub Detallar(message As String)
         If ProcesadorMensajes IsNot Nothing Then
-            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Detallar, message))
+            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Detalle, message))
         End If
     End Sub
 
@@ -121,7 +121,7 @@ Public MustInherit Class OperacionV1(Of TRespuesta As RespuestaV1)
     '''<param name="message">Mensaje a protocolizar</param>
     Public Sub Informar(message As String)
         If ProcesadorMensajes IsNot Nothing Then
-            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Informar, message))
+            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Informacion, message))
         End If
     End Sub
 

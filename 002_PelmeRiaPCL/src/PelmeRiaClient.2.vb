@@ -286,7 +286,7 @@ Partial Public Class PelmeRiaClient
         End If
     End Sub
 
-    Public Sub ConfirmarTransaccionRalraLorV1Async(ByVal solicitud As SolicitudConfirmarTransaccionRalraLorV1)
+    Public Overloads Sub ConfirmarTransaccionRalraLorV1Async(ByVal solicitud As SolicitudConfirmarTransaccionRalraLorV1)
         Me.ConfirmarTransaccionRalraLorV1Async(solicitud, Nothing)
     End Sub
 

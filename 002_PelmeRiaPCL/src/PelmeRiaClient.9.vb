@@ -7,7 +7,7 @@ Partial Public Class PelmeRiaClient
     Inherits ClientBase(Of IPelmeRiaClient)
     Implements IPelmeRiaClient
 
-    Public Sub ObtenerVersionesHorizonEnActualizarViewV1Async(ByVal solicitud As SolicitudObtenerVersionesHorizonEnActualizarViewV1, ByVal userState As Object)
+    Public Overloads Sub ObtenerVersionesHorizonEnActualizarViewV1Async(ByVal solicitud As SolicitudObtenerVersionesHorizonEnActualizarViewV1, ByVal userState As Object)
         If (Me.onBeginObtenerVersionesHorizonEnActualizarViewV1Delegate Is Nothing) Then
             Me.onBeginObtenerVersionesHorizonEnActualizarViewV1Delegate = AddressOf Me.OnBeginObtenerVersionesHorizonEnActualizarViewV1
         End If

@@ -133,7 +133,7 @@ Partial Public Class PelmeRiaClient
     ''' <summary>
     ''' This is Shared because it runs inside the MyBase.New arguments, before the instance exists.
     ''' </summary>
-    Private Shared Function ObtenerBinding(pConexion As String, pTimeoutEnSegundos As Integer) As Channels.Binding
+    Friend Shared Function ObtenerBinding(pConexion As String, pTimeoutEnSegundos As Integer) As Channels.Binding
         Dim vBinding As BasicHttpBinding
 
         ' Transport security is picked whenever the address contains "https", otherwise the plain

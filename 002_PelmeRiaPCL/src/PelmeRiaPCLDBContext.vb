@@ -14,7 +14,7 @@ Public Class PelmeRiaPCLDBContext
         _connectionString = connectionString
     End Sub
     Protected Overrides Sub OnConfiguring(ByVal optionsBuilder As DbContextOptionsBuilder)
-        optionsBuilder.UseMySQL("Server=192.168.1.123;Port=3306;Database=backupstudio;Uid=backupstudio;Pwd=<password>;allowLoadLocalInfile=true")
+        optionsBuilder.UseMySQL(_connectionString)
     End Sub
 
     Dim _connectionString As String

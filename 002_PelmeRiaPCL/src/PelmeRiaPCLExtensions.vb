@@ -26,4 +26,199 @@ Public Module PelmeRiaPCLExtensions
         Return pThis
     End Function
 #End Region
+#Region "Direcciones y faults"
+    ''' <summary>
+    ''' True for an http:// or https:// address; anything else (a database connection string,
+    ''' Nothing) runs locally.
+    ''' </summary>
+    <Extension> Public Function EsDireccionWeb(pThis As String) As Boolean
+        If pThis Is Nothing Then Return False
+        Dim t = pThis.Trim
+        Return t.StartsWith("http://", StringComparison.OrdinalIgnoreCase) OrElse t.StartsWith("https://", StringComparison.OrdinalIgnoreCase)
+    End Function
+
+    ''' <summary>
+    ''' The binding PelmeRiaClient uses, for the other services' channels. Without a timeout the
+    ''' send timeout is one minute.
+    ''' </summary>
+    <Extension> Public Function ObtenerBinding(pDireccion As String, pSegundosTimeout As Decimal?) As ServiceModel.Channels.Binding
+        Return PelmeRiaClient.ObtenerBinding(pDireccion, CInt(If(pSegundosTimeout, 60D)))
+    End Function
+
+    ''' <summary>
+    ''' A fault whose reason the caller shows to the user.
+    ''' </summary>
+    Public Function FaultException(pMensaje As String) As ServiceModel.FaultException
+        Return New ServiceModel.FaultException(New ServiceModel.FaultReason(pMensaje), Nothing, "")
+    End Function
+#End Region
+
+#Region "Textos"
+    <Extension> Public Function IsNullOrEmpty(pThis As String) As Boolean
+        Return String.IsNullOrEmpty(pThis)
+    End Function
+
+    <Extension> Public Function ConvertNullToEmpty(pThis As String) As String
+        Return If(pThis, "")
+    End Function
+
+    ''' <summary>
+    ''' Only digits, at least one.
+    ''' </summary>
+    <Extension> Public Function EsNumero(pThis As String) As Boolean
+        Return Not String.IsNullOrEmpty(pThis) AndAlso pThis.All(Function(c) Char.IsDigit(c))
+    End Function
+
+    ''' <summary>
+    ''' A RUC is written as its number, a dash and the check digit, for example "80012345-6".
+    ''' </summary>
+    <Extension> Public Function EsRUC(pThis As String) As Boolean
+        If pThis Is Nothing Then Return False
+        Dim partes = pThis.Trim.Split("-"c)
+        Return partes.Length = 2 AndAlso partes(0).EsNumero AndAlso partes(1).Length = 1 AndAlso partes(1).EsNumero
+    End Function
+
+    ''' <summary>
+    ''' Encode/Decode carry a text as Base64 of its UTF-8 bytes.
+    ''' </summary>
+    <Extension> Public Function Encode(pThis As String) As String
+        If pThis Is Nothing Then Return Nothing
+        Return Convert.ToBase64String(Text.Encoding.UTF8.GetBytes(pThis))
+    End Function
+
+    <Extension> Public Function Decode(pThis As String) As String
+        If pThis Is Nothing Then Return Nothing
+        Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(pThis))
+    End Function
+
+    ''' <summary>
+    ''' AES with a key derived from pClave; the random IV goes in front of the result.
+    ''' </summary>
+    <Extension> Public Function Encriptar(pThis As String, pClave As String) As String
+        If pThis Is Nothing Then Return Nothing
+        Using aes = Security.Cryptography.Aes.Create()
+            aes.Key = Security.Cryptography.SHA256.Create().ComputeHash(Text.Encoding.UTF8.GetBytes(pClave))
+            aes.GenerateIV()
+            Dim datos = Text.Encoding.UTF8.GetBytes(pThis)
+            Dim cifrado = aes.CreateEncryptor().TransformFinalBlock(datos, 0, datos.Length)
+            Return Convert.ToBase64String(aes.IV.Concat(cifrado).ToArray)
+        End Using
+    End Function
+
+    <Extension> Public Function Desencriptar(pThis As String, pClave As String) As String
+        If pThis Is Nothing Then Return Nothing
+        Dim todo = Convert.FromBase64String(pThis)
+        Using aes = Security.Cryptography.Aes.Create()
+            aes.Key = Security.Cryptography.SHA256.Create().ComputeHash(Text.Encoding.UTF8.GetBytes(pClave))
+            aes.IV = todo.Take(16).ToArray
+            Return Text.Encoding.UTF8.GetString(aes.CreateDecryptor().TransformFinalBlock(todo, 16, todo.Length - 16))
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' A Paraguayan phone number in international form without "+": "0981 123-456" gives
+    ''' "595981123456".
+    ''' </summary>
+    Public Function GeneralizarNumeroTelefono(pNumero As String) As String
+        Dim digitos = New String(pNumero.ConvertNullToEmpty.Where(Function(c) Char.IsDigit(c)).ToArray)
+        If digitos = "" OrElse digitos.StartsWith("595") Then Return digitos
+        If digitos.StartsWith("0") Then Return "595" & digitos.Substring(1)
+        Return "595" & digitos
+    End Function
+
+    ''' <summary>
+    ''' "595981123456" gives "+595 981 123456".
+    ''' </summary>
+    Public Function AdaptarNumeroTelefonoGeneralizadoLeible(pNumero As String) As String
+        If pNumero.ConvertNullToEmpty.Length < 7 Then Return pNumero
+        Return $"+{pNumero.Substring(0, 3)} {pNumero.Substring(3, 3)} {pNumero.Substring(6)}"
+    End Function
+#End Region
+
+#Region "Fechas"
+    ''' <summary>
+    ''' The date and time to the second, as a DATETIME column stores it.
+    ''' </summary>
+    <Extension> Public Function FechaHora(pThis As Date) As Date
+        Return New Date(pThis.Year, pThis.Month, pThis.Day, pThis.Hour, pThis.Minute, pThis.Second, pThis.Kind)
+    End Function
+
+    ''' <summary>
+    ''' The date and time to the minute.
+    ''' </summary>
+    <Extension> Public Function Hora(pThis As Date) As Date
+        Return New Date(pThis.Year, pThis.Month, pThis.Day, pThis.Hour, pThis.Minute, 0, pThis.Kind)
+    End Function
+
+    <Extension> Public Function InicioDelDia(pThis As Date) As Date
+        Return pThis.Date
+    End Function
+
+    ''' <summary>
+    ''' The last second of the day.
+    ''' </summary>
+    <Extension> Public Function FinDelDia(pThis As Date) As Date
+        Return pThis.Date.AddDays(1).AddSeconds(-1)
+    End Function
+
+    <Extension> Public Function ConHora(pThis As Date, pHora As Integer, pMinuto As Integer, pSegundo As Integer) As Date
+        Return New Date(pThis.Year, pThis.Month, pThis.Day, pHora, pMinuto, pSegundo)
+    End Function
+
+    <Extension> Public Function ConFecha(pThis As Date, pAnio As Integer, pMes As Integer, pDia As Integer) As Date
+        Return New Date(pAnio, pMes, pDia, pThis.Hour, pThis.Minute, pThis.Second)
+    End Function
+    ''' <summary>
+    ''' The date of pFecha with the time of day of pThis.
+    ''' </summary>
+    <Extension> Public Function ConFecha(pThis As Date, pFecha As Date) As Date
+        Return pThis.ConFecha(pFecha.Year, pFecha.Month, pFecha.Day)
+    End Function
+
+    ''' <summary>
+    ''' The date of pThis with the time of day of pHora.
+    ''' </summary>
+    <Extension> Public Function ConHora(pThis As Date, pHora As Date) As Date
+        Return pThis.ConHora(pHora.Hour, pHora.Minute, pHora.Second)
+    End Function
+#End Region
+
+#Region "Colecciones"
+    <Extension> Public Function NotNullAndAny(Of T)(pThis As IEnumerable(Of T)) As Boolean
+        Return pThis IsNot Nothing AndAlso pThis.Any()
+    End Function
+
+    <Extension> Public Function CList(pThis As Integer) As List(Of Integer)
+        Return New List(Of Integer) From {pThis}
+    End Function
+#End Region
+
+#Region "EF sync/async"
+    ''' <summary>
+    ''' sync runs the query on the calling thread and returns a completed task; otherwise EF's
+    ''' async form runs.
+    ''' </summary>
+    <Extension> Public Function FirstOrDefaultAsyncSync(Of T)(pThis As IQueryable(Of T), sync As Boolean) As Task(Of T)
+        If sync Then Return Task.FromResult(pThis.FirstOrDefault())
+        Return Microsoft.EntityFrameworkCore.EntityFrameworkQueryableExtensions.FirstOrDefaultAsync(pThis)
+    End Function
+
+    <Extension> Public Function ToListAsyncSync(Of T)(pThis As IQueryable(Of T), sync As Boolean) As Task(Of List(Of T))
+        If sync Then Return Task.FromResult(pThis.ToList())
+        Return Microsoft.EntityFrameworkCore.EntityFrameworkQueryableExtensions.ToListAsync(pThis)
+    End Function
+
+    <Extension> Public Function AddAsyncSync(Of T As Class)(pThis As Microsoft.EntityFrameworkCore.DbContext, sync As Boolean, pEntidad As T) As Task
+        If sync Then
+            pThis.Add(pEntidad)
+            Return Task.CompletedTask
+        End If
+        Return pThis.AddAsync(pEntidad).AsTask()
+    End Function
+
+    <Extension> Public Function SaveChangesAsyncSync(pThis As Microsoft.EntityFrameworkCore.DbContext, sync As Boolean) As Task(Of Integer)
+        If sync Then Return Task.FromResult(pThis.SaveChanges())
+        Return pThis.SaveChangesAsync()
+    End Function
+#End Region
 End Module

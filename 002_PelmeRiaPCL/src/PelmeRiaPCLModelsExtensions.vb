@@ -1,4 +1,4 @@
-Imports PelmeRia.PCL.Facturacion.Models.BusinessCore
+Imports Microsoft.EntityFrameworkCore
 Imports System.ComponentModel.DataAnnotations
 
 ''' <summary>

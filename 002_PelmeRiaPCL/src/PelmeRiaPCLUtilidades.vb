@@ -18,19 +18,19 @@ Public Class PelmeRiaPCLUtilidades
         Dim lista As New List(Of ElementoEnumeracion)
 
         Dim tipoEnumeracion = GetType(T)
-        For Each [Enum] In [Enum].GetNames(tipoEnumeracion)
-            Dim fieldInfo = tipoEnumeracion.GetField([Enum])
+        For Each nombre In [Enum].GetNames(tipoEnumeracion)
+            Dim fieldInfo = tipoEnumeracion.GetField(nombre)
             Dim atributos = fieldInfo.GetCustomAttributes(GetType(DisplayAttribute), True)
 
             If atributos.Any Then
                 For Each Attr As DisplayAttribute In atributos
                     ' Valor holds the raw underlying constant, such as an Integer, not a value
                     ' typed as the enum.
-                    lista.Add(New ElementoEnumeracion With {.Display = Attr.Name, .Nombre = [Enum], .Valor = fieldInfo.GetRawConstantValue()})
+                    lista.Add(New ElementoEnumeracion With {.Display = Attr.Name, .Nombre = nombre, .Valor = fieldInfo.GetRawConstantValue()})
                 Next
             Else
                 ' Without a DisplayAttribute, the member name is used as the display text.
-                lista.Add(New ElementoEnumeracion With {.Display = [Enum], .Nombre = [Enum], .Valor = fieldInfo.GetRawConstantValue()})
+                lista.Add(New ElementoEnumeracion With {.Display = nombre, .Nombre = nombre, .Valor = fieldInfo.GetRawConstantValue()})
             End If
         Next
 
@@ -332,18 +332,18 @@ pBaseDatos)
     End Function
 
     Public Shared Function CalcularMD5Checksum(fileName As String) As String
-        Using md5 = MD5.Create()
+        Using hash = MD5.Create()
             Using stream = File.OpenRead(fileName)
                 ' The result is 32 lowercase hex characters, so it cannot be compared with the
                 ' output of EncriptarMD5.
-                Return BitConverter.ToString(md5.ComputeHash(stream)).Replace("-", "").ToLowerInvariant()
+                Return BitConverter.ToString(hash.ComputeHash(stream)).Replace("-", "").ToLowerInvariant()
             End Using
         End Using
 
     End Function
 
     Public Shared Function CalcularMD5Checksum(pFileName As String, pBytesReadCallback As Action(Of Long)) As String
-        Using md5 = MD5.Create()
+        Using hash = MD5.Create()
             Using stream As FileStream = File.OpenRead(pFileName)
                 ' In VB, buffer(4096) has 4097 elements, and every read asks for that many
                 ' bytes.
@@ -362,9 +362,9 @@ pBaseDatos)
 
                     totalBytesRead += currentBlockSize
                     If currentBlockSize = 0 Then
-                        md5.TransformFinalBlock(buffer2, 0, offset)
+                        hash.TransformFinalBlock(buffer2, 0, offset)
                     Else
-                        md5.TransformBlock(buffer2, 0, offset, buffer2, 0)
+                        hash.TransformBlock(buffer2, 0, offset, buffer2, 0)
                     End If
 
                     ' Escribimos el progreso al canal
@@ -377,7 +377,7 @@ pBaseDatos)
                     End If
                 Loop
 
-                Return BitConverter.ToString(md5.Hash).Replace("-", "").ToLowerInvariant()
+                Return BitConverter.ToString(hash.Hash).Replace("-", "").ToLowerInvariant()
             End Using
         End Using
     End Function

@@ -21,6 +21,7 @@ Public Class OperacionObtenerVersionHorizonArchivosEnActualizarViewV1
             AddressOf Client.BeginObtenerVersionHorizonArchivosEnActualizarViewV1, AddressOf Client.EndObtenerVersionHorizonArchivosEnActualizarViewV1, Request, Nothing)
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_3 Then
         Dim q = (From c In db.VersionHorizonArchivo Select c)
 
         ' Files marked as excluded are never listed.
@@ -32,6 +33,9 @@ Public Class OperacionObtenerVersionHorizonArchivosEnActualizarViewV1
 
         Response.VersionHorizonArchivoList = Await q.EnActualizarViewV1(sync)
         Response.Completed = True
+#Else
+        Throw New NotImplementedException("ISSUE_3 launcher start")
+#End If
     End Function
 End Class
 Public Class ObtenerVersionHorizonArchivosEnActualizarViewV1CompletedEventArgs
@@ -165,54 +169,62 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Crea solicitud de verificación
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionCheck(pOperacion As IOperacionV1, ByVal pPrompt As String) As PeticionCheckV1
         Return New PeticionCheckV1(pPrompt)
     End Function
     ''' <summary>
     ''' Crea solicitud de fecha
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionFecha(pOperacion As IOperacionV1, ByVal pPrompt As String) As PeticionFechaV1
         Return New PeticionFechaV1(pPrompt)
     End Function
     ''' <summary>
     ''' Pide Fecha
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Sub PedirFecha(ByRef pFecha As Date, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pModificadores As Action(Of PeticionFechaV1) = Nothing)
         Dim mPeticion = PeticionFecha(pOperacion, pPrompt)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
         ' If no date comes back, the default Date value is passed on.
-        Call pFecha.ConFecha(mPeticion.ConFecha(pFecha).Asignar(pOperacion).Fecha.GetValueOrDefault())
+        pFecha = pFecha.ConFecha(mPeticion.ConFecha(pFecha).Asignar(pOperacion).Fecha.GetValueOrDefault())
     End Sub
     ''' <summary>
     ''' Crea solicitud de hora
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionHora(pOperacion As IOperacionV1, ByVal pPrompt As String) As PeticionHoraV1
         Return New PeticionHoraV1(pPrompt)
     End Function
     ''' <summary>
     ''' Pide Hora
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Sub PedirHora(ByRef pHora As Date, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pModificadores As Action(Of PeticionHoraV1) = Nothing)
         Dim mPeticion = PeticionHora(pOperacion, pPrompt)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
         ' If no time comes back, the default Date value is passed on.
-        Call pHora.ConHora(mPeticion.ConHora(pHora).Asignar(pOperacion).Hora.GetValueOrDefault())
+        pHora = pHora.ConHora(mPeticion.ConHora(pHora).Asignar(pOperacion).Hora.GetValueOrDefault())
     End Sub
     ''' <summary>
     ''' Crea solicitud de mensaje
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionMensaje(pOperacion As IOperacionV1, ByVal pMensaje As String) As PeticionMensajeV1
         Return New PeticionMensajeV1(pMensaje)
     End Function
     ''' <summary>
     ''' Crea solicitud de ingreso de número decimal
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionNumero(pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionNumeroV1.Preset = PeticionNumeroV1.Preset.EnteroPositivoObligatorio) As PeticionNumeroV1
         Return New PeticionNumeroV1(pPrompt, pPreset)
     End Function
     ''' <summary>
     ''' Pide Número
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pNumero As Decimal, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionNumeroV1.Preset = PeticionNumeroV1.Preset.EnteroPositivoObligatorio, Optional pModificadores As Action(Of PeticionNumeroV1) = Nothing) As Decimal
         ' The request is built with the default preset and then given pPreset. Modifiers run after
         ' the preset and before the current value is applied.
@@ -225,24 +237,28 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Número
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pNumero As Integer, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionNumeroV1.Preset = PeticionNumeroV1.Preset.EnteroPositivoObligatorio, Optional pModificadores As Action(Of PeticionNumeroV1) = Nothing) As Integer
         ' CInt rounds to the nearest even number, so 2.5 becomes 2 and 3.5 becomes 4. It throws an
         ' OverflowException when the decimal is outside the Integer range.
         pNumero = CInt(Pedir(CDec(pNumero), pOperacion, pPrompt, pPreset, pModificadores))
         Return pNumero
     End Function
+    <Runtime.CompilerServices.Extension>
     Function PeticionOpciones(pOperacion As IOperacionV1) As PeticionOpcionesV1
         Return New PeticionOpcionesV1
     End Function
     ''' <summary>
     ''' Crea solicitud de selección de texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionSeleccionarTextos(pOperacion As IOperacionV1, pPrompt As String, pOpciones As IEnumerable(Of String), Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado) As PeticionSeleccionarTextosV1
         Return New PeticionSeleccionarTextosV1(pPrompt, pOpciones)
     End Function
     ''' <summary>
     ''' Pide Selección de Textos
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PedirLista(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As List(Of T)
         Dim ObjetosSeleccionados As List(Of T) = Nothing
         Return PedirLista(ObjetosSeleccionados, pOperacion, pObjetos, pPrompt, pPreset, pPropiedadTexto, pModificadores)
@@ -250,6 +266,7 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Textos
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PedirLista(Of T)(ByRef pObjetosSeleccionados As List(Of T), pOperacion As IOperacionV1, pObjetos As List(Of T), pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextosV1) = Nothing) As List(Of T)
         ' Without a text selector each object is shown through its ToString, so objects with equal
         ' ToString output cannot be told apart in the selection.
@@ -270,12 +287,14 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Crea solicitud de selección de texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionSeleccionarTexto(pOperacion As IOperacionV1, pPrompt As String, pOpciones As IEnumerable(Of String)) As PeticionSeleccionarTextoV1
         Return New PeticionSeleccionarTextoV1(pPrompt, pOpciones)
     End Function
     ''' <summary>
     ''' Pide Selección de Texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(pOpciones As List(Of String), pOperacion As IOperacionV1, pPrompt As String, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As String
         Dim mPeticion = PeticionSeleccionarTexto(pOperacion, pPrompt, pOpciones)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
@@ -285,6 +304,7 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Objeto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As T
         Dim ObjetoSeleccionado As T = Nothing
         Return Pedir(ObjetoSeleccionado, pOperacion, pObjetos, pPrompt, pPropiedadTexto, pModificadores)
@@ -292,6 +312,7 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Objeto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(Of T)(ByRef pObjetoSeleccionado As T, pOperacion As IOperacionV1, pObjetos As List(Of T), pPrompt As String, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As T
         ' Without a text selector each object is shown through its ToString. For base models that
         ' gives "Display (ID n)", so two items that share a Display still differ by ID.
@@ -310,6 +331,7 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Agrega o suma al texto en una lista de sugerencias de texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Agregar(pSugerencias As List(Of SugerenciaTextoV1), pTexto As String) As List(Of SugerenciaTextoV1)
         ' Texts are compared exactly, so entries that differ only in case stay separate. Adding
         ' "a" twice leaves one entry whose Weight has grown by 2.
@@ -326,12 +348,14 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Crea solicitud de ingreso de texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function PeticionTexto(pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionTextoV1.Preset = PeticionTextoV1.Preset.AgrandarObligatorio) As PeticionTextoV1
         Return New PeticionTextoV1(pPrompt, pPreset)
     End Function
     ''' <summary>
     ''' Pide texto
     ''' </summary>
+    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pTexto As String, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionTextoV1.Preset = PeticionTextoV1.Preset.AgrandarObligatorio, Optional pModificadores As Action(Of PeticionTextoV1) = Nothing) As String
         Dim mPeticion = PeticionTexto(pOperacion, pPrompt, PeticionTextoV1.Preset.AgrandarObligatorio).ConPreset(pPreset)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)

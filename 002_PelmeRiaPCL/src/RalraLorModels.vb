@@ -202,6 +202,7 @@ Public Class OperacionObtenerCuentasRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerCuentasRalraLorV1)) = Function() Task(Of RespuestaObtenerCuentasRalraLorV1).Factory.FromAsync(Of SolicitudObtenerCuentasRalraLorV1)(AddressOf Client.BeginObtenerCuentasRalraLorV1, AddressOf Client.EndObtenerCuentasRalraLorV1, Me.Request, Nothing)
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+#If ISSUE_13 Then
 
         Dim Cliente As Cliente = Await AutenticarClienteAsync(sync, db)
 
@@ -277,6 +278,9 @@ Public Class OperacionObtenerCuentasRalraLorV1
         ' unset.
         Me.Response.Completed = True
 
+#Else
+        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
+#End If
     End Function
 
 End Class

@@ -50,6 +50,18 @@ Public Class SelectTextsInput
     Public Sub New()
     End Sub
 
+    Public Sub New(inputGroup As InputGroup, title As String, options As IEnumerable(Of String))
+        MyBase.New(inputGroup, $"{NameOf(SelectTextsInput)}:{title}")
+        Me.Title = title
+        Me.Options = options.ToList()
+
+        ' The caller's choice replaces the preselected texts.
+        Evaluators.Add(Async Function(req, res)
+                           Me.Texts = DirectCast(req, SelectTextsInput).Texts
+                           Return Nothing
+                       End Function)
+    End Sub
+
     Public Overrides Function Deserialize(json As String) As Object
         Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of SelectTextsInput)(json)
     End Function

@@ -215,6 +215,10 @@ End Class
 Partial Public Class OperacionValidarRUCListV1
     Inherits PelmeRiaOperacionV1(Of SolicitudValidarRUCListV1, RespuestaValidarRUCListV1)
 
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionValidarRUCListV1.ProcessAsync: issue 12")
+    End Function
+
 #Region "Binding"
 
     Public Sub New()
@@ -291,6 +295,10 @@ End Class
 
 Partial Public Class OperacionImportarRUCsV1
     Inherits PelmeRiaOperacionV1(Of SolicitudImportarRUCsV1, RespuestaImportarRUCsV1)
+
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionImportarRUCsV1.ProcessAsync: issue 12")
+    End Function
 
 #Region "Binding"
 

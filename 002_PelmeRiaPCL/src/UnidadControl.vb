@@ -39,4 +39,13 @@ Public Class UnidadControl
     Public Overrides Function DBSet(db As PelmeRiaPCLDBContext) As Object
         Return db.UnidadControl
     End Function
+
+    Public Shared Sub Map(ByVal modelBuilder As ModelBuilder)
+        Dim entity = modelBuilder.Entity(Of UnidadControl)()
+        entity.ToTable("unidadcontrol")
+        entity.HasKey(Function(x) x.ID)
+        ' The parent unit; a root unit has no IDUnidadControl.
+        entity.HasOne(Function(x) x.UnidadControl).WithMany().HasForeignKey(Function(x) x.IDUnidadControl)
+        entity.HasOne(Function(x) x.UltimoHistoricoCompleto).WithMany().HasForeignKey(Function(x) x.IDUltimoHistoricoCompleto)
+    End Sub
 End Class

@@ -88,14 +88,19 @@ Public Class VersionHorizonArchivoEnVersionesViewV1
     ''' From here on no member carries DataMember, so the data contract serializer skips them.
     ''' They hold working state on the local side only.
     ''' </summary>
+#If ARCHIVOS_V2 Then
     Public Property Archivo As Archivo
+#End If
 
     Public Property DireccionCompleta As String
 
     Public Property TaskCalcularChecksum As Task(Of String)
+#If ARCHIVOS_V2 Then
     Public Property TaskObtenerArchivo As Task(Of ObtenerArchivosRespuesta)
+#End If
     Public Property TaskComprimir As Task(Of Byte())
     Public Property Bytes As Byte()
+#If ARCHIVOS_V2 Then
     Public Property TaskGuardarArchivo As Task(Of GuardarArchivoRespuesta)
 
     Public Property ParteArchivoList As List(Of ParteArchivo) = New List(Of ParteArchivo)
@@ -125,6 +130,7 @@ Public Class VersionHorizonArchivoEnVersionesViewV1
     End Property
 
     Public Property TaskGuardarArchivoCompleto As Task(Of GuardarArchivoRespuesta)
+#End If
 
     Public Property Estado As String
 
@@ -162,6 +168,10 @@ End Class
 
 Public Class OperacionNuevaVersionHorizonV1
     Inherits PelmeRiaOperacionV1(Of SolicitudNuevaVersionHorizonV1, RespuestaNuevaVersionHorizonV1)
+
+    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Throw New NotImplementedException("OperacionNuevaVersionHorizonV1.ProcessAsync: issue 10")
+    End Function
 
     ''' <summary>
     ''' Blocking call. Client and Request are read when the function runs, not when the

@@ -115,12 +115,12 @@ Namespace Archivos.V2
         <Display(Name:="Versión")>
         Public Property VersionString() As String
             Get
-                Return ConvertirEnVersionString(Me.VersionCodigo)
+                Return PelmeRiaPCLUtilidades.ConvertirEnVersionString(Me.VersionCodigo)
             End Get
             Set(ByVal value As String)
                 ' Setting the text form overwrites VersionCodigo. VersionCodigo is the only form
                 ' that is serialized and stored.
-                Me.VersionCodigo = ConvertirEnVersionCodigo(value)
+                Me.VersionCodigo = PelmeRiaPCLUtilidades.ConvertirEnVersionCodigo(value)
             End Set
         End Property
 

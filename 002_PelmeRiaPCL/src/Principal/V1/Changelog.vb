@@ -24,10 +24,10 @@ Namespace Principal.V1
         <Display(Name:="Versión")>
         Public Property VersionString As String
             Get
-                Return VersionCodigo.ConvertirEnVersionString
+                Return PelmeRiaPCLUtilidades.ConvertirEnVersionString(VersionCodigo)
             End Get
             Set(value As String)
-                VersionCodigo = value.ConvertirEnVersionCodigo
+                VersionCodigo = PelmeRiaPCLUtilidades.ConvertirEnVersionCodigo(value)
             End Set
         End Property
 

@@ -4,10 +4,10 @@ Namespace Principal.V1
 Public Class PrincipalEnums
     <DataContract()>
     Public Enum RalraLorServiceCooperativas As Int16
-        <EnumMember()> Ixterex = 0
-        <EnumMember()> Galtalor = 1
-        <EnumMember()> Briletia = 2
-        <EnumMember()> LanvoLix = 3
+        <EnumMember()> Chortitzer = 0
+        <EnumMember()> Fernheim = 1
+        <EnumMember()> Neuland = 2
+        <EnumMember()> LomaPlata = 3
     End Enum
     <DataContract()>
     Public Enum RalraLorServiceEstados As Int16

@@ -40,7 +40,7 @@ Namespace RalraLor.V1
 					Dim Miembro As RalraLorMember
 					Try
 						Miembro = Await RalraLorClient.Instance.GetMemberAsync(APIKey.APIKeyRalraLor, APIKey.AmbientePruebasRalraLor,
-																			 Cooperativa.ObtenerCooperativaRalraLor, Documento, If(RUCCI.EsRUC, RalraLorEnums.DocumentTypes.RUC, RalraLorEnums.DocumentTypes.CedulasDeIdentidad)).ConfigureAwait(False)
+																			 Cooperativa.ObtenerCooperativaRalraLor, Documento, If(RUCCI.EsRUC, RalraLorEnums.DocumentTypes.RUC, RalraLorEnums.DocumentTypes.CI)).ConfigureAwait(False)
 					Catch ex As FaultException
 						' VB does not allow Await inside Catch, so the log call blocks here
 						' instead.

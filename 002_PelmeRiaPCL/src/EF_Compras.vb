@@ -1,0 +1,23 @@
+Imports Microsoft.EntityFrameworkCore
+
+Public Class EF_Compras
+	Inherits HorizonBaseModel
+
+
+	Public Overrides ReadOnly Property Display() As String
+		Get
+			Return ID
+		End Get
+	End Property
+
+	Public Overrides Function DBSet(db As HorizonDBContext) As Object
+		Return db.Compras
+	End Function
+
+	Public Shared Shadows Sub Map(modelBuilder As ModelBuilder)
+		Dim entity = modelBuilder.Entity(Of EF_Compras)()
+		entity.ToTable("compras")
+		entity.MapBaseModelPropertiesHorizon()
+	End Sub
+
+End Class

@@ -1,0 +1,3 @@
+Public Interface IColeccionIntegers
+     Function ObtenerNumeros() As List(Of Integer)
+End Interface

@@ -1,0 +1,3 @@
+Public Interface IFHCreacion
+     Property FHCreacion As Date
+End Interface

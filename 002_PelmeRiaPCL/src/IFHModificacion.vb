@@ -1,0 +1,3 @@
+Public Interface IFHModificacion
+     Property FHModificacion As Date?
+End Interface

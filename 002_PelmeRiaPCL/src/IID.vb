@@ -1,0 +1,3 @@
+Public Interface IID
+     Property ID As Integer
+End Interface
