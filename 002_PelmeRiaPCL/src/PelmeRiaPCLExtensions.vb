@@ -91,13 +91,19 @@ Public Module PelmeRiaPCLExtensions
         Return Text.Encoding.UTF8.GetString(Convert.FromBase64String(pThis))
     End Function
 
+    Private Function ClaveAES(pClave As String) As Byte()
+        Using sha = Security.Cryptography.SHA256.Create()
+            Return sha.ComputeHash(Text.Encoding.UTF8.GetBytes(pClave))
+        End Using
+    End Function
+
     ''' <summary>
     ''' AES with a key derived from pClave; the random IV goes in front of the result.
     ''' </summary>
     <Extension> Public Function Encriptar(pThis As String, pClave As String) As String
         If pThis Is Nothing Then Return Nothing
         Using aes = Security.Cryptography.Aes.Create()
-            aes.Key = Security.Cryptography.SHA256.Create().ComputeHash(Text.Encoding.UTF8.GetBytes(pClave))
+            aes.Key = ClaveAES(pClave)
             aes.GenerateIV()
             Dim datos = Text.Encoding.UTF8.GetBytes(pThis)
             Dim cifrado = aes.CreateEncryptor().TransformFinalBlock(datos, 0, datos.Length)
@@ -109,7 +115,7 @@ Public Module PelmeRiaPCLExtensions
         If pThis Is Nothing Then Return Nothing
         Dim todo = Convert.FromBase64String(pThis)
         Using aes = Security.Cryptography.Aes.Create()
-            aes.Key = Security.Cryptography.SHA256.Create().ComputeHash(Text.Encoding.UTF8.GetBytes(pClave))
+            aes.Key = ClaveAES(pClave)
             aes.IV = todo.Take(16).ToArray
             Return Text.Encoding.UTF8.GetString(aes.CreateDecryptor().TransformFinalBlock(todo, 16, todo.Length - 16))
         End Using
