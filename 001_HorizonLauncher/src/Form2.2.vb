@@ -51,7 +51,7 @@ Partial Public Class Form2
         Dim solicitud As SolicitudObtenerInformacionesActualizarViewV1 = New SolicitudObtenerInformacionesActualizarViewV1()
 
 
-        Dim operacion As ServiceOperation(Of SolicitudObtenerInformacionesActualizarViewV1, RespuestaObtenerInformacionesActualizarViewV1) = solicitud.Operacion().WithConnection("https://services.example/ApiService.svc").AddHorizonLauncherPromptHandlers(Me)
+        Dim operacion As ServiceOperation(Of SolicitudObtenerInformacionesActualizarViewV1, RespuestaObtenerInformacionesActualizarViewV1) = solicitud.Operacion().WithConnection(My.Settings.ServicioPelmeRia).AddHorizonLauncherPromptHandlers(Me)
         ' This call starts here but is only awaited at 108, so it runs while the database reads
         ' below are done. A failure in it surfaces only at that Await.
         Dim obtenerFechaVencimientoTask As Task(Of RespuestaObtenerInformacionesActualizarViewV1) = operacion.ExecuteAsync()

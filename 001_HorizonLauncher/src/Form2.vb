@@ -358,11 +358,6 @@ Partial Public Class Form2
         ' DOMContentLoaded script looks it up by that id and posts it to the host.
         strDoc = strDoc.Replace("%KeepOpenCheckbox%", If(HorizonLauncherAplicacion.Instance.MantenerAbierto, "<input id=""keepOpen"" type=""checkbox"" checked/>", "<input id=""keepOpen"" type=""checkbox""/>"))
 
-        ' CoreWebView2 stays Nothing until WebView21's core has been initialized, so this method
-        ' must only run after that has completed.
-        AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf WebView21_WebMessageReceived
-        AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf WebView21_WebMessageReceived
-
         Dim Aplicaciones As String = ""
         Dim Scripts As String = ""
 
@@ -427,8 +422,6 @@ Partial Public Class Form2
 
         Next
 
-        AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf WebView21_WebMessageReceived
-
         ' The remote-help card takes the next free number after the installed applications. With
         ' three applications, it becomes app-4 and btn-open-4.
         cont += 1
@@ -468,8 +461,6 @@ Partial Public Class Form2
         Scripts = Scripts & strBloqueScript2
 
         Dim novedades As String
-
-        AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf WebView21_WebMessageReceived
 
         ' Obtener las novedades
         Dim listCambios As List(Of ChangelogDTOV1) = HorizonLauncherAplicacion.Instance.ChangelogList.ConvertNullToEmptyList

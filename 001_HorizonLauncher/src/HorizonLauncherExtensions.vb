@@ -17,7 +17,7 @@ Public Module HorizonLauncherExtensions
         ' continues.
         operation.AddNombreDispositivoPromptHandler(Function(x)
                                                         x.NombreDispositivo = My.Computer.Name
-                                                        Return PelmeRia.PCL.HandlePromptResponses.Continue
+                                                        Return PelmeRia.PCL.HandlePromptResponses.Successful
                                                     End Function)
         Return operation
     End Function
@@ -137,6 +137,7 @@ Public Module HorizonLauncherExtensions
         Application.DoEvents()
     End Sub
 
+#If ARCHIVOS_V2 Then
     ''' <summary>
     ''' Keeps input order. An empty list gives an empty list, and duplicates are kept.
     ''' </summary>
@@ -162,5 +163,6 @@ Public Module HorizonLauncherExtensions
         Next
         Return archivosAActualizar
     End Function
+#End If
 
 End Module

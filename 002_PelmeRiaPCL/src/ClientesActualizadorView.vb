@@ -20,6 +20,7 @@ Public Class ClienteEnActualizadorV1
 
 End Class
 
+<DataContract>
 Public Class ClienteProgramaEnActualizadorV1
 	Inherits PelmeRiaPCLDTOV1
 
@@ -51,5 +52,14 @@ Public Class ClienteProgramaEnActualizadorV1
 			End If
 		End Set
 	End Property
+
+	''' <summary>
+	''' The programs of one client, in the order they were created.
+	''' </summary>
+	Public Shared Function ListarAsync(sync As Boolean, db As PelmeRiaPCLDBContext, idCliente As Integer) As Task(Of List(Of ClienteProgramaEnActualizadorV1))
+		Return db.ClientePrograma.Where(Function(x) x.IDCliente = idCliente).OrderBy(Function(x) x.ID).
+			Select(Function(x) New ClienteProgramaEnActualizadorV1 With {.ID = x.ID, .Nombre = x.Nombre, .Tipo = x.TipoArchivo.ToString(), .NombreBD = x.NombreBD}).
+			ToListAsyncSync(sync)
+	End Function
 
 End Class

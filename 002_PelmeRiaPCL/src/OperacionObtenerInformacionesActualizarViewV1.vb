@@ -32,18 +32,16 @@ Public Class OperacionObtenerInformacionesActualizarViewV1
     ''' sync picks blocking or awaited database calls.
     ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_3 Then
-
-        Dim clienteActual = Await db.Cliente.FirstOrDefaultAsyncSync(sync)
-        Dim lista = Await ClienteProgramaEnActualizadorV1.ListarAsync(sync, db)
+        Dim clienteActual = Await AutenticarClienteAsync(sync, db)
+        Dim lista = Await ClienteProgramaEnActualizadorV1.ListarAsync(sync, db, clienteActual.ID)
 
         ' Response is assigned only after both reads finish, so a failed read leaves it unset.
         Me.Response = New RespuestaObtenerInformacionesActualizarViewV1()
-        Me.Response.ExitoConsulta = True
+        Me.Response.Completed = True
+        Me.Response.DireccionCarpetaActualizaciones = clienteActual.DireccionActualizacion
+        Me.Response.DireccionCarpetaVersionesAnteriores = clienteActual.DireccionVersionesAnteriores
+        Me.Response.DireccionCarpetaServicio = clienteActual.DireccionCarpetaServicio
+        Me.Response.DireccionCarpetaTareas = clienteActual.DireccionCarpetaTareas
         Me.Response.ClienteProgramaList = lista
-
-#Else
-        Throw New NotImplementedException("ISSUE_3 launcher start")
-#End If
     End Function
 End Class

@@ -119,4 +119,61 @@ Public Module OperationExtensions
         Await input.InputGroup.FormPrompt.AssignPromptAsync(sync, responded)
         Return input
     End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function WithConnection(Of T As IServiceOperation)(ByVal operation As T, ByVal connection As String) As T
+        operation.Connection = connection
+        Return operation
+    End Function
+    ''' <summary>
+    ''' Answers the prompts of type TPrompt with the handler, which fills the prompt in; the
+    ''' answered prompt goes back in the same container. Other prompts are left to the next handler.
+    ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddPromptHandler(Of T As IOperation, TPrompt As Prompt)(ByVal operation As T, ByVal handler As Func(Of TPrompt, HandlePromptResponses)) As T
+        If operation.PromptHandlers Is Nothing Then operation.PromptHandlers = New List(Of Func(Of PromptContainer, Boolean, Task(Of HandlePromptResponses?)))
+        operation.PromptHandlers.Add(Function(container, sync)
+                                         If container.Name <> GetType(TPrompt).Name Then Return Task.FromResult(Of HandlePromptResponses?)(Nothing)
+                                         Dim prompt = Newtonsoft.Json.JsonConvert.DeserializeObject(Of TPrompt)(container.SerializedPrompt)
+                                         Dim ret = handler(prompt)
+                                         container.SerializedPrompt = SerializePrompt(prompt)
+                                         Return Task.FromResult(Of HandlePromptResponses?)(ret)
+                                     End Function)
+        Return operation
+    End Function
+    ''' <summary>
+    ''' A key the service has already refused comes back with its fault and is not sent again.
+    ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddAPIKeyPromptHandler(Of T As IOperation)(ByVal operation As T, ByVal apiKey As String) As T
+        Return operation.AddPromptHandler(Function(p As APIKeyPrompt)
+                                              If Not p.Fault.IsNullOrEmpty Then Return HandlePromptResponses.Unsuccessful
+                                              p.APIKey = apiKey
+                                              Return HandlePromptResponses.Successful
+                                          End Function)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddNombreDispositivoPromptHandler(Of T As IOperation)(ByVal operation As T, ByVal handler As Func(Of NombreDispositivoPrompt, HandlePromptResponses)) As T
+        Return operation.AddPromptHandler(handler)
+    End Function
+    ''' <summary>
+    ''' The application is the program that runs: its assembly name and version (this library's
+    ''' where the host gives no entry assembly).
+    ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddNombreAplicacionPromptHandler(Of T As IOperation)(ByVal operation As T) As T
+        Return operation.AddPromptHandler(Function(p As NombreAplicacionPrompt)
+                                              p.NombreAplicacion = Aplicacion().GetName().Name
+                                              Return HandlePromptResponses.Successful
+                                          End Function)
+    End Function
+    Private Function Aplicacion() As Reflection.Assembly
+        Return If(Reflection.Assembly.GetEntryAssembly(), GetType(OperationExtensions).Assembly)
+    End Function
+    <System.Runtime.CompilerServices.Extension()>
+    Public Function AddVersionAplicacionPromptHandler(Of T As IOperation)(ByVal operation As T) As T
+        Return operation.AddPromptHandler(Function(p As VersionAplicacionPrompt)
+                                              p.VersionAplicacion = Aplicacion().GetName().Version.ToString()
+                                              Return HandlePromptResponses.Successful
+                                          End Function)
+    End Function
 End Module

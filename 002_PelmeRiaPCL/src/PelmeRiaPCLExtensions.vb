@@ -49,7 +49,7 @@ Public Module PelmeRiaPCLExtensions
     ''' A fault whose reason the caller shows to the user.
     ''' </summary>
     Public Function FaultException(pMensaje As String) As ServiceModel.FaultException
-        Return New ServiceModel.FaultException(New ServiceModel.FaultReason(pMensaje), Nothing, "")
+        Return New ServiceModel.FaultException(pMensaje)
     End Function
 #End Region
 

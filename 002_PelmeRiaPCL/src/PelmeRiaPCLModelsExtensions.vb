@@ -62,4 +62,12 @@ Public Module PelmeRiaPCLModelsExtensions
         entity.HasKey(Function(x) x.ID)
     End Sub
 
+    ''' <summary>
+    ''' The files as the updater view receives them.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Function EnActualizarViewV1(query As IQueryable(Of VersionHorizonArchivo), sync As Boolean) As Task(Of List(Of VersionHorizonArchivoEnActualizarViewV1))
+        Return query.Select(Function(x) New VersionHorizonArchivoEnActualizarViewV1 With {.ID = x.ID, .Tipo = x.Tipo, .Direccion = x.Direccion, .Nombre = x.Nombre, .Checksum = x.Checksum}).ToListAsyncSync(sync)
+    End Function
+
 End Module

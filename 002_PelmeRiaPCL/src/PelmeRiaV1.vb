@@ -21,7 +21,6 @@ Public Class OperacionObtenerVersionHorizonArchivosEnActualizarViewV1
             AddressOf Client.BeginObtenerVersionHorizonArchivosEnActualizarViewV1, AddressOf Client.EndObtenerVersionHorizonArchivosEnActualizarViewV1, Request, Nothing)
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_3 Then
         Dim q = (From c In db.VersionHorizonArchivo Select c)
 
         ' Files marked as excluded are never listed.
@@ -33,9 +32,6 @@ Public Class OperacionObtenerVersionHorizonArchivosEnActualizarViewV1
 
         Response.VersionHorizonArchivoList = Await q.EnActualizarViewV1(sync)
         Response.Completed = True
-#Else
-        Throw New NotImplementedException("ISSUE_3 launcher start")
-#End If
     End Function
 End Class
 Public Class ObtenerVersionHorizonArchivosEnActualizarViewV1CompletedEventArgs

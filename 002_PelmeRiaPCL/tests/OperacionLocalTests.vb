@@ -6,20 +6,17 @@ Imports MySql.Data.MySqlClient
 ''' </summary>
 Public Class OperacionLocalTests
 
-    Shared ReadOnly Conexion As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_DB"),
+    Friend Shared ReadOnly Conexion As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_DB"),
         "Server=127.0.0.1;Port=3306;Database=pelmeria;Uid=pelmeria;Pwd=pelmeria")
 
-    Private Shared Function CrearCliente() As String
+    Friend Shared Function Ejecutar(sql As String, ParamArray valores() As Object) As Integer
+        Return BaseDatosPrueba.Ejecutar(Conexion, sql, valores)
+    End Function
+
+    Friend Shared Function CrearCliente(Optional direccionActualizacion As String = Nothing) As String
         Dim apiKey = Guid.NewGuid.ToString("N")
-        Using cn As New MySqlConnection(Conexion)
-            cn.Open()
-            Using cmd As New MySqlCommand("INSERT INTO cliente (Nombre, Username, APIKey) VALUES (@nombre, @username, @apikey)", cn)
-                cmd.Parameters.AddWithValue("@nombre", "Cliente de prueba")
-                cmd.Parameters.AddWithValue("@username", "prueba" & apiKey.Substring(0, 6))
-                cmd.Parameters.AddWithValue("@apikey", apiKey)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        Ejecutar("INSERT INTO cliente (Nombre, Username, APIKey, DireccionActualizacion) VALUES (@p0, @p1, @p2, @p3)",
+                 "Cliente de prueba", "prueba" & apiKey.Substring(0, 6), apiKey, direccionActualizacion)
         Return apiKey
     End Function
 
@@ -27,7 +24,7 @@ Public Class OperacionLocalTests
     ''' Answers the four identification prompts; a prompt that came back with a fault is not
     ''' answered again.
     ''' </summary>
-    Private Shared Function Responder(apiKey As String) As Func(Of PromptContainer, Boolean, Task(Of HandlePromptResponses?))
+    Friend Shared Function Responder(apiKey As String) As Func(Of PromptContainer, Boolean, Task(Of HandlePromptResponses?))
         Return Function(c, sync)
                    Select Case c.Name
                        Case NameOf(NombreDispositivoPrompt)

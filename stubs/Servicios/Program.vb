@@ -1,0 +1,26 @@
+' Stand-in for the PelmeRia web services, which can't be had: hosts the library's own contracts over
+' SOAP (SoapCore) on http://127.0.0.1:<port>. Each operation runs the library's own request locally
+' against MariaDB; nothing here holds logic of its own.
+'   dotnet run --project stubs/Servicios -- --urls http://127.0.0.1:5080
+' The database comes from PELMERIA_DB (default: the local pelmeria database).
+Imports Microsoft.AspNetCore.Builder
+Imports Microsoft.Extensions.DependencyInjection
+Imports SoapCore
+
+Module Conexion
+    Public ReadOnly BaseDatos As String = If(Environment.GetEnvironmentVariable("PELMERIA_DB"),
+        "Server=127.0.0.1;Port=3306;Database=pelmeria;Uid=pelmeria;Pwd=pelmeria")
+End Module
+
+Module Program
+    Sub Main(args As String())
+        Dim builder = WebApplication.CreateBuilder(args)
+        builder.Services.AddSoapCore()
+        builder.Services.AddSingleton(Of PelmeRiaService)()
+        Dim app = builder.Build()
+        ' WebApplication is both an application and an endpoint builder: the application form is meant.
+        Dim pipeline As IApplicationBuilder = app
+        pipeline.UseSoapEndpoint(Of PelmeRiaService)("/PelmeRiaService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        app.Run()
+    End Sub
+End Module
