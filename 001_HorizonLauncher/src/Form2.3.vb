@@ -1,4 +1,5 @@
 Imports Microsoft.Web.WebView2.Core
+Imports Microsoft.Win32
 Imports Newtonsoft.Json.Linq
 Imports PelmeRia.PCL
 
@@ -59,13 +60,48 @@ Partial Public Class Form2
     End Function
 
     ''' <summary>
-    ''' The page posts objects: {type, id}.
+    ''' The page posts objects: {type, id}. N in btn-open-N is the program's place in the list; the
+    ''' remote-help card comes after the programs.
     ''' </summary>
-    Private Sub WebView21_WebMessageReceived(sender As Object, e As CoreWebView2WebMessageReceivedEventArgs)
+    Private Async Sub WebView21_WebMessageReceived(sender As Object, e As CoreWebView2WebMessageReceivedEventArgs)
         Dim mensaje = JObject.Parse(e.WebMessageAsJson)
         Dim id As String = mensaje("id")
-        Select Case id
-        End Select
+        Dim programas = HorizonLauncherAplicacion.Instance.ClienteProgramaList.ConvertNullToEmptyList()
+        Dim numero As Integer = If(IsNumeric(id.Split("-"c).Last), CInt(id.Split("-"c).Last), 0)
+        If id = "btn-apply" Then
+            My.Settings.Servidor = Await ValorEntrada("server")
+            My.Settings.Puerto = Await ValorEntrada("port")
+            My.Settings.BaseDatosPrincipal = Await ValorEntrada("db")
+            My.Settings.Save()
+            HorizonLauncherAplicacion.Instance.Servidor = My.Settings.Servidor
+            HorizonLauncherAplicacion.Instance.Puerto = My.Settings.Puerto
+            HorizonLauncherAplicacion.Instance.BaseDatosPrincipal = My.Settings.BaseDatosPrincipal
+            Await Conectar()
+        ElseIf id = "keepOpen" Then
+            HorizonLauncherAplicacion.Instance.MantenerAbierto = Not HorizonLauncherAplicacion.Instance.MantenerAbierto
+            My.Settings.MantenerAbierto = HorizonLauncherAplicacion.Instance.MantenerAbierto
+            My.Settings.Save()
+        ElseIf id.StartsWith("btn-options-") Then
+            Await WebView21.ExecuteScriptAsync($"document.getElementById('mnu-options-{numero}').style.display = 'block'")
+        ElseIf id.StartsWith("btn-restablecer-disenio-") Then
+            Dim nombre = programas(numero - 1).Nombre
+            Registry.CurrentUser.DeleteSubKeyTree($"Software\Horizon Systems\{nombre}", False)
+            MostrarMensajeInformacion($"Se restableció el diseño de {nombre}")
+        ElseIf id = $"btn-open-{programas.Count + 1}" Then
+            Dim programa = IO.Path.Combine(HorizonLauncherAplicacion.Instance.DireccionCarpetaActualizaciones.ConvertNullToEmpty, "HorizonConnect.exe")
+            If Not IO.File.Exists(programa) Then
+                MostrarMensajeError($"No se encontró la ayuda remota en {programa}")
+            Else
+                Process.Start(programa)
+            End If
+        End If
     End Sub
+
+    ''' <summary>
+    ''' The value of the page's input; the script answers it as a JSON string.
+    ''' </summary>
+    Private Async Function ValorEntrada(id As String) As Task(Of String)
+        Return JToken.Parse(Await WebView21.ExecuteScriptAsync($"document.getElementById('{id}').value")).ToString()
+    End Function
 
 End Class

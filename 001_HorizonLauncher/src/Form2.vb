@@ -446,11 +446,6 @@ Partial Public Class Form2
         Dim bloqueScript2 As XElement =
 <script>
     document.addEventListener('DOMContentLoaded', function () {
-		document.getElementById("btn-options-%NumeroAplicacion%").addEventListener("click", function() {
-            window.chrome.webview.postMessage({ type: 'ButtonClicked', id: 'btn-options-%NumeroAplicacion%' });
-		});
-    });
-    document.addEventListener('DOMContentLoaded', function () {
 		document.getElementById("btn-open-%NumeroAplicacion%").addEventListener("click", function() {
             window.chrome.webview.postMessage({ type: 'ButtonClicked', id: 'btn-open-%NumeroAplicacion%' });
 		});

@@ -2,6 +2,9 @@ Imports System.Reflection
 Imports System.ServiceModel
 Imports Microsoft.Web.WebView2.WinForms
 
+' The tests share one launcher (HorizonLauncherAplicacion.Instance, the settings, opcionessistema).
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' The launcher's start: its own database, the service (stubs/Servicios at the address of its
 ''' setting) and the portal page. Each test writes the rows it reads.

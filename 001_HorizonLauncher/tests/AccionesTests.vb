@@ -1,0 +1,117 @@
+Imports Microsoft.Win32
+Imports Microsoft.Web.WebView2.WinForms
+
+''' <summary>
+''' The page's actions, clicked on the WebView2 stand-in as a user clicks them.
+''' </summary>
+Public Class AccionesTests
+
+    Shared ReadOnly Ajustes As Global.Horizon.Launcher.My.MySettings = Global.Horizon.Launcher.My.MySettings.Default
+
+    ''' <summary>
+    ''' Clicks the page element and answers each message box with its close button; gives the
+    ''' texts of the boxes shown.
+    ''' </summary>
+    Private Shared Function Pulsar(form As Form2, id As String) As List(Of String)
+        Dim mensajes As New List(Of String)
+        Dim reloj As New Timer With {.Interval = 100}
+        AddHandler reloj.Tick, Sub()
+                                   For Each caja In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList
+                                       mensajes.AddRange(caja.GetType.GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                           Where(Function(c) c.FieldType Is GetType(String)).Select(Function(c) CStr(c.GetValue(caja))).Where(Function(t) t IsNot Nothing))
+                                       caja.Close()
+                                   Next
+                               End Sub
+        reloj.Start()
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.WebView21.Controls(id), {EventArgs.Empty})
+        For i = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Next
+        reloj.Stop()
+        Return mensajes
+    End Function
+
+    Private Shared Function Entrada(form As Form2, id As String) As TextBox
+        Return CType(form.WebView21.Controls(id), TextBox)
+    End Function
+
+    <Fact>
+    Public Sub ApplyStoresTheTypedSettingsAndReloads()
+        InicioTests.PrepararDatos()
+        Using form = InicioTests.Abrir()
+            Try
+                Entrada(form, "server").Text = "localhost"
+                Dim html = form.WebView21.Html
+
+                Assert.Empty(Pulsar(form, "btn-apply"))
+
+                Assert.Equal("localhost", Ajustes.Servidor)
+                Assert.Equal("localhost", HorizonLauncherAplicacion.Instance.Servidor)
+                Assert.NotSame(html, form.WebView21.Html)
+                Assert.Contains("value=""localhost""", form.WebView21.Html)
+
+                Entrada(form, "server").Text = "servidor-inexistente.invalid"
+                Assert.Contains("Problema con la conexión al servidor", Pulsar(form, "btn-apply"))
+                Ajustes.Reload()
+                Assert.Equal("servidor-inexistente.invalid", Ajustes.Servidor)
+                Assert.Equal("servidor-inexistente.invalid", Entrada(form, "server").Text)
+            Finally
+                Ajustes.Reset()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub KeepOpenTogglesOncePerClickAndIsKept()
+        InicioTests.PrepararDatos()
+        Using form = InicioTests.Abrir()
+            Try
+                Dim antes = HorizonLauncherAplicacion.Instance.MantenerAbierto
+
+                Pulsar(form, "keepOpen")
+
+                Assert.Equal(Not antes, HorizonLauncherAplicacion.Instance.MantenerAbierto)
+                Ajustes.Reload()
+                Assert.Equal(Not antes, Ajustes.MantenerAbierto)
+            Finally
+                Ajustes.Reset()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ResetDesignDeletesTheProgramsRegistryKey()
+        Dim marca = InicioTests.PrepararDatos()
+        Dim clave = $"Software\Horizon Systems\Sucursal {marca}"
+        Registry.CurrentUser.CreateSubKey(clave).SetValue("Diseño", "guardado")
+        Using form = InicioTests.Abrir()
+
+            Dim mensajes = Pulsar(form, "btn-restablecer-disenio-2")
+
+            Assert.Null(Registry.CurrentUser.OpenSubKey(clave))
+            Assert.Contains($"Se restableció el diseño de Sucursal {marca}", mensajes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RemoteHelpStartsFromTheUpdateFolderOrSaysItIsMissing()
+        Dim marca = InicioTests.PrepararDatos()
+        Dim carpeta = "/tmp/act-" & marca
+        Using form = InicioTests.Abrir()
+            Assert.Contains($"No se encontró la ayuda remota en {carpeta}/HorizonConnect.exe", Pulsar(form, "btn-open-3"))
+
+            IO.Directory.CreateDirectory(carpeta)
+            IO.File.WriteAllText(carpeta & "/HorizonConnect.exe", $"#!/bin/sh{vbLf}touch {carpeta}/iniciado{vbLf}")
+            Process.Start("chmod", $"+x {carpeta}/HorizonConnect.exe").WaitForExit()
+            Assert.Empty(Pulsar(form, "btn-open-3"))
+            Dim limite = Date.Now.AddSeconds(10)
+            While Not IO.File.Exists(carpeta & "/iniciado") AndAlso Date.Now < limite
+                Threading.Thread.Sleep(50)
+            End While
+
+            Assert.True(IO.File.Exists(carpeta & "/iniciado"))
+        End Using
+    End Sub
+
+End Class
