@@ -18,21 +18,27 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' The page reads the settings from HorizonLauncherAplicacion, and every service call goes to
-    ''' the address the settings name.
+    ''' Every service call goes to the address the settings name.
     ''' </summary>
     Private Async Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         HorizonLauncherAplicacion.Instance.MainForm = Me
         HorizonLauncherAplicacion.Instance.LabelEstado = LabelEstado
-        HorizonLauncherAplicacion.Instance.Servidor = My.Settings.Servidor
-        HorizonLauncherAplicacion.Instance.Puerto = My.Settings.Puerto
-        HorizonLauncherAplicacion.Instance.BaseDatosPrincipal = My.Settings.BaseDatosPrincipal
-        HorizonLauncherAplicacion.Instance.MantenerAbierto = My.Settings.MantenerAbierto
+        LeerAjustes()
         PelmeRiaPCLConfiguration.Instance.ConexionPelmeRiaOperacionV1 = My.Settings.ServicioPelmeRia
 
         Await WebView21.EnsureCoreWebView2Async()
         AddHandler WebView21.CoreWebView2.WebMessageReceived, AddressOf WebView21_WebMessageReceived
         Await Conectar()
+    End Sub
+
+    ''' <summary>
+    ''' The page shows the settings from HorizonLauncherAplicacion.
+    ''' </summary>
+    Private Sub LeerAjustes()
+        HorizonLauncherAplicacion.Instance.Servidor = My.Settings.Servidor
+        HorizonLauncherAplicacion.Instance.Puerto = My.Settings.Puerto
+        HorizonLauncherAplicacion.Instance.BaseDatosPrincipal = My.Settings.BaseDatosPrincipal
+        HorizonLauncherAplicacion.Instance.MantenerAbierto = My.Settings.MantenerAbierto
     End Sub
 
     ''' <summary>
@@ -67,15 +73,13 @@ Partial Public Class Form2
         Dim mensaje = JObject.Parse(e.WebMessageAsJson)
         Dim id As String = mensaje("id")
         Dim programas = HorizonLauncherAplicacion.Instance.ClienteProgramaList.ConvertNullToEmptyList()
-        Dim numero As Integer = If(IsNumeric(id.Split("-"c).Last), CInt(id.Split("-"c).Last), 0)
+        Dim numero = CInt(Val(id.Split("-"c).Last))
         If id = "btn-apply" Then
             My.Settings.Servidor = Await ValorEntrada("server")
             My.Settings.Puerto = Await ValorEntrada("port")
             My.Settings.BaseDatosPrincipal = Await ValorEntrada("db")
             My.Settings.Save()
-            HorizonLauncherAplicacion.Instance.Servidor = My.Settings.Servidor
-            HorizonLauncherAplicacion.Instance.Puerto = My.Settings.Puerto
-            HorizonLauncherAplicacion.Instance.BaseDatosPrincipal = My.Settings.BaseDatosPrincipal
+            LeerAjustes()
             Await Conectar()
         ElseIf id = "keepOpen" Then
             HorizonLauncherAplicacion.Instance.MantenerAbierto = Not HorizonLauncherAplicacion.Instance.MantenerAbierto

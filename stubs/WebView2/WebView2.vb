@@ -34,8 +34,6 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
     Public Class WebView2
         Inherits FlowLayoutPanel
 
-        Private ReadOnly _entradas As New Dictionary(Of String, Control)
-
         Public Sub New()
             AutoScroll = True
         End Sub
@@ -55,14 +53,11 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
         Public Sub NavigateToString(html As String)
             _Html = html
             Controls.Clear()
-            _entradas.Clear()
             For Each m As Match In Regex.Matches(html, "<input\b[^>]*>")
                 Dim id = Atributo(m.Value, "id")
                 If id Is Nothing OrElse Atributo(m.Value, "type") = "checkbox" Then Continue For
                 Controls.Add(New Label With {.Text = If(Etiqueta(id), id), .AutoSize = True})
-                Dim caja As New TextBox With {.Name = id, .Text = If(Atributo(m.Value, "value"), ""), .Width = 200}
-                _entradas(id) = caja
-                Controls.Add(caja)
+                Controls.Add(New TextBox With {.Name = id, .Text = If(Atributo(m.Value, "value"), ""), .Width = 200})
             Next
             Dim vistos As New HashSet(Of String)
             For Each m As Match In Regex.Matches(html, "postMessage\(\{\s*type:\s*'(\w+)',\s*id:\s*'([^']+)'\s*\}\)")
@@ -93,8 +88,8 @@ Namespace Global.Microsoft.Web.WebView2.WinForms
         ''' </summary>
         Public Function ExecuteScriptAsync(script As String) As Task(Of String)
             Dim m = Regex.Match(script, "^document\.getElementById\('([^']+)'\)\.value$")
-            Dim entrada As Control = Nothing
-            If m.Success AndAlso _entradas.TryGetValue(m.Groups(1).Value, entrada) Then
+            Dim entrada = If(m.Success, TryCast(Controls(m.Groups(1).Value), TextBox), Nothing)
+            If entrada IsNot Nothing Then
                 Return Task.FromResult(Newtonsoft.Json.JsonConvert.SerializeObject(entrada.Text))
             End If
             Return Task.FromResult("null")
