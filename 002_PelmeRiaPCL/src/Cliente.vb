@@ -1,5 +1,6 @@
 Imports Microsoft.EntityFrameworkCore
 Imports System.Security.Cryptography
+Imports MySql.Data.MySqlClient
 
 Public Class Cliente
     Inherits PelmeRiaPCLBaseModel
@@ -132,5 +133,86 @@ Public Class Cliente
             Dim valor = BitConverter.ToUInt32(bytes, 0)
             Return minimo + CInt(valor Mod CUInt(maximo - minimo))
         End Using
+    End Function
+
+    '' Base de datos (Principal.V1) ''
+
+    ''' <summary>
+    ''' The cliente columns besides id, fh_creacion, fh_modificacion and rstatus; each holds the
+    ''' property of the same name.
+    ''' </summary>
+    Private Shared ReadOnly Columnas As String() = {
+        "IDPaqueteDescargaVersionHorizon", "Nombre", "Controlar", "DireccionActualizacion", "DireccionVersionesAnteriores",
+        "DireccionCarpetaServicio", "DireccionCarpetaTareas", "ServidorBD", "PuertoBD", "UsuarioBD", "ContraseniaBD",
+        "NombreBDPrincipal", "Username", "PasswordHash", "EsAdministrador", "BloquearActualizacion", "TieneContratoBackup",
+        "TieneContratoSoporte", "TieneContratoActualizaciones", "ContactoBackup", "Comentario", "APIKey",
+        "CantidadDocumentosElectronicosConsultados", "ContraseniaRedEncoded", "NoGenerarContraseniaRed", "FechaVencimientoDemo",
+        "APIKeyRalralor", "AmbientePruebasRalraLor", "NumeroCuentaRalraLor", "CooperativaRalraLor", "NumeroDocumentoRalraLor",
+        "TipoDocumentoRalraLor", "NombreMiembroRalraLor"}
+
+    ''' <summary>
+    ''' ID 0 inserts and takes the generated id; any other ID updates that row and stamps its change
+    ''' time.
+    ''' </summary>
+    Public Async Function Guardar(cn As MySqlConnection, sync As Boolean) As Task
+        Dim cm = cn.CreateCommand
+        If ID = 0 Then
+            FH_Creacion = Date.Now.FechaHora
+            cm.CommandText = $"insert into cliente (fh_creacion, fh_modificacion, rstatus, {String.Join(", ", Columnas)}) " &
+                             $"values (?fh_creacion, ?fh_modificacion, ?rstatus, ?{String.Join(", ?", Columnas)})"
+        Else
+            FH_Modificacion = Date.Now.FechaHora
+            cm.CommandText = "update cliente set fh_creacion = ?fh_creacion, fh_modificacion = ?fh_modificacion, rstatus = ?rstatus, " &
+                             String.Join(", ", Columnas.Select(Function(c) $"{c} = ?{c}")) & " where id = ?id"
+            cm.Parameters.AddWithValue("id", ID)
+        End If
+        cm.Parameters.AddWithValue("fh_creacion", FH_Creacion)
+        cm.Parameters.AddWithValue("fh_modificacion", FH_Modificacion)
+        cm.Parameters.AddWithValue("rstatus", RStatus)
+        For Each columna In Columnas
+            cm.Parameters.AddWithValue(columna, GetType(Cliente).GetProperty(columna).GetValue(Me))
+        Next
+        If sync Then
+            cm.ExecuteNonQuery()
+        Else
+            Await cm.ExecuteNonQueryAsync
+        End If
+        If ID = 0 Then ID = CInt(cm.LastInsertedId)
+    End Function
+
+    ''' <summary>
+    ''' Active clients (rstatus 1). A filter left as Nothing applies no condition; an empty list of
+    ''' IDs or usernames matches nothing, while an empty exclusion list excludes nothing.
+    ''' </summary>
+    Public Shared Async Function BuscarTodosAsync(cn As MySqlConnection, sync As Boolean,
+                                                  Optional pIDs As IEnumerable(Of Integer) = Nothing,
+                                                  Optional pIDDiferentes As IEnumerable(Of Integer) = Nothing,
+                                                  Optional pUsernames As IEnumerable(Of String) = Nothing) As Task(Of List(Of Cliente))
+        Dim cm = cn.CreateCommand
+        cm.CommandText = $"select id, fh_creacion, fh_modificacion, {String.Join(", ", Columnas)} from cliente where rstatus = 1"
+        If (pIDs IsNot Nothing AndAlso Not pIDs.Any) OrElse (pUsernames IsNot Nothing AndAlso Not pUsernames.Any) Then Return New List(Of Cliente)
+        For Each filtro In {("id in", "id", CType(pIDs, IEnumerable)), ("id not in", "iddiferente", pIDDiferentes), ("username in", "username", pUsernames)}
+            If filtro.Item3 Is Nothing OrElse Not filtro.Item3.Cast(Of Object).Any Then Continue For
+            Dim valores = filtro.Item3.Cast(Of Object).ToList
+            ' For three IDs this gives " and id in (?id1,?id2,?id3)".
+            cm.CommandText &= $" and {filtro.Item1} (" & String.Join(",", valores.Select(Function(v, n) $"?{filtro.Item2}{n + 1}")) & ")"
+            For n = 1 To valores.Count
+                cm.Parameters.AddWithValue($"?{filtro.Item2}{n}", valores(n - 1))
+            Next
+        Next
+        Dim lista As New List(Of Cliente)
+        Using dr = If(sync, cm.ExecuteReader, Await cm.ExecuteReaderAsync)
+            Do While If(sync, dr.Read, Await dr.ReadAsync)
+                Dim o As New Cliente With {.ID = dr.GetInt32(0), .FH_Creacion = dr.GetDateTime(1), .RStatus = 1}
+                If Not dr.IsDBNull(2) Then o.FH_Modificacion = dr.GetDateTime(2)
+                For n = 0 To Columnas.Length - 1
+                    If dr.IsDBNull(n + 3) Then Continue For
+                    Dim propiedad = GetType(Cliente).GetProperty(Columnas(n))
+                    propiedad.SetValue(o, Convert.ChangeType(dr.GetValue(n + 3), If(Nullable.GetUnderlyingType(propiedad.PropertyType), propiedad.PropertyType)))
+                Next
+                lista.Add(o)
+            Loop
+        End Using
+        Return lista
     End Function
 End Class

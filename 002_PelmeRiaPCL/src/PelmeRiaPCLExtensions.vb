@@ -187,6 +187,53 @@ Public Module PelmeRiaPCLExtensions
     <Extension> Public Function ConHora(pThis As Date, pHora As Date) As Date
         Return pThis.ConHora(pHora.Hour, pHora.Minute, pHora.Second)
     End Function
+    ''' <summary>
+    ''' The range from pThis to pFin; a Nothing bound leaves that side open.
+    ''' </summary>
+    <Extension> Public Function Hasta(pThis As Date?, pFin As Date?) As IRangoFechas
+        Return New RangoFechas(pThis, pFin)
+    End Function
+#End Region
+
+#Region "Modelos"
+    ''' <summary>
+    ''' Copies every public read/write property of pThis onto pDestino and returns pDestino; without
+    ''' a destination the copy goes to a new instance of the same type.
+    ''' </summary>
+    <Extension> Public Function Copiar(Of T As Class)(pThis As T, Optional pDestino As T = Nothing) As T
+        If pDestino Is Nothing Then pDestino = DirectCast(Activator.CreateInstance(pThis.GetType), T)
+        For Each propiedad In pThis.GetType.GetProperties.Where(Function(p) p.CanRead AndAlso p.CanWrite AndAlso p.GetIndexParameters.Length = 0)
+            propiedad.SetValue(pDestino, propiedad.GetValue(pThis))
+        Next
+        Return pDestino
+    End Function
+
+    ''' <summary>
+    ''' Takes pOrigen's values into pThis, which is returned.
+    ''' </summary>
+    <Extension> Public Function CopiarDe(Of T As Class)(pThis As T, pOrigen As T) As T
+        Return pOrigen.Copiar(pThis)
+    End Function
+
+    ''' <summary>
+    ''' A record looked up by its ID that is no longer there faults; otherwise it is returned.
+    ''' </summary>
+    <Extension> Public Function AsegurarEncontrado(Of T As Class)(pThis As T) As T
+        If pThis Is Nothing Then Throw FaultException(String.Format("No se ha podido encontrar el objeto {0} en la base de datos. Probablemente ha sido borrado desde otro programa.", GetType(T).Name))
+        Return pThis
+    End Function
+
+    ''' <summary>
+    ''' Faults when the stored record (pThis) changed after the caller read pOtro, so an older copy
+    ''' never saves over newer changes; otherwise pThis is returned. Change times compare to the
+    ''' second, and Nothing compares as the default date.
+    ''' </summary>
+    <Extension> Public Function VerificarNoModificado(Of T As IFHModificacion)(pThis As T, pOtro As T) As T
+        If pThis.FHModificacion.GetValueOrDefault.FechaHora <> pOtro.FHModificacion.GetValueOrDefault.FechaHora Then
+            Throw FaultException("Se ha detectado una modificación de otro lugar, recarga los datos e inténtalo de nuevo")
+        End If
+        Return pThis
+    End Function
 #End Region
 
 #Region "Colecciones"

@@ -109,7 +109,7 @@ End Class
 ''' Provides common property of entities in this database
 ''' </summary>
 Public MustInherit Class PelmeRiaPCLBaseModel
-    Implements IID, IRStatus
+    Implements IID, IRStatus, IFHModificacion
     Public Overrides Function ToString() As String
         ' For example, a Display of "backup.zip" with ID 5 gives "backup.zip (ID 5)".
         Return String.Format("{0} (ID {1})", Display, ID)
@@ -131,7 +131,7 @@ Public MustInherit Class PelmeRiaPCLBaseModel
     ''' <summary>
     ''' Date and Time Last Modified
     ''' </summary>
-    Public Property FH_Modificacion As Date?
+    Public Property FH_Modificacion As Date? Implements IFHModificacion.FHModificacion
 End Class
 ''' <summary>
 ''' Provides common property of view models in this database

@@ -7,6 +7,7 @@ Namespace Backups.V2
     Public Module Extensions
 
         <System.Diagnostics.DebuggerStepThrough>
+        <Runtime.CompilerServices.Extension>
         Public Function ObtenerChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IBackupsService
             Dim binding As Channels.Binding = PelmeRiaPCLExtensions.ObtenerBinding(pDireccion, pSegundosTimeout)
             Dim endPoint As New EndpointAddress(pDireccion)
@@ -15,6 +16,7 @@ Namespace Backups.V2
         End Function
 
         <System.Diagnostics.DebuggerStepThrough>
+        <Runtime.CompilerServices.Extension>
         Public Function ObtenerAsyncChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IBackupsServiceAsync
             Dim binding As Channels.Binding = PelmeRiaPCLExtensions.ObtenerBinding(pDireccion, pSegundosTimeout)
             Dim endPoint As New EndpointAddress(pDireccion)
@@ -43,7 +45,8 @@ Namespace Backups.V2
         ''' last complete histories, or to Nothing if none has one. Only the object is changed;
         ''' nothing is saved. Preloaded lists skip the queries.
         ''' </summary>
-        Public Async Function ActualizarUltimoHistoricoCompleto(pClientePrograma As ClientePrograma, cn As MySql.Data.MySqlClient.MySqlConnection, sync As Boolean, Optional pUnidadesControl As List(Of UnidadControl) = Nothing, Optional pHistoricos As List(Of UnidadControlHistorico) = Nothing) As Task
+        <Runtime.CompilerServices.Extension>
+        Public Async Function ActualizarUltimoHistoricoCompleto(pClientePrograma As Principal.V1.ClientePrograma, cn As MySql.Data.MySqlClient.MySqlConnection, sync As Boolean, Optional pUnidadesControl As List(Of UnidadControl) = Nothing, Optional pHistoricos As List(Of UnidadControlHistorico) = Nothing) As Task
             If pUnidadesControl Is Nothing Then
                 pUnidadesControl = Await UnidadControl.BuscarTodos(cn, sync, Nothing, Nothing, Nothing, PelmeRiaPCLExtensions.CList(pClientePrograma.ID))
             End If

@@ -67,14 +67,14 @@ Namespace Backups.V2
 							' moved to another client; otherwise the refresh below already covers
 							' it.
 							If IDClienteProgramaViejo IsNot Nothing AndAlso (Me.UnidadControl.RStatus = 0 OrElse Me.UnidadControl.IDClientePrograma.GetValueOrDefault <> IDClienteProgramaViejo.Value) Then
-								Dim Cliente As ClientePrograma = (Await ClientePrograma.BuscarTodos(Connection, sync, CList(IDClienteProgramaViejo.Value), Nothing, Nothing)).FirstOrDefault
+								Dim Cliente As Principal.V1.ClientePrograma = (Await Principal.V1.ClientePrograma.BuscarTodos(Connection, sync, CList(IDClienteProgramaViejo.Value), Nothing, Nothing)).FirstOrDefault
 								If Cliente IsNot Nothing Then
 									Await Cliente.ActualizarUltimoHistoricoCompleto(Connection, sync, Nothing, Nothing)
 									Await Cliente.GuardarAsync(Connection, sync)
 								End If
 							End If
 							If Me.UnidadControl.IDClientePrograma IsNot Nothing Then
-								Dim Cliente As ClientePrograma = (Await ClientePrograma.BuscarTodos(Connection, sync, CList(Me.UnidadControl.IDClientePrograma.Value), Nothing, Nothing)).FirstOrDefault
+								Dim Cliente As Principal.V1.ClientePrograma = (Await Principal.V1.ClientePrograma.BuscarTodos(Connection, sync, CList(Me.UnidadControl.IDClientePrograma.Value), Nothing, Nothing)).FirstOrDefault
 								If Cliente IsNot Nothing Then
 									Await Cliente.ActualizarUltimoHistoricoCompleto(Connection, sync, Nothing, Nothing)
 									Await Cliente.GuardarAsync(Connection, sync)

@@ -72,7 +72,7 @@ Namespace Backups.V2
 
                     ' Authentication runs on the same open connection before any query. If it
                     ' throws, no history is read.
-                    Dim Cliente As PCL.Principal.V1.Cliente = Await AutenticarAdministrador(DbConnectionTransaction, sync)
+                    Dim Cliente As PCL.Cliente = Await AutenticarAdministrador(DbConnectionTransaction, sync)
 
                     ' The five filter lists are passed unchanged, in this order.
                     Dim UnidadControlHistoricos As List(Of UnidadControlHistorico) = Await UnidadControlHistorico.BuscarTodos(DbConnectionTransaction, sync, Me.IDs, Me.IDDiferentes, Me.IDUnidadesControl, Me.IDZipHistoricos, Me.Completos)

@@ -36,9 +36,7 @@ Namespace Principal.V1
         ''' never-modified copies pass.
         ''' </summary>
         Public Sub ValidarNoModificado(pObject2 As BaseModel)
-            If Me.FHModificacion.GetValueOrDefault.FechaHora <> pObject2.FHModificacion.GetValueOrDefault.FechaHora Then
-                Throw New System.ServiceModel.FaultException(New FaultReason("Se ha detectado una modificación de otro lugar, recarga los datos e inténtalo de nuevo"), Nothing, "")
-            End If
+            Me.VerificarNoModificado(pObject2)
         End Sub
 
     End Class

@@ -18,7 +18,7 @@ Namespace Principal.V1
 
         Private Async Function Procesar(sync As Boolean) As Task(Of GuardarClienteProgramaRespuesta)
 
-            If Me.ClientePrograma Is Nothing Then Throw New FaultException(New FaultReason("Cliente programa no definido"))
+            If Me.ClientePrograma Is Nothing Then Throw New FaultException("Cliente programa no definido")
 
             Using Connection As New MySql.Data.MySqlClient.MySqlConnection(PrincipalConfiguracion.Conexion)
                 Call Connection.Open()
@@ -36,20 +36,20 @@ Namespace Principal.V1
                                 ' Ownership is checked against the stored owner, so a
                                 ' non-administrator cannot claim someone else's program by sending
                                 ' a different IDCliente.
-                                If LoginUsuario.EsAdministrador = 0 AndAlso ClienteProgramaFinal.IDCliente <> LoginUsuario.ID Then Throw New FaultException(New FaultReason("Su usuario no cuenta con los permisos necesarios para realizar la accion."))
-                                Me.ClientePrograma.Copiar(ClienteProgramaFinal).Clonar(Me.ClientePrograma)
+                                If LoginUsuario.EsAdministrador = 0 AndAlso ClienteProgramaFinal.IDCliente <> LoginUsuario.ID Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
+                                Me.ClientePrograma = ClienteProgramaFinal.CopiarDe(Me.ClientePrograma)
                             End If
 
 
                             ' This check runs again after the merge, and it is the only ownership
                             ' check for new records (ID = 0).
-                            If LoginUsuario.EsAdministrador = 0 AndAlso Me.ClientePrograma.IDCliente <> LoginUsuario.ID Then Throw New FaultException(New FaultReason("Su usuario no cuenta con los permisos necesarios para realizar la accion."))
+                            If LoginUsuario.EsAdministrador = 0 AndAlso Me.ClientePrograma.IDCliente <> LoginUsuario.ID Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
 
                             If Me.ClientePrograma.RStatus = RStatus.Eliminado Then
                                 ' Deletion is refused while any control unit still references this
                                 ' program. The lookup runs on the same connection as the save.
                                 Dim UnidadesRelacionadas = Await Backups.V2.UnidadControl.BuscarTodos(Connection, sync, Nothing, Nothing, Nothing, Me.ClientePrograma.ID.CList)
-                                If UnidadesRelacionadas.Any Then Throw New FaultException(New FaultReason("Todavia existen unidades control relacionados"))
+                                If UnidadesRelacionadas.Any Then Throw New FaultException("Todavia existen unidades control relacionados")
                             Else
                                 Await Me.ClientePrograma.ActualizarUltimoHistoricoCompleto(Connection, sync, Nothing, Nothing)
                             End If

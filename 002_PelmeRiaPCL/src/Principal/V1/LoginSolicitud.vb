@@ -19,15 +19,15 @@ Namespace Principal.V1
         ''' </summary>
         Private Async Function Procesar(sync As Boolean) As Task(Of LoginRespuesta)
             If DatosSolicitud Is Nothing Then
-                Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("No se han proporcionado los datos login"))
+                Throw New ServiceModel.FaultException("No se han proporcionado los datos login")
             End If
 
             If DatosSolicitud.UsernameEncoded Is Nothing Then
-                Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("No se ha proporcionado el nombre del usuario"))
+                Throw New ServiceModel.FaultException("No se ha proporcionado el nombre del usuario")
             End If
 
             If PasswordEncoded Is Nothing Then
-                Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("No se ha proporcionado la contrasenia del usuario"))
+                Throw New ServiceModel.FaultException("No se ha proporcionado la contrasenia del usuario")
             End If
 
             Using BaseDatos As New MySql.Data.MySqlClient.MySqlConnection(PrincipalConfiguracion.Conexion)
@@ -40,7 +40,7 @@ Namespace Principal.V1
                     Dim userlist = luserlist.Where(Function(list) list.PasswordHash IsNot Nothing).ToList()
 
                     If Not userlist.Any() Then
-                        Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("No existen usuarios en la base de datos"))
+                        Throw New ServiceModel.FaultException("No existen usuarios en la base de datos")
                     End If
 
                     Dim user = userlist.Where(Function(list) list.Username = DatosSolicitud.UsernameEncoded.Decode()).FirstOrDefault()
@@ -51,10 +51,10 @@ Namespace Principal.V1
                         '' Evitar ataques de tiempo
                         BCrypt.Net.BCrypt.EnhancedVerify(PasswordEncoded.Decode, userlist(0).PasswordHash)
 
-                        Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("Usuario o contrasenia invalido"))
+                        Throw New ServiceModel.FaultException("Usuario o contrasenia invalido")
                     Else
                         If Not BCrypt.Net.BCrypt.EnhancedVerify(PasswordEncoded.Decode, user.PasswordHash) Then
-                            Throw New ServiceModel.FaultException(New ServiceModel.FaultReason("Usuario o contrasenia invalido"))
+                            Throw New ServiceModel.FaultException("Usuario o contrasenia invalido")
                         End If
 
                         ' The API key and network password are created on the first successful
@@ -88,6 +88,15 @@ Namespace Principal.V1
             End Using
         End Function
 
+        ''' <summary>
+        ''' The token goes into this request's DatosSolicitud, which on the caller's side is
+        ''' Aplicacion.DatosSolicitud, so every later request sends it.
+        ''' </summary>
+        Private Function ConToken(pRespuesta As LoginRespuesta) As LoginRespuesta
+            DatosSolicitud.Token = pRespuesta.Token
+            Return pRespuesta
+        End Function
+
         Public Async Function Ejecutar(sync As Boolean) As Task(Of LoginRespuesta)
             Dim excepcion As Exception
             Try
@@ -95,14 +104,14 @@ Namespace Principal.V1
                 ' service, so Procesar never runs locally in that case.
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
                     If sync Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me)
+                        Return ConToken(PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me))
                     Else
-                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me)
+                        Return ConToken(Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me))
                     End If
                 End If
 
                 Await LogDetalle(sync, "Procesando solicitud")
-                Return Await Procesar(sync)
+                Return ConToken(Await Procesar(sync))
             Catch ex As Exception
                 excepcion = ex
             End Try

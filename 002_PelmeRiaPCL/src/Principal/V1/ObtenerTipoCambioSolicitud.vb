@@ -31,7 +31,7 @@ Namespace Principal.V1
                 con.Open()
                 Try
                     ' Compares on the date alone, so any time-of-day in Fecha is ignored.
-                    Dim tipoCambio = (Await TipoCambio.BuscarTodos(con, sync, Nothing, Nothing, {Me.Moneda}, {Me.Fecha.Date})).FirstOrDefault
+                    Dim tipoCambio = (Await Principal.V1.TipoCambio.BuscarTodos(con, sync, Nothing, Nothing, {Me.Moneda}, {Me.Fecha.Date})).FirstOrDefault
                     If tipoCambio Is Nothing Then
                         Dim webClient As New WebClient
                         Dim result As String = webClient.DownloadString("https://www.dnit.gov.py/web/portal-institucional/cotizaciones")
@@ -91,8 +91,8 @@ Namespace Principal.V1
                         End If
                         ' Each currency takes two cells, buy then sell, so currency k uses cells
                         ' 1+2k and 2+2k; k=0 gives cells 1 and 2.
-                        Dim result4 = result3(1).Split({"<td align=""center"">", "<td align=""text-align: center;"">"})(1 + (2 * monedaIndex)).Split({"</td>"}, StringSplitOptions.None)(0)
-                        Dim result5 = result3(1).Split({"<td align=""center"">", "<td align=""text-align: center;"">"})(2 + (2 * monedaIndex)).Split({"</td>"}, StringSplitOptions.None)(0)
+                        Dim result4 = result3(1).Split({"<td align=""center"">", "<td align=""text-align: center;"">"}, StringSplitOptions.None)(1 + (2 * monedaIndex)).Split({"</td>"}, StringSplitOptions.None)(0)
+                        Dim result5 = result3(1).Split({"<td align=""center"">", "<td align=""text-align: center;"">"}, StringSplitOptions.None)(2 + (2 * monedaIndex)).Split({"</td>"}, StringSplitOptions.None)(0)
                         ' Dots are thousands separators, e.g. "7.310" becomes 7310.
                         tipoCambio = New TipoCambio With {
                             .TipoCambioCompra = Convert.ToDecimal(result4.Replace(".", "")),

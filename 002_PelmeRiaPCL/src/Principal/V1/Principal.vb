@@ -29,7 +29,7 @@ Namespace Principal.V1
                     If Key Is Nothing Then
                         Await Me.AutenticarAdministrador(conexionMySql, sync)
                     End If
-                    Dim APIKeys = Await APIKey.BuscarTodos(conexionMySql, sync, Me.IDs, Me.IDDiferentes, Me.Key)
+                    Dim APIKeys = Await Principal.V1.APIKey.BuscarTodos(conexionMySql, sync, Me.IDs, Me.IDDiferentes, Me.Key)
                     Return New ObtenerAPIKeysRespuesta(APIKeys)
                 Catch ex As Exception
                     Throw ex

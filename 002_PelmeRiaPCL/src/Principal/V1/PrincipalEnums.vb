@@ -25,4 +25,21 @@ Public Class PrincipalEnums
         <EnumMember()> CI = 1
     End Enum
 End Class
+
+''' <summary>
+''' A yes/no flag stored as SMALLINT, such as Cliente.EsAdministrador.
+''' </summary>
+<DataContract()>
+Public Enum eBinario As Short
+    <EnumMember()> No = 0
+    <EnumMember()> Si = 1
+End Enum
+
+''' <summary>
+''' Register states of the RStatus column: lookups return only 1, and 0 is a deleted record.
+''' </summary>
+<DataContract()>
+Public Enum RStatus As Short
+    <EnumMember()> Eliminado = 0
+End Enum
 End Namespace

@@ -15,7 +15,7 @@ Public Class GuardarTipoCambioSolicitud
   End Sub
 
   Private Async Function Procesar(sync As Boolean) As Task(Of GuardarTipoCambioRespuesta)
-    If TipoCambio Is Nothing Then Throw New FaultException(New FaultReason("TipoCambio no definido"))
+    If TipoCambio Is Nothing Then Throw New FaultException("TipoCambio no definido")
 
     Using conn As New MySqlConnection(PrincipalConfiguracion.Conexion)
       conn.Open()
@@ -29,7 +29,7 @@ Public Class GuardarTipoCambioSolicitud
         Else
           ' Loads the stored rate, fails if it is missing or was changed since the client read it,
           ' then copies the client's values onto it.
-          TipoCambio = (AsegurarEncontrado((Await TipoCambio.BuscarTodos(conn, sync, {Me.TipoCambio.ID}.ToList)).FirstOrDefault).VerificarNoModificado(Me.TipoCambio)).CopiarDe(Me.TipoCambio)
+          TipoCambio = (PelmeRiaPCLExtensions.AsegurarEncontrado((Await TipoCambio.BuscarTodos(conn, sync, {Me.TipoCambio.ID}.ToList)).FirstOrDefault).VerificarNoModificado(Me.TipoCambio)).CopiarDe(Me.TipoCambio)
         End If
 
         Await TipoCambio.Guardar(conn, sync)

@@ -56,10 +56,10 @@ Namespace Principal.V1
             Me.FHCreacion = FechaHora(System.DateTime.Now)
             cmd.Parameters.AddWithValue("FH_Creacion", Me.FHCreacion)
             For i = 1 To cmd.Parameters.Count
-                ' Column names come from the parameter names, so each parameter name must match
-                ' its column exactly. FH_Creacion is added just above so that it is part of both
+                ' Column names come from the parameter names, quoted because Key is a reserved
+                ' word, so each parameter name must match its column exactly. FH_Creacion is added just above so that it is part of both
                 ' lists.
-                cmd.CommandText &= If(i = 1, "INSERT INTO broscoapikey (", ", ") & $"{cmd.Parameters(i - 1).ParameterName}" & If(i <> cmd.Parameters.Count, "", ")")
+                cmd.CommandText &= If(i = 1, "INSERT INTO broscoapikey (", ", ") & $"`{cmd.Parameters(i - 1).ParameterName}`" & If(i <> cmd.Parameters.Count, "", ")")
             Next
             For i = 1 To cmd.Parameters.Count
                 cmd.CommandText &= If(i = 1, " VALUES (", ",") & $"?{cmd.Parameters(i - 1).ParameterName}" & If(i <> cmd.Parameters.Count, "", ")")
@@ -68,9 +68,9 @@ Namespace Principal.V1
             Me.FHModificacion = FechaHora(System.DateTime.Now)
             cmd.Parameters.AddWithValue("FH_Modificacion", Me.FHModificacion)
             For i = 1 To cmd.Parameters.Count
-                ' Builds "UPDATE broscoapikey SET Nombre = ?Nombre, ..., FH_Modificacion =
+                ' Builds "UPDATE broscoapikey SET `Nombre` = ?Nombre, ..., `FH_Modificacion` =
                 ' ?FH_Modificacion WHERE ID = ?ID".
-                cmd.CommandText &= If(i = 1, "UPDATE broscoapikey SET ", ", ") & $"{cmd.Parameters(i - 1).ParameterName} = ?{cmd.Parameters(i - 1).ParameterName}" & If(i <> cmd.Parameters.Count, "", " WHERE ID = ?ID")
+                cmd.CommandText &= If(i = 1, "UPDATE broscoapikey SET ", ", ") & $"`{cmd.Parameters(i - 1).ParameterName}` = ?{cmd.Parameters(i - 1).ParameterName}" & If(i <> cmd.Parameters.Count, "", " WHERE ID = ?ID")
             Next
             ' ID is added only after the SET loop, so it appears only in the WHERE clause, never
             ' as an assigned column.
