@@ -91,6 +91,8 @@ Public Class PrincipalTests
         Assert.Equal(SolicitudServicio.ERROR_NO_AUTORIZADO, Await Falla(Function() New GuardarClienteArchivoSolicitud(New Principal.V1.ClienteArchivo With {.IDCliente = otro, .Nombre = "x"}).Ejecutar(False)))
 
         Await Entrar(administrador:=True)
+        ' Change times count to the second: the stored one is put a minute back, so the next save differs.
+        OperacionLocalTests.Ejecutar("UPDATE cliente SET FH_Modificacion = NOW() - INTERVAL 1 MINUTE WHERE ID = @p0", id)
         Dim cliente = (Await New ObtenerClientesSolicitud With {.IDs = {id}.ToList}.Ejecutar(False)).Clientes.Single
         cliente.Comentario = "primera"
         Await New GuardarClienteSolicitud(cliente).Ejecutar(False)
