@@ -241,6 +241,13 @@ Public Module PelmeRiaPCLExtensions
         Return pThis IsNot Nothing AndAlso pThis.Any()
     End Function
 
+    ''' <summary>
+    ''' The records' IDs, in order.
+    ''' </summary>
+    <Extension> Public Function IDs(Of T As IID)(pThis As IEnumerable(Of T)) As List(Of Integer)
+        Return pThis.Select(Function(x) x.ID).ToList
+    End Function
+
     <Extension> Public Function CList(pThis As Integer) As List(Of Integer)
         Return New List(Of Integer) From {pThis}
     End Function

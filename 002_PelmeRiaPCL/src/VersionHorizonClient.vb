@@ -88,19 +88,14 @@ Public Class VersionHorizonArchivoEnVersionesViewV1
     ''' From here on no member carries DataMember, so the data contract serializer skips them.
     ''' They hold working state on the local side only.
     ''' </summary>
-#If ARCHIVOS_V2 Then
     Public Property Archivo As Archivo
-#End If
 
     Public Property DireccionCompleta As String
 
     Public Property TaskCalcularChecksum As Task(Of String)
-#If ARCHIVOS_V2 Then
     Public Property TaskObtenerArchivo As Task(Of ObtenerArchivosRespuesta)
-#End If
     Public Property TaskComprimir As Task(Of Byte())
     Public Property Bytes As Byte()
-#If ARCHIVOS_V2 Then
     Public Property TaskGuardarArchivo As Task(Of GuardarArchivoRespuesta)
 
     Public Property ParteArchivoList As List(Of ParteArchivo) = New List(Of ParteArchivo)
@@ -130,7 +125,6 @@ Public Class VersionHorizonArchivoEnVersionesViewV1
     End Property
 
     Public Property TaskGuardarArchivoCompleto As Task(Of GuardarArchivoRespuesta)
-#End If
 
     Public Property Estado As String
 

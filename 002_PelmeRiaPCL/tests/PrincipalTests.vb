@@ -4,8 +4,9 @@ Imports PelmeRia.PCL.Principal.V1
 ''' <summary>
 ''' Principal V1 requests as a client program makes them: the request built, then Ejecutar with the
 ''' host's address (stubs/Servicios hosting IPrincipalService), and the rows checked in MariaDB. One
-''' class, so no two tests change the shared settings at once.
+''' collection (with the requests built on Principal V1), so no two tests change the shared settings at once.
 ''' </summary>
+<Collection("Principal V1")>
 Public Class PrincipalTests
 
     Private Shared ReadOnly Servicio As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_PRINCIPAL"),
@@ -15,19 +16,23 @@ Public Class PrincipalTests
     ''' A client program sets the address and a handler; this one hands every failure to the test.
     ''' </summary>
     Public Sub New()
+        Configurar()
+    End Sub
+
+    Friend Shared Sub Configurar()
         PrincipalConfiguracion.Conexion = Servicio
         Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Aplicacion.DatosSolicitud = New DatosSolicitud
     End Sub
 
-    Private Shared Function Leer(sql As String, ParamArray valores() As Object) As Object
+    Friend Shared Function Leer(sql As String, ParamArray valores() As Object) As Object
         Return BaseDatosPrueba.Leer(OperacionLocalTests.Conexion, sql, valores)
     End Function
 
     ''' <summary>
     ''' Stores a client with a BCrypt password and logs in as it; answers its ID.
     ''' </summary>
-    Private Shared Async Function Entrar(Optional administrador As Boolean = False) As Task(Of Integer)
+    Friend Shared Async Function Entrar(Optional administrador As Boolean = False) As Task(Of Integer)
         Dim usuario = "u" & Guid.NewGuid.ToString("N").Substring(0, 12)
         Dim id = OperacionLocalTests.Ejecutar("INSERT INTO cliente (Nombre, Username, PasswordHash, EsAdministrador) VALUES (@p0, @p1, @p2, @p3)",
                                              "Cliente " & usuario, usuario, BCrypt.Net.BCrypt.EnhancedHashPassword("clave"), If(administrador, 1, 0))
@@ -36,7 +41,7 @@ Public Class PrincipalTests
         Return id
     End Function
 
-    Private Shared Async Function Falla(Of T)(ejecutar As Func(Of Task(Of T))) As Task(Of String)
+    Friend Shared Async Function Falla(Of T)(ejecutar As Func(Of Task(Of T))) As Task(Of String)
         Return (Await Assert.ThrowsAnyAsync(Of FaultException)(Function() ejecutar())).Message
     End Function
 

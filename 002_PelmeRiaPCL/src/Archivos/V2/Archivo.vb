@@ -16,11 +16,13 @@ Namespace Archivos.V2
 
     Public Module Extensions
         <DebuggerStepThrough()>
+        <Runtime.CompilerServices.Extension()>
         Public Function ObtenerChannel(ByVal pDireccion As String, ByVal pSegundosTimeout As Decimal?) As IArchivosService
             ' Each call builds a new factory and channel for the given address and timeout.
             Return New ChannelFactory(Of IArchivosService)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel()
         End Function
         <DebuggerStepThrough()>
+        <Runtime.CompilerServices.Extension()>
         Public Function ObtenerAsyncChannel(ByVal pDireccion As String, ByVal pSegundosTimeout As Decimal?) As IArchivosServiceAsync
             Return New ChannelFactory(Of IArchivosServiceAsync)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel()
         End Function
@@ -85,15 +87,16 @@ Namespace Archivos.V2
             Dim cmd As MySqlCommand = cn.CreateCommand
             cmd.Parameters.AddWithValue("Nombre", Me.Nombre)
             cmd.Parameters.AddWithValue("Checksum", Me.Checksum)
+            cmd.Parameters.AddWithValue("EsCompleto", Me.EsCompleto)
             cmd.Parameters.AddWithValue("RStatus", Me.RStatus)
             ' An ID of 0 marks a record not yet saved, so it is inserted instead of updated.
             If ID = 0 Then
                 Me.FHCreacion = FechaHora(Date.Now)
                 cmd.Parameters.AddWithValue("FH_Creacion", Me.FHCreacion)
                 ' Parameter order fixes the column order, so every parameter must be added before
-                ' these loops. With the four above this builds "INSERT INTO archivo (Nombre,
-                ' Checksum, RStatus, FH_Creacion) VALUES
-                ' (?Nombre,?Checksum,?RStatus,?FH_Creacion)".
+                ' these loops. With the five above this builds "INSERT INTO archivo (Nombre,
+                ' Checksum, EsCompleto, RStatus, FH_Creacion) VALUES
+                ' (?Nombre,?Checksum,?EsCompleto,?RStatus,?FH_Creacion)".
                 For i = 1 To cmd.Parameters.Count
                     cmd.CommandText &= If(i = 1, "INSERT INTO archivo (", ", ") & $"{cmd.Parameters(i - 1).ParameterName}" & If(i <> cmd.Parameters.Count, "", ")")
                 Next
@@ -125,7 +128,9 @@ Namespace Archivos.V2
             Dim cmd As MySqlCommand = cn.CreateCommand
             ' Only rows with RStatus = 1 are read, which is why each result gets RStatus = 1
             ' below.
-            cmd.CommandText = "SELECT ID, FH_Creacion, FH_Modificacion, Nombre, Checksum FROM archivo WHERE RStatus = 1"
+            cmd.CommandText = "SELECT ID, FH_Creacion, FH_Modificacion, Nombre, Checksum, EsCompleto FROM archivo WHERE RStatus = 1"
+            ' A file whose parts are still being saved stays out unless asked for.
+            If Not pIncluirIncompletos Then cmd.CommandText &= " AND EsCompleto = 1"
             If pIDs IsNot Nothing Then
                 ' An empty ID list means no record can match, so the query is skipped and an empty
                 ' list is returned. Nothing means no ID filter.
@@ -195,6 +200,8 @@ Namespace Archivos.V2
                     If Not dr.IsDBNull(i) Then
                         o.Checksum = dr.GetString(i)
                     End If
+                    i += 1
+                    o.EsCompleto = dr.GetBoolean(i)
                     o.RStatus = 1
                     lista.Add(o)
                 End While

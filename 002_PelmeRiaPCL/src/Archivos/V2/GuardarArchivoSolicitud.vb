@@ -32,7 +32,7 @@ Public Class GuardarArchivoSolicitud
                         If Me.Archivo.ID <> 0 Then
                             ' The stored record is reloaded inside the transaction and passed
                             ' through the chain before the submitted values go onto it.
-                            Me.Archivo = (Await Archivo.BuscarTodos(conexion, sync, {Me.Archivo.ID}.ToList, Nothing, Nothing, Nothing, False)).FirstOrDefault.AsegurarEncontrado.VerificarNoModificado(Me.Archivo).CopiarDe(Me.Archivo)
+                            Me.Archivo = (Await Archivo.BuscarTodos(conexion, sync, {Me.Archivo.ID}.ToList, Nothing, Nothing, Nothing, True)).FirstOrDefault.AsegurarEncontrado.VerificarNoModificado(Me.Archivo).CopiarDe(Me.Archivo)
                         Else
                             Me.Archivo = Me.Archivo.Copiar
                         End If

@@ -52,13 +52,13 @@ Public Class GuardarPaqueteDescargaArchivoSolicitud
                   Await Me.PaqueteDescargaArchivo.Guardar(conn, sync)
 
                   ' Deleted entries and non-version packages never register client files.
-                  If paquete.Tipo = PaqueteDescarga.TipoPaquete.VersionHorizon AndAlso Me.PaqueteDescargaArchivo.RStatus <> RStatus.Borrado Then
+                  If paquete.Tipo = PaqueteDescarga.TipoPaquete.VersionHorizon AndAlso Me.PaqueteDescargaArchivo.RStatus <> RStatus.Eliminado Then
                      Dim clientesArchivo = Await PelmeRia.PCL.Principal.V1.ClienteArchivo.BuscarTodos(conn, sync, Nothing, Nothing, Nothing, {Me.PaqueteDescargaArchivo.Nombre})
                      ' Registration happens only when no client has this file name yet; then every
                      ' client gets one row.
                      If Not clientesArchivo.Any Then
-                        Dim clientes As List(Of PelmeRia.PCL.Principal.V1.Cliente) = Await PelmeRia.PCL.Principal.V1.Cliente.BuscarTodosAsync(conn, sync, Nothing, Nothing, Nothing)
-                        For Each cliente In clientes
+                        Dim clientes As List(Of PelmeRia.PCL.Cliente) = Await PelmeRia.PCL.Cliente.BuscarTodosAsync(conn, sync, Nothing, Nothing, Nothing)
+                        For Each cliente As PelmeRia.PCL.Cliente In clientes
                            Await (New PelmeRia.PCL.Principal.V1.ClienteArchivo() With {.IDCliente = cliente.ID, .Nombre = Me.PaqueteDescargaArchivo.Nombre}).Guardar(conn, sync)
                         Next
                      End If

@@ -29,7 +29,7 @@ Namespace Archivos.V2
 								' The stored record must exist and match the sent one before the
 								' sent values are copied onto it; copying first would hide
 								' concurrent changes.
-								PaqueteDescarga = (Await Archivos.V2.PaqueteDescarga.BuscarTodos(conexion, sync, , {PaqueteDescarga.ID}.ToList)).FirstOrDefault.AsegurarEncontrado.VerificarNoModificado(PaqueteDescarga).CopiarDe(PaqueteDescarga)
+								PaqueteDescarga = (Await Archivos.V2.PaqueteDescarga.BuscarTodos(conexion, sync, Nothing, {PaqueteDescarga.ID}.ToList)).FirstOrDefault.AsegurarEncontrado.VerificarNoModificado(PaqueteDescarga).CopiarDe(PaqueteDescarga)
 							End If
 							' Deletion is refused while files are still linked, and the fault
 							' rolls back the transaction below.
@@ -77,7 +77,7 @@ Namespace Archivos.V2
 			End Try
 
 			' A true result retries the whole call, including the remote path.
-			If Await ExcepcionHandler(Me, excepcion, sync) Then
+			If Await ObtenerExcepcionHandler()(Me, excepcion, sync) Then
 				Return Await Ejecutar(sync)
 			End If
 

@@ -32,14 +32,17 @@ Namespace Archivos.V2
        Else
         Me.ParteArchivo = (Await ParteArchivo.BuscarTodos(conexion, sync, False, {Me.ParteArchivo.ID}.ToList, Nothing, Nothing, Nothing)).FirstOrDefault.AsegurarEncontrado.VerificarNoModificado(Me.ParteArchivo).CopiarDe(Me.ParteArchivo)
        End If
-       ' The parent file is checked only when RStatus is set.
+       ' The parent file is checked only when RStatus is set; its parts come before it is complete.
        If Me.ParteArchivo.RStatus Then
-        With (Await Archivos.V2.Archivo.BuscarTodos(conexion, sync, {Me.ParteArchivo.IDArchivo}.ToList, Nothing, Nothing, Nothing, False)).FirstOrDefault
+        With (Await Archivos.V2.Archivo.BuscarTodos(conexion, sync, {Me.ParteArchivo.IDArchivo}.ToList, Nothing, Nothing, Nothing, True)).FirstOrDefault
          .AsegurarEncontrado
         End With
        End If
 
-       Call (Await ParteArchivo.BuscarTodos(conexion, sync, False, Nothing, Nothing, {Me.ParteArchivo.IDArchivo}, {Me.ParteArchivo.Orden})).FirstOrDefault()
+       ' Each Orden stands once per file.
+       If (Await ParteArchivo.BuscarTodos(conexion, sync, False, Nothing, {Me.ParteArchivo.ID}, {Me.ParteArchivo.IDArchivo}, {Me.ParteArchivo.Orden})).Any Then
+        Throw FaultException("Ya existe una parte con el mismo orden en el archivo")
+       End If
 
        Await Me.ParteArchivo.Guardar(conexion, sync)
 

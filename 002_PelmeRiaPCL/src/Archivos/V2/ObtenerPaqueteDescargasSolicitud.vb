@@ -54,7 +54,7 @@ Namespace Archivos.V2
                             ' Each attachment is looked up by name and checksum, and only the
                             ' first match is kept. An attachment with no match adds Nothing, so
                             ' the list keeps one entry per attachment, in order.
-                            Dim archivo = (Await Archivo.BuscarTodos(conexion, sync,
+                            Dim archivo = (Await PCL.Archivos.V2.Archivo.BuscarTodos(conexion, sync,
                                                                      Nothing,
                                                                      Nothing,
                                                                      {paqueteArchivo.Nombre},
