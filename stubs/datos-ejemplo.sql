@@ -7,7 +7,7 @@ INSERT IGNORE INTO pelmeria.clienteprograma (ID, IDCliente, Nombre, TipoArchivo,
 VALUES (1, 1, 'Horizon Casa Central', 1, 'horizon'), (2, 1, 'Horizon Sucursal', 1, 'horizon_sucursal');
 INSERT IGNORE INTO pelmeria.versionhorizon (ID, Nombre, Version) VALUES (1, 'Versión de ejemplo', '1.02.4.0');
 INSERT IGNORE INTO pelmeria.versionhorizonarchivo (ID, IDVersionHorizon, Tipo, Direccion, Nombre, Checksum)
-VALUES (1, 1, 'Horizon', 'Horizon', 'Horizon.Principal.exe', ''), (2, 1, 'Horizon', 'Horizon', 'PelmeRiaDescargador.exe', '');
+VALUES (1, 1, 'Horizon', 'Horizon', 'Horizon.Principal.exe', '');
 
 INSERT INTO horizon.opcionessistema (ID, APIKeyPelmeRiaServicios, IDVersionHorizon, VersionMinimaSistema)
 VALUES (1, 'clave-ejemplo', 1, '1.02.4.0')

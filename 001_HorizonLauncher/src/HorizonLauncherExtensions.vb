@@ -137,7 +137,6 @@ Public Module HorizonLauncherExtensions
         Application.DoEvents()
     End Sub
 
-#If ARCHIVOS_V2 Then
     ''' <summary>
     ''' Keeps input order. An empty list gives an empty list, and duplicates are kept.
     ''' </summary>
@@ -163,6 +162,5 @@ Public Module HorizonLauncherExtensions
         Next
         Return archivosAActualizar
     End Function
-#End If
 
 End Module

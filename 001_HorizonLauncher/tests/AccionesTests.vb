@@ -12,7 +12,7 @@ Public Class AccionesTests
     ''' Clicks the page element and answers each message box with its close button; gives the
     ''' texts of the boxes shown.
     ''' </summary>
-    Private Shared Function Pulsar(form As Form2, id As String) As List(Of String)
+    Private Shared Function Pulsar(form As Form2, id As String, Optional listo As Func(Of List(Of String), Boolean) = Nothing) As List(Of String)
         Dim mensajes As New List(Of String)
         Dim reloj As New Timer With {.Interval = 100}
         AddHandler reloj.Tick, Sub()
@@ -24,10 +24,12 @@ Public Class AccionesTests
                                End Sub
         reloj.Start()
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.WebView21.Controls(id), {EventArgs.Empty})
-        For i = 1 To 20
+        ' Without a condition the click's own work is given 400 ms; with one, up to 30 s.
+        Dim limite = Date.Now.AddSeconds(If(listo Is Nothing, 0.4, 30))
+        While Date.Now < limite AndAlso Not (listo IsNot Nothing AndAlso listo(mensajes))
             Application.DoEvents()
             Threading.Thread.Sleep(20)
-        Next
+        End While
         reloj.Stop()
         Return mensajes
     End Function
@@ -111,6 +113,71 @@ Public Class AccionesTests
             End While
 
             Assert.True(IO.File.Exists(carpeta & "/iniciado"))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Stores a file in the file service, in two parts saved last first, and names it in the
+    ''' version; the version's files are those stored here.
+    ''' </summary>
+    Private Shared Sub GuardarEnServicio(version As Integer, nombre As String, bytes As Byte())
+        Dim suma = BitConverter.ToString(Security.Cryptography.MD5.Create().ComputeHash(bytes)).Replace("-", "").ToLowerInvariant()
+        Dim archivo = Ejecutar(InicioTests.PelmeRia, "INSERT INTO archivo (Nombre, Checksum, EsCompleto) VALUES (@p0, @p1, 1)", nombre, suma)
+        Ejecutar(InicioTests.PelmeRia, "INSERT INTO partearchivo (IDArchivo, Orden, Bytes) VALUES (@p0, 1, @p1), (@p0, 0, @p2)",
+                 archivo, bytes.Skip(bytes.Length \ 2).ToArray, bytes.Take(bytes.Length \ 2).ToArray)
+        Ejecutar(InicioTests.PelmeRia, "INSERT INTO versionhorizonarchivo (IDVersionHorizon, Tipo, Direccion, Nombre, Checksum) VALUES (@p0, 'Horizon', 'Horizon', @p1, @p2)", version, nombre, suma)
+    End Sub
+
+    ''' <summary>
+    ''' The test's version, emptied of the files PrepararDatos names.
+    ''' </summary>
+    Private Shared Function VersionVacia() As Integer
+        Dim version = CInt(Leer(InicioTests.PelmeRia, "SELECT MAX(ID) FROM versionhorizon"))
+        Ejecutar(InicioTests.PelmeRia, "DELETE FROM versionhorizonarchivo WHERE IDVersionHorizon = @p0", version)
+        Return version
+    End Function
+
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub OpenBringsTheVersionUpToDateStartsTheProgramAndClosesUnlessKeptOpen(mantenerAbierto As Boolean)
+        Dim carpeta = "/tmp/act-" & InicioTests.PrepararDatos() & "/Horizon/"
+        Dim version = VersionVacia()
+        Dim programa = IO.File.ReadAllBytes("Horizon.Principal.exe")
+        Dim datos = Text.Encoding.UTF8.GetBytes("versión nueva " & carpeta)
+        GuardarEnServicio(version, "Horizon.Principal.exe", programa)
+        GuardarEnServicio(version, "Horizon.Datos.txt", datos)
+        IO.Directory.CreateDirectory(carpeta)
+        IO.File.WriteAllText(carpeta & "Horizon.Datos.txt", "versión vieja")
+        Ajustes.MantenerAbierto = mantenerAbierto
+        Try
+            Using form = InicioTests.Abrir()
+
+                Dim mensajes = Pulsar(form, "btn-open-1", Function(m) IO.File.Exists(carpeta & "Horizon.Principal.log"))
+
+                Assert.Empty(mensajes)
+                Assert.Equal(programa, IO.File.ReadAllBytes(carpeta & "Horizon.Principal.exe"))
+                Assert.Equal(datos, IO.File.ReadAllBytes(carpeta & "Horizon.Datos.txt"))
+                Assert.True(IO.File.Exists(carpeta & "Horizon.Principal.log"))
+                Assert.Equal(mantenerAbierto, Not form.IsDisposed)
+            End Using
+        Finally
+            Ajustes.Reset()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub OpenStartsNothingWhenTheServiceLacksAFileOfTheVersion()
+        Dim carpeta = "/tmp/act-" & InicioTests.PrepararDatos() & "/Horizon/"
+        Dim version = VersionVacia()
+        Ejecutar(InicioTests.PelmeRia, "INSERT INTO versionhorizonarchivo (IDVersionHorizon, Tipo, Direccion, Nombre, Checksum) VALUES (@p0, 'Horizon', 'Horizon', 'Horizon.Principal.exe', 'no-guardado')", version)
+        Using form = InicioTests.Abrir()
+
+            Dim mensajes = Pulsar(form, "btn-open-1", Function(m) m.Any)
+
+            Assert.Contains("El servicio de archivos no tiene Horizon.Principal.exe de la versión", mensajes)
+            Assert.False(IO.File.Exists(carpeta & "Horizon.Principal.exe"))
+            Assert.False(form.IsDisposed)
         End Using
     End Sub
 

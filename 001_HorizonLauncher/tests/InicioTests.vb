@@ -12,7 +12,7 @@ Imports Microsoft.Web.WebView2.WinForms
 Public Class InicioTests
 
     Shared ReadOnly Horizon As String = "server=127.0.0.1;port=3306;uid=horizon;pwd=<password>;database=horizon"
-    Shared ReadOnly PelmeRia As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_DB"),
+    Friend Shared ReadOnly PelmeRia As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_DB"),
         "Server=127.0.0.1;Port=3306;Database=pelmeria;Uid=pelmeria;Pwd=pelmeria")
     Shared ReadOnly Ajustes As Global.Horizon.Launcher.My.MySettings = Global.Horizon.Launcher.My.MySettings.Default
 

@@ -73,6 +73,14 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:5080/Archivos/V2/ArchivosService.svc")>
+        Public ReadOnly Property ServicioArchivos() As String
+            Get
+                Return CType(Me("ServicioArchivos"), String)
+            End Get
+        End Property
+
     End Class
 End Namespace
 
