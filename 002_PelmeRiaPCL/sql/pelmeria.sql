@@ -172,7 +172,7 @@ CREATE TABLE IF NOT EXISTS broscoapikey (
   AmbientePruebasRalraLor SMALLINT NOT NULL DEFAULT 0
 );
 
--- Backups V2: control units and their backup history.
+-- Backups V2: control units, their backup history and the backup zip archives.
 CREATE TABLE IF NOT EXISTS unidadcontrol (
   ID INT AUTO_INCREMENT PRIMARY KEY,
   RStatus SMALLINT NOT NULL DEFAULT 1,
@@ -204,6 +204,18 @@ CREATE TABLE IF NOT EXISTS unidadcontrolhistorico (
   BaseDatosCargada SMALLINT NOT NULL DEFAULT 0,
   CantidadComprobantesEmitidos INT NULL,
   CantidadComprobantesElectronicosEmitidos INT NULL
+);
+
+CREATE TABLE IF NOT EXISTS ziphistorico (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  Nombre VARCHAR(300) NULL,
+  FechaHora DATETIME NOT NULL,
+  Checksum VARCHAR(200) NULL,
+  EsCompleto SMALLINT NOT NULL DEFAULT 0,
+  TamanioKB INT NOT NULL DEFAULT 0
 );
 
 -- Archivos V2: stored files and their parts, DB change scripts, download packages.

@@ -19,10 +19,12 @@ Module Program
         builder.Services.AddSingleton(Of PelmeRiaService)()
         builder.Services.AddSingleton(Of PrincipalService)()
         builder.Services.AddSingleton(Of ArchivosService)()
+        builder.Services.AddSingleton(Of BackupsService)()
         ' The Principal V1 requests (and those built on them) read their connection and error
         ' handler from these shared settings; a request that fails here reaches the caller as a fault.
         Principal.V1.PrincipalConfiguracion.Conexion = Conexion.BaseDatos
         Archivos.V2.Configuracion.Conexion = Conexion.BaseDatos
+        Backups.V2.Configuracion.Conexion = Conexion.BaseDatos
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
         ' WebApplication is both an application and an endpoint builder: the application form is meant.
@@ -30,6 +32,7 @@ Module Program
         pipeline.UseSoapEndpoint(Of PelmeRiaService)("/PelmeRiaService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of PrincipalService)("/Principal/V1/PrincipalService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of ArchivosService)("/Archivos/V2/ArchivosService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        pipeline.UseSoapEndpoint(Of BackupsService)("/Backups/V2/BackupsService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         app.Run()
     End Sub
 End Module

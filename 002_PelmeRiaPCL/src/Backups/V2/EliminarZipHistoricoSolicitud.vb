@@ -58,7 +58,8 @@ Namespace Backups.V2
 
                                 Next
 
-                                ' Saved only after all of its units are saved.
+                                ' Marked deleted and saved only after all of its units are saved.
+                                ZipHistorico.RStatus = 0
                                 Await ZipHistorico.Guardar(lConexion, sync)
 
                                 lTransaction.Commit()
