@@ -8,8 +8,21 @@ Imports System.Security.Cryptography
 Partial Public Class OperacionModificarClienteV1
     Inherits PelmeRiaOperacionV1(Of SolicitudModificarClienteV1, RespuestaModificarClienteV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionModificarClienteV1.ProcessAsync: issue 9")
+    ''' <summary>
+    ''' The client's basic data come back through a form that shows the current values.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim cliente = Await db.Cliente.Where(Function(c) c.ID = Request.IDCliente).FirstOrDefaultAsyncSync(sync)
+        If cliente Is Nothing Then Throw FaultException("No se encontró el cliente indicado.")
+        Dim formulario = FormPrompt("Modificar cliente")
+        Dim nombre = formulario.TextInput("Nombre", cliente.Nombre)
+        Dim contacto = formulario.TextInput("Contacto Backup", cliente.ContactoBackup)
+        Await PedirFormularioAsync(sync, formulario)
+        cliente.Nombre = nombre.Text
+        cliente.ContactoBackup = contacto.Text
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Cliente = (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, {cliente.ID}.ToList)).FirstOrDefault
+        Response.Completed = True
     End Function
 
     ''' <summary>
@@ -85,8 +98,18 @@ End Class
 Partial Public Class OperacionEliminarClienteV1
     Inherits PelmeRiaOperacionV1(Of SolicitudEliminarClienteV1, RespuestaEliminarClienteV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionEliminarClienteV1.ProcessAsync: issue 9")
+    ''' <summary>
+    ''' A deleted client keeps its row with RStatus 0, and is refused while files or programs
+    ''' still refer to it.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim cliente = Await db.Cliente.Where(Function(c) c.ID = Request.IDCliente).FirstOrDefaultAsyncSync(sync)
+        If cliente Is Nothing Then Throw FaultException("No se encontró el cliente indicado.")
+        If Await db.ClienteArchivo.Where(Function(a) a.IDCliente = cliente.ID).FirstOrDefaultAsyncSync(sync) IsNot Nothing Then Throw FaultException("Todavia existen archivos relacionados")
+        If Await db.ClientePrograma.Where(Function(p) p.IDCliente = cliente.ID).FirstOrDefaultAsyncSync(sync) IsNot Nothing Then Throw FaultException("Todavia existen programas relacionados")
+        cliente.RStatus = 0
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Completed = True
     End Function
 
     Public Overrides Property Method As Func(Of RespuestaEliminarClienteV1) = Function() Client.EliminarClienteV1(Me.Request)
@@ -156,8 +179,27 @@ End Class
 Partial Public Class OperacionNuevoClienteProgramaV1
     Inherits PelmeRiaOperacionV1(Of SolicitudNuevoClienteProgramaV1, RespuestaNuevoClienteProgramaV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionNuevoClienteProgramaV1.ProcessAsync: issue 9")
+    ''' <summary>
+    ''' The program's name, database and type come through a form; the type is one of
+    ''' ClientePrograma.TipoArchivos by name.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim cliente = Await db.Cliente.Where(Function(c) c.ID = Request.IDCliente).FirstOrDefaultAsyncSync(sync)
+        If cliente Is Nothing Then Throw FaultException("No se encontró el cliente indicado.")
+        Dim formulario = FormPrompt("Nuevo programa")
+        Dim nombre = formulario.TextInput("Nombre")
+        Dim nombreBD = formulario.TextInput("Base de datos")
+        Dim tipo = formulario.TextInput("Tipo", ClientePrograma.TipoArchivos.Horizon.ToString).AddEvaluator(
+            Async Function(req, res) As Task(Of String)
+                If Not [Enum].IsDefined(GetType(ClientePrograma.TipoArchivos), CType(req, TextInput).Text.ConvertNullToEmpty) Then Return "Tipo de programa desconocido"
+                Return Nothing
+            End Function)
+        Await PedirFormularioAsync(sync, formulario)
+        Await db.AddAsyncSync(sync, New ClientePrograma With {.IDCliente = cliente.ID, .Nombre = nombre.Text, .NombreBD = nombreBD.Text,
+                                                               .TipoArchivo = [Enum].Parse(GetType(ClientePrograma.TipoArchivos), tipo.Text)})
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Cliente = (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, {cliente.ID}.ToList)).FirstOrDefault
+        Response.Completed = True
     End Function
 
     Public Overrides Property Method As Func(Of RespuestaNuevoClienteProgramaV1) = Function() Client.NuevoClienteProgramaV1(Me.Request)
@@ -230,8 +272,24 @@ End Class
 Partial Public Class OperacionModificarClienteProgramaV1
     Inherits PelmeRiaOperacionV1(Of SolicitudModificarClienteProgramaV1, RespuestaModificarClienteProgramaV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionModificarClienteProgramaV1.ProcessAsync: issue 9")
+    ''' <summary>
+    ''' The program's name and database come back through a form that shows the current values.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim programa = Await db.ClientePrograma.Where(Function(p) p.ID = Request.IDClientePrograma).FirstOrDefaultAsyncSync(sync)
+        If programa Is Nothing Then Throw FaultException("No se encontró el ClientePrograma indicado.")
+        Dim formulario = FormPrompt("Modificar programa")
+        Dim nombre = formulario.TextInput("Nombre", programa.Nombre)
+        Dim nombreBD = formulario.TextInput("Base de datos", programa.NombreBD)
+        Await PedirFormularioAsync(sync, formulario)
+        programa.Nombre = nombre.Text
+        programa.NombreBD = nombreBD.Text
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Cliente = (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, {programa.IDCliente}.ToList)).FirstOrDefault
+        Dim cliente = Await db.Cliente.Where(Function(c) c.ID = programa.IDCliente).FirstOrDefaultAsyncSync(sync)
+        Response.ClienteEnActualizador = New ClienteEnActualizadorV1 With {.ID = cliente.ID, .Nombre = cliente.Nombre, .BloquearActualizacion = cliente.BloquearActualizacion <> 0,
+                                                                          .ClienteProgramaList = Await ClienteProgramaEnActualizadorV1.ListarAsync(sync, db, cliente.ID)}
+        Response.Completed = True
     End Function
 
     Public Overrides Property Method As Func(Of RespuestaModificarClienteProgramaV1) = Function() Client.ModificarClienteProgramaV1(Me.Request)

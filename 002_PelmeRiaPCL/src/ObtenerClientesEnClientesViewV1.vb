@@ -42,19 +42,16 @@ Public Class OperacionObtenerClientesEnClientesViewV1
 	''' sync is passed through to Buscar so one path serves both blocking and awaited calls.
 	''' </summary>
 	Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_9 Then
 		Dim clienteList = Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, Request.IDClienteList)
 
 		Dim respuesta = New RespuestaObtenerClientesEnClientesViewV1
 
 		respuesta.ClienteList = clienteList
+		respuesta.Completed = True
 
 		'Cargar Response
 		Response = respuesta
 
-#Else
-     Throw New NotImplementedException("ISSUE_9 client operations")
-#End If
 	End Function
 
 End Class

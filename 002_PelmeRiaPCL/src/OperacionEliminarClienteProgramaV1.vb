@@ -11,17 +11,14 @@ Public Class OperacionEliminarClienteProgramaV1
     Public Overrides Property Method As Func(Of RespuestaEliminarClienteProgramaV1) = Function() Client.EliminarClienteProgramaV1(Request)
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaEliminarClienteProgramaV1)) = Function() Task(Of RespuestaEliminarClienteProgramaV1).Factory.FromAsync(Of SolicitudEliminarClienteProgramaV1)(AddressOf Client.BeginEliminarClienteProgramaV1, AddressOf Client.EndEliminarClienteProgramaV1, Request, Nothing)
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_9 Then
-        Dim p = Await db.ClientePrograma.Where(Function(c) c.Id.Equals(Request.IdCliente)).Include(Function(c) c.Cliente).FirstOrDefaultAsyncSync(sync)
+        Dim p = Await db.ClientePrograma.Where(Function(c) c.ID.Equals(Request.IDClientePrograma)).Include(Function(c) c.Cliente).FirstOrDefaultAsyncSync(sync)
         If p Is Nothing Then Throw FaultException("No se encontró el ClientePrograma indicado.")
-        Dim id = p.Id
+        Dim id = p.IDCliente
         db.ClientePrograma.Remove(p)
         Await db.SaveChangesAsyncSync(sync)
-        Dim rd = Await db.ClientesView.Where(Function(c) c.IdClientePrograma.Equals(id)).FirstOrDefaultAsyncSync(sync)
+        ' The client of the removed program, as the client views show it.
+        Dim rd = (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, {id}.ToList)).FirstOrDefault
         Response.Cliente = rd
         Response.Completed = True
-#Else
-        Throw New NotImplementedException("ISSUE_9 client operations")
-#End If
     End Function
 End Class

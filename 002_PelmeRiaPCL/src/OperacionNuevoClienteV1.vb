@@ -29,6 +29,16 @@ Public Class OperacionNuevoClienteV1
                    Return Nothing
                End Function
 
+           Dim formulario = FormPrompt("Nuevo cliente")
+           Dim nombre = formulario.TextInput("Nombre")
+           Dim usuario = formulario.TextInput("Username").AddEvaluator(validarUsername)
+           Dim contrasenia = formulario.TextInput("Contraseña")
+           Await PedirFormularioAsync(sync, formulario)
+           Dim cliente As New Cliente With {.Nombre = nombre.Text, .Username = usuario.Text, .PasswordHash = BCrypt.Net.BCrypt.EnhancedHashPassword(contrasenia.Text)}
+           Await db.AddAsyncSync(sync, cliente)
+           Await db.SaveChangesAsyncSync(sync)
+           Response.Cliente = (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, {cliente.ID}.ToList)).FirstOrDefault
+           Response.Completed = True
        End Function
 
 End Class

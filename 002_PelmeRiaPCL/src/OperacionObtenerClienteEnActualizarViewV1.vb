@@ -14,7 +14,6 @@ Public Class OperacionObtenerClienteEnActualizarViewV1
        ''' </summary>
        ''' <param name="db">Contexto de la base de datos en el servidor</param>
        Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As System.Threading.Tasks.Task
-#If ISSUE_9 Then
            'Inicializo la respuesta
            Response = New RespuestaObtenerClienteEnActualizarViewV1()
 
@@ -22,11 +21,8 @@ Public Class OperacionObtenerClienteEnActualizarViewV1
            Response.ClienteList = Await ObtenerClientesEnActualizarView(db:=db)
 
            'Fijo las propiedades del objeto respuesta
-           Response.Exitosa = True
+           Response.Completed = True
 
-#Else
-           Throw New NotImplementedException("ISSUE_9 client operations")
-#End If
        End Function
 
 End Class

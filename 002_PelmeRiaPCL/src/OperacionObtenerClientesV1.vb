@@ -15,7 +15,6 @@ Public Class OperacionObtenerClientesV1
        ''' </summary>
        ''' <param name="db">Contexto de la base de datos en el servidor</param>
        Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As System.Threading.Tasks.Task
-#If ISSUE_9 Then
            'Inicializo la respuesta
            Response = New RespuestaObtenerClientesV1()
 
@@ -24,10 +23,8 @@ Public Class OperacionObtenerClientesV1
 
            'Genero los filtros de la consulta
            If (Request.SoloClienteAutenticado) Then
-               Dim claimHandler As New controllers.ClaimHandlerV1()
-               claimHandler.GetContext()
-
-               Dim cliente = Await Controllers.ClienteController.ObtenerCliente(claimHandler.IDCliente, db)
+               ' The authenticated client is the one whose API key the caller gives.
+               Dim cliente = Await AutenticarClienteAsync(sync, db)
 
                If Not cliente Is Nothing Then
                    consulta = consulta.Where(Function(x) x.ID = cliente.ID)
@@ -43,15 +40,12 @@ Public Class OperacionObtenerClientesV1
 
 		'Ejecuto la consulta
 		Response.ClienteList = Await consulta _
-			.ProjectTo(Of ClienteDTOV1)() _
-			.ToListAsync()
+			.Select(Function(x) New ClienteDTOV1 With {.ID = x.ID, .NumeroCuentaRalraLor = x.NumeroCuentaRalraLor, .CooperativaRalraLor = x.CooperativaRalraLor}) _
+			.ToListAsyncSync(sync)
 
 		'Fijo las propiedades del objeto respuesta
-           Response.Exitosa = True
+           Response.Completed = True
 
-#Else
-           Throw New NotImplementedException("ISSUE_9 client operations")
-#End If
        End Function
 
 End Class

@@ -70,4 +70,57 @@ Public Module PelmeRiaPCLModelsExtensions
         Return query.Select(Function(x) New VersionHorizonArchivoEnActualizarViewV1 With {.ID = x.ID, .Tipo = x.Tipo, .Direccion = x.Direccion, .Nombre = x.Nombre, .Checksum = x.Checksum}).ToListAsyncSync(sync)
     End Function
 
+    ''' <summary>
+    ''' The log rows as the log view shows them, the level as text.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Async Function EnLogViewV1(query As IQueryable(Of Log), sync As Boolean) As Task(Of List(Of LogEnLogViewV1))
+        Return (Await query.OrderBy(Function(x) x.FechaHora).ToListAsyncSync(sync)).Select(Function(x) New LogEnLogViewV1 With {
+            .ID = x.ID, .Nivel = x.Nivel.ToString, .FechaHora = x.FechaHora, .NombreSolicitud = x.NombreSolicitud, .NombreDispositivo = x.NombreDispositivo,
+            .Username = x.Username, .NombreAplicacion = x.NombreAplicacion, .VersionAplicacion = x.VersionAplicacion, .Descripcion = x.Descripcion,
+            .Excepcion = x.Excepcion}).ToList
+    End Function
+
+    ''' <summary>
+    ''' The clients as the client views show them: their contracts, their programs and the time of
+    ''' each program's last complete backup, the client's being the latest of them.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Function PreClienteEnClientesViewV1List(db As PelmeRiaPCLDBContext) As IQueryable(Of ClienteEnClientesViewV1)
+        Return db.Cliente.Select(Function(c) New ClienteEnClientesViewV1 With {
+            .ID = c.ID, .Nombre = c.Nombre, .BloquearActualizacion = c.BloquearActualizacion <> 0, .Controlar = c.Controlar <> 0,
+            .TieneContratoBackup = c.TieneContratoBackup <> 0, .TieneContratoSoporte = c.TieneContratoSoporte <> 0,
+            .TieneContratoActualizaciones = c.TieneContratoActualizaciones <> 0, .ContactoBackup = c.ContactoBackup,
+            .FechaHoraUltimoBackup = c.ClienteProgramaList.Max(Function(p) p.UltimoHistoricoCompleto.FechaHoraDump),
+            .ClienteProgramaList = c.ClienteProgramaList.Select(Function(p) New ClienteProgramaEnClientesViewV1 With {
+                .ID = p.ID, .Nombre = p.Nombre, .Tipo = p.TipoArchivo.ToString, .NombreBD = p.NombreBD,
+                .IDUnidadControlHistoricoUltimoCompleto = p.IDUltimoHistoricoCompleto,
+                .FechaHoraUltimoBackup = p.UltimoHistoricoCompleto.FechaHoraDump}).ToList})
+    End Function
+
+    ''' <summary>
+    ''' The rows of the query whose ID is in the list, or all of them when the list is Nothing.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Async Function Buscar(Of T As IID)(db As PelmeRiaPCLDBContext, sync As Boolean, query As IQueryable(Of T), ids As List(Of Integer)) As Task(Of List(Of T))
+        Return (Await query.ToListAsyncSync(sync)).Where(Function(x) ids Is Nothing OrElse ids.Contains(x.ID)).ToList
+    End Function
+
+    ''' <summary>
+    ''' Every client as the administration view shows it.
+    ''' </summary>
+    Public Async Function ObtenerClientesEnAdministrarClientesViewV1(sync As Boolean, db As PelmeRiaPCLDBContext) As Task(Of List(Of ClienteEnAdministrarClientesViewV1))
+        Return (Await db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, Nothing)).Select(Function(c) New ClienteEnAdministrarClientesViewV1 With {
+            .ID = c.ID, .Nombre = c.Nombre, .FechaHoraUltimoBackup = c.FechaHoraUltimoBackup, .BloquearActualizacion = c.BloquearActualizacion,
+            .Controlar = c.Controlar, .TieneContratoBackup = c.TieneContratoBackup, .TieneContratoSoporte = c.TieneContratoSoporte,
+            .TieneContratoActualizaciones = c.TieneContratoActualizaciones}).ToList
+    End Function
+
+    ''' <summary>
+    ''' Every client with its programs, as the update administration reads them.
+    ''' </summary>
+    Public Function ObtenerClientesEnActualizarView(db As PelmeRiaPCLDBContext, Optional sync As Boolean = True) As Task(Of List(Of ClienteEnClientesViewV1))
+        Return db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, Nothing)
+    End Function
+
 End Module

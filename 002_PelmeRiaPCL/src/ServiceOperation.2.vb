@@ -23,4 +23,19 @@ Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicit
   Public Property NombreDispositivo As String
   Public Property NombreAplicacion As String
   Public Property VersionAplicacion As String
+
+  ''' <summary>
+  ''' Asks the caller every input of the form; until the caller has answered it and its
+  ''' evaluators accept the answers, the form goes back to the caller. The inputs then hold the
+  ''' answers.
+  ''' </summary>
+  Public Async Function PedirFormularioAsync(sync As Boolean, formulario As FormPrompt) As Task
+    For Each grupo In formulario.InputGroups
+      For Each entrada In grupo.Inputs
+        grupo.InputContainers.Add(entrada.CreateInputContainer)
+      Next
+    Next
+    Await formulario.AssignPromptAsync(sync)
+    HandlePrompts()
+  End Function
 End Class

@@ -36,7 +36,6 @@ Public Class OperacionObtenerLogsEnLogViewV1
                                                                                             End Function
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_9 Then
         ' If authentication throws, no detail entry is written and no log is read.
         Await AutenticarAdministradorAsync(sync, db)
         Await LogDetalle(sync, db, "Procesando solicitud")
@@ -56,9 +55,6 @@ Public Class OperacionObtenerLogsEnLogViewV1
         If Request.IncluirNivelExcepcion = False Then Lista = Lista.Where(Function(l) l.Nivel <> Log.NivelLog.Excepcion)
         Response.LogList = Await Lista.EnLogViewV1(sync)
         Response.Completed = True
-#Else
-        Throw New NotImplementedException("ISSUE_9 client operations")
-#End If
     End Function
 
 End Class

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class ActualizarViewTests
 
-    Shared ReadOnly Servicio As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_SERVICIO"),
+    Friend Shared ReadOnly Servicio As String = If(Environment.GetEnvironmentVariable("PELMERIA_TEST_SERVICIO"),
         "http://127.0.0.1:5080/PelmeRiaService.svc")
 
     Private Shared Function CrearPrograma(apiKey As String, nombre As String, Optional rStatus As Short = 1) As Integer
