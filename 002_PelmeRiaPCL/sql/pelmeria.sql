@@ -130,7 +130,9 @@ CREATE TABLE IF NOT EXISTS changelog (
   VersionCodigo INT NOT NULL,
   Fecha DATE NOT NULL,
   Tipo SMALLINT NOT NULL,
+  TipoString VARCHAR(50) NULL,
   Modulo SMALLINT NOT NULL,
+  ModuloString VARCHAR(100) NULL,
   Descripcion TEXT NULL,
   Usuario VARCHAR(100) NULL
 );

@@ -35,25 +35,17 @@ Public Class OperacionEliminarChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaEliminarChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_10 Then
-        ' There is no validation step. When sync is False, nothing is looked up or deleted.
-        If Not sync Then Exit Function
 
-        Dim cliente = Await ClientesDAO.ObtenerClienteActivo(db)
+        Await AutenticarClienteAsync(sync, db)
         ' The entity is loaded through db so that Remove acts on an instance that context already
         ' holds.
         Dim changelog As Changelog = Await GetChangelog(Request.ID, db)
 
-        With changelog
-            .Cliente_ID = cliente.ID
-            .EditorLogin = PelmeRiaPCLEnvironment.LoginUsuario
-        End With
-
         Try
-            db.BeginTransaction()
-            db.Changelogs.Remove(changelog)
+            db.Database.BeginTransaction()
+            db.Changelog.Remove(changelog)
             Await db.SaveChangesAsync()
-            db.EndTransaction()
+            db.Database.CommitTransaction()
         Catch ex As Exception
             ' Rethrows with the original stack trace kept. EndTransaction is not reached on
             ' failure.
@@ -62,9 +54,6 @@ Public Class OperacionEliminarChangelogV1
 
         ' The response type declares no members of its own, so only base response data is
         ' returned.
-        Response = New RespuestaEliminarChangelogV1
-#Else
-        Throw New NotImplementedException("ISSUE_10 changelog operations")
-#End If
+        Response = New RespuestaEliminarChangelogV1 With {.Completed = True}
     End Function
 End Class

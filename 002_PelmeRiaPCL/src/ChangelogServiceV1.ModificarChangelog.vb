@@ -37,7 +37,6 @@ Public Class OperacionModificarChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaModificarChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_10 Then
         ' The entity is loaded before validation so the lambda can write the new version code
         ' straight into it.
         Dim changelog As Changelog = Await GetChangelog(Request.ID, db)
@@ -50,25 +49,15 @@ Public Class OperacionModificarChangelogV1
                     End Try
                 End Function)
 
-        ' Validation runs in both modes. When sync is False, the method stops here before anything
-        ' is saved.
-        If Not sync Then Exit Function
 
-        Dim cliente = Await ClientesDAO.ObtenerClienteActivo(db)
-
-        With changelog
-            ' Every edit reassigns the entry to the active client and stamps the current editor
-            ' login.
-            .Cliente_ID = cliente.ID
-            .EditorLogin = PelmeRiaPCLEnvironment.LoginUsuario
-        End With
+        Await AutenticarClienteAsync(sync, db)
 
         Try
-            db.BeginTransaction()
+            db.Database.BeginTransaction()
             ' No Update call is made, so the changes reach the database only if db tracks the
             ' entity returned by GetChangelog.
             Await db.SaveChangesAsync()
-            db.EndTransaction()
+            db.Database.CommitTransaction()
         Catch ex As Exception
             ' Rethrows with the original stack trace kept. EndTransaction is not reached on
             ' failure.
@@ -77,12 +66,10 @@ Public Class OperacionModificarChangelogV1
 
         ' Reloads the saved row as a DTO. First throws if the query returns no rows.
         Response = New RespuestaModificarChangelogV1 With {
-            .Changelog = (Await db.Changelogs.ObtenerChangelogs(changelog.ID)).First
+            .Completed = True,
+            .Changelog = (Await db.Changelog.ObtenerChangelogs(changelog.ID)).First
         }
 
-#Else
-        Throw New NotImplementedException("ISSUE_10 changelog operations")
-#End If
     End Function
 End Class
 

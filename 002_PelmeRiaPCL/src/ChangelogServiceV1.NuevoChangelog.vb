@@ -47,7 +47,6 @@ Public Class OperacionNuevoChangelogV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaNuevoChangelogV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_10 Then
         Dim changelog As New Changelog
         ' The lambda writes the parsed code into the outer changelog. A version text that fails to
         ' convert is reported as "Versión no válida" instead of throwing.
@@ -60,33 +59,30 @@ Public Class OperacionNuevoChangelogV1
                                                      End Try
                                                  End Function)
 
-        ' Validation runs in both modes. When sync is False, the method stops here before any
-        ' database access.
-        If Not sync Then Exit Function
 
-        Dim cliente = Await ClientesDAO.ObtenerClienteActivo(db)
-        Dim versionHorizon = Await VersionHorizonDAO.ObtenerUltimaVersionHorizon(cliente.Horizon, db)
+        Await AutenticarClienteAsync(sync, db)
 
         With changelog
-            .Cliente_ID = cliente.ID
-            .Horizon_ID = versionHorizon.ID
             ' DateTime.Now stores local server time, not UTC.
             .Fecha = DateTime.Now
-            .Tipo = "item-avance"
-            .Modulo = cliente.TipoCliente.ToString
+            ' A new entry is a novelty of the general module, each stored as its index in the
+            ' model's list and as that list's text.
+            .Tipo = 0
+            .TipoString = Changelog.ObtenerTipos(.Tipo)
+            .Modulo = 0
+            .ModuloString = Changelog.ObtenerModulos(.Modulo)
             ' The entry's description is taken from Request.Ticket.
             .Descripcion = Request.Ticket
             .Usuario = Request.Usuario
-            .EditorLogin = PelmeRiaPCLEnvironment.LoginUsuario
         End With
 
         Dim changelogEntry As Microsoft.EntityFrameworkCore.ChangeTracking.EntityEntry(Of Changelog)
         Try
-            db.BeginTransaction()
-            changelogEntry = db.Changelogs.Add(changelog)
+            db.Database.BeginTransaction()
+            changelogEntry = db.Changelog.Add(changelog)
             ' The generated ID is available on changelogEntry.Entity only after this save.
             Await db.SaveChangesAsync()
-            db.EndTransaction()
+            db.Database.CommitTransaction()
         Catch ex As Exception
             ' Rethrows with the original stack trace kept. EndTransaction is not reached on
             ' failure.
@@ -95,12 +91,10 @@ Public Class OperacionNuevoChangelogV1
 
         ' Reloads the saved row as a DTO. First throws if the query returns no rows.
         Response = New RespuestaNuevoChangelogV1 With {
-            .Changelog = (Await db.Changelogs.ObtenerChangelogs(changelogEntry.Entity.ID)).First
+            .Completed = True,
+            .Changelog = (Await db.Changelog.ObtenerChangelogs(changelogEntry.Entity.ID)).First
         }
 
-#Else
-        Throw New NotImplementedException("ISSUE_10 changelog operations")
-#End If
     End Function
 End Class
 

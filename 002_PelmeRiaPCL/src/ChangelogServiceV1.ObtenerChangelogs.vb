@@ -47,14 +47,11 @@ Public Class OperacionObtenerChangelogsV1
     ''' Reads straight from db whatever the value of sync, and puts the list into Response.
     ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_10 Then
-        Dim changelogList = Await db.Changelogs.ObtenerChangelogs(Request.IDList)
+        Dim changelogList = Await db.Changelog.ObtenerChangelogs(Request.IDList)
         Response = New RespuestaObtenerChangelogsV1 With {
+            .Completed = True,
             .ChangelogList = changelogList
         }
-#Else
-        Throw New NotImplementedException("ISSUE_10 changelog operations")
-#End If
     End Function
 End Class
 

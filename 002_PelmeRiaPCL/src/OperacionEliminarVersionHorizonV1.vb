@@ -3,8 +3,18 @@ Imports System.ComponentModel
 Partial Public Class OperacionEliminarVersionHorizonV1
     Inherits PelmeRiaOperacionV1(Of SolicitudEliminarVersionHorizonV1, RespuestaEliminarVersionHorizonV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionEliminarVersionHorizonV1.ProcessAsync: issue 10")
+    ''' <summary>
+    ''' The version and its files keep their rows with RStatus 0.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim version = Await db.VersionHorizon.IncludeVersionHorizonArchivos.Where(Function(v) v.ID = Request.ID).FirstOrDefaultAsyncSync(sync)
+        If version Is Nothing Then Throw FaultException("No se encontró la versión indicada.")
+        version.RStatus = 0
+        For Each archivo In version.VersionHorizonArchivos
+            archivo.RStatus = 0
+        Next
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Completed = True
     End Function
 
     ''' <summary>

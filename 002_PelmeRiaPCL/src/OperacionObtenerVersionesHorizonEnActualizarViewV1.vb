@@ -36,8 +36,15 @@ End Class
 Partial Public Class OperacionObtenerVersionesHorizonEnActualizarViewV1
     Inherits PelmeRiaOperacionV1(Of SolicitudObtenerVersionesHorizonEnActualizarViewV1, RespuestaObtenerVersionesHorizonEnActualizarViewV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionObtenerVersionesHorizonEnActualizarViewV1.ProcessAsync: issue 10")
+    ''' <summary>
+    ''' The versions of the list (all when it is Nothing), the date as day/month/year.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim consulta = db.VersionHorizon.AsQueryable
+        If Request.IDVersionHorizonList IsNot Nothing Then consulta = consulta.Where(Function(v) Request.IDVersionHorizonList.Contains(v.ID))
+        Response.VersionHorizonList = (Await consulta.ToListAsyncSync(sync)).Select(Function(v) New VersionHorizonEnActualizarViewV1 With {
+            .ID = v.ID, .Nombre = v.Nombre, .Version = v.Version, .Fecha = v.Fecha.ToString("dd/MM/yyyy"), .Usuario = v.Usuario}).ToList
+        Response.Completed = True
     End Function
 
     ''' <summary>

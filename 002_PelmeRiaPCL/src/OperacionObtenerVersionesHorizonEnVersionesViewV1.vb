@@ -36,8 +36,14 @@ End Class
 Partial Public Class OperacionObtenerVersionesHorizonEnVersionesViewV1
     Inherits PelmeRiaOperacionV1(Of SolicitudObtenerVersionesHorizonEnVersionesViewV1, RespuestaObtenerVersionesHorizonEnVersionesViewV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionObtenerVersionesHorizonEnVersionesViewV1.ProcessAsync: issue 10")
+    ''' <summary>
+    ''' The versions of the list (all when it is Nothing) with their files.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim consulta = db.VersionHorizon.AsQueryable
+        If Request.IDVersionHorizonList IsNot Nothing Then consulta = consulta.Where(Function(v) Request.IDVersionHorizonList.Contains(v.ID))
+        Response.VersionHorizonList = Await consulta.EnVersionesViewV1(sync)
+        Response.Completed = True
     End Function
 
     ''' <summary>

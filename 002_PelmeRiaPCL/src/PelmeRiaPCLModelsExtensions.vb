@@ -123,4 +123,40 @@ Public Module PelmeRiaPCLModelsExtensions
         Return db.Buscar(Of ClienteEnClientesViewV1)(sync, db.PreClienteEnClientesViewV1List, Nothing)
     End Function
 
+    ''' <summary>
+    ''' The versions with their files as the versions view shows them.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Async Function EnVersionesViewV1(query As IQueryable(Of VersionHorizon), sync As Boolean) As Task(Of List(Of VersionHorizonEnVersionesViewV1))
+        Return (Await query.IncludeVersionHorizonArchivos.ToListAsyncSync(sync)).Select(Function(v) New VersionHorizonEnVersionesViewV1 With {
+            .ID = v.ID, .Fecha = v.Fecha, .Nombre = v.Nombre, .Version = v.Version, .Usuario = v.Usuario, .FechaHoraCreacion = v.FechaHoraCreacion,
+            .VersionHorizonArchivoList = v.VersionHorizonArchivos.Select(Function(a) New VersionHorizonArchivoEnVersionesViewV1 With {
+                .ID = a.ID, .Tipo = a.Tipo, .Direccion = a.Direccion, .Nombre = a.Nombre, .Checksum = a.Checksum, .EsExcluido = a.EsExcluido <> 0}).ToList}).ToList
+    End Function
+
+    ''' <summary>
+    ''' The changelog entries of the IDs (all when there are none) as the changelog view shows them.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Async Function ObtenerChangelogs(query As IQueryable(Of Changelog), ids As IEnumerable(Of Integer)) As Task(Of List(Of ChangelogDTOV1))
+        If ids IsNot Nothing AndAlso ids.Any Then query = query.Where(Function(c) ids.Contains(c.ID))
+        Return (Await query.ToListAsyncSync(False)).Select(Function(c) New ChangelogDTOV1 With {
+            .ID = c.ID, .VersionCodigo = c.VersionCodigo, .Fecha = c.Fecha, .Tipo = c.TipoString, .Modulo = c.ModuloString,
+            .Descripcion = c.Descripcion, .Usuario = c.Usuario}).ToList
+    End Function
+
+    <Runtime.CompilerServices.Extension()>
+    Public Function ObtenerChangelogs(query As IQueryable(Of Changelog), id As Integer) As Task(Of List(Of ChangelogDTOV1))
+        Return query.ObtenerChangelogs({id})
+    End Function
+
+    ''' <summary>
+    ''' The stored changelog entry, tracked by the context; a missing one faults.
+    ''' </summary>
+    Public Async Function GetChangelog(id As Integer, db As PelmeRiaPCLDBContext) As Task(Of Changelog)
+        Dim changelog = Await db.Changelog.Where(Function(c) c.ID = id).FirstOrDefaultAsyncSync(False)
+        If changelog Is Nothing Then Throw FaultException("No se encontró el cambio indicado.")
+        Return changelog
+    End Function
+
 End Module

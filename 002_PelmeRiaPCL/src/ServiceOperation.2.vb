@@ -38,4 +38,15 @@ Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicit
     Await formulario.AssignPromptAsync(sync)
     HandlePrompts()
   End Function
+
+  ''' <summary>
+  ''' Asks the caller the version (the text input "Versión" of a form) and checks the answer with
+  ''' the evaluator, whose fault goes back with the form; gives the fault, empty once accepted.
+  ''' </summary>
+  Public Async Function V(evaluador As Func(Of Object, Object, Task(Of String))) As Task(Of String)
+    Dim formulario = FormPrompt("Versión")
+    Dim version = formulario.TextInput("Versión").AddEvaluator(evaluador)
+    Await PedirFormularioAsync(False, formulario)
+    Return version.Fault
+  End Function
 End Class

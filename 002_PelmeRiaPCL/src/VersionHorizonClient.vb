@@ -163,8 +163,19 @@ End Class
 Public Class OperacionNuevaVersionHorizonV1
     Inherits PelmeRiaOperacionV1(Of SolicitudNuevaVersionHorizonV1, RespuestaNuevaVersionHorizonV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionNuevaVersionHorizonV1.ProcessAsync: issue 10")
+    ''' <summary>
+    ''' The version and its files come through VersionHorizonPrompt.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim datos = (Await Me.VersionHorizonPrompt(sync, db).AssignPromptAsync(sync)).VersionHorizon
+        HandlePrompts()
+        Dim version As New VersionHorizon With {.Fecha = datos.Fecha, .Nombre = datos.Nombre, .Version = datos.Version, .Usuario = datos.Usuario, .FechaHoraCreacion = Date.Now,
+            .VersionHorizonArchivos = datos.VersionHorizonArchivoList.Select(Function(a) New VersionHorizonArchivo With {
+                .Tipo = a.Tipo, .Direccion = a.Direccion, .Nombre = a.Nombre, .Checksum = a.Checksum, .EsExcluido = If(a.EsExcluido, 1S, 0S)}).ToList}
+        Await db.AddAsyncSync(sync, version)
+        Await db.SaveChangesAsyncSync(sync)
+        Response.VersionHorizon = (Await db.VersionHorizon.Where(Function(v) v.ID = version.ID).EnVersionesViewV1(sync)).Single
+        Response.Completed = True
     End Function
 
     ''' <summary>
@@ -210,6 +221,7 @@ End Class
 Public Class SolicitudEliminarVersionHorizonV1
     Inherits PelmeRiaSolicitudV1
 
+    <DataMember>
     Public Property ID As Integer
 
     Public Function Operacion() As OperacionEliminarVersionHorizonV1

@@ -6,7 +6,7 @@ Imports System.ServiceModel
 ''' </summary>
 Public Class PelmeRiaOperacionesTests
 
-    Private Shared Function PorServicio(Of T As {IOperation, IServiceOperation})(op As T, Optional apiKey As String = "") As T
+    Friend Shared Function PorServicio(Of T As {IOperation, IServiceOperation})(op As T, Optional apiKey As String = "") As T
         Return op.WithConnection(ActualizarViewTests.Servicio).AddAPIKeyPromptHandler(apiKey).
             AddNombreDispositivoPromptHandler(Function(p)
                                                   p.NombreDispositivo = "PC-PRUEBA"
@@ -18,7 +18,7 @@ Public Class PelmeRiaOperacionesTests
     ''' Answers the operation's form: each text input whose title is given gets the value after it;
     ''' a form the service refused is not answered again.
     ''' </summary>
-    Private Shared Function ConFormulario(Of T As IOperation)(op As T, ParamArray tituloValor() As String) As T
+    Friend Shared Function ConFormulario(Of T As IOperation)(op As T, ParamArray tituloValor() As String) As T
         Return op.AddPromptHandler(Function(f As FormPrompt)
                                        If Not String.IsNullOrEmpty(f.Fault) Then Return HandlePromptResponses.Unsuccessful
                                        For Each contenedor In f.InputGroups.SelectMany(Function(g) g.InputContainers)
