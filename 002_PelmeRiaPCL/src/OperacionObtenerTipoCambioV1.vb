@@ -10,7 +10,6 @@ Public Class OperacionObtenerTipoCambioV1
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerTipoCambioV1)) = Function() Task(Of RespuestaObtenerTipoCambioV1).Factory.FromAsync(AddressOf Client.BeginObtenerTipoCambioV1, AddressOf Client.EndObtenerTipoCambioV1, Request, Nothing)
 
     Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_11 Then
         Dim Response As New RespuestaObtenerTipoCambioV1
 
         Dim TipoCambio As TipoCambio
@@ -22,26 +21,24 @@ Public Class OperacionObtenerTipoCambioV1
         End If
 
         If TipoCambio Is Nothing And Request.Fecha = Nothing Then
-            Response.Informacion = "No se encontro el Tipo de Cambio, se utilizará el Tipo de Cambio manual"
+            ' No rate is stored yet, so the manual rate is stored and used.
             TipoCambio = New TipoCambio With {
                 .Moneda = Request.Moneda,
                 .Fecha = Date.Now.Date,
-                .TipoCambioCompra = "63.75",
-                .TipoCambioVenta = "63.75"
+                .TipoCambioCompra = 63.75D,
+                .TipoCambioVenta = 63.75D
             }
             Await db.TipoCambio.AddAsync(TipoCambio)
             Await db.SaveChangesAsync
-            Response.TipoCambio = TipoCambio.ToDTO
+            Response.TipoCambio = TipoCambio.ToDTOV1
         ElseIf TipoCambio Is Nothing Then
-            Response.Error = "No se encontro el Tipo de Cambio."
+            Throw FaultException("No se encontro el Tipo de Cambio.")
         Else
-            Response.TipoCambio = TipoCambio.ToDTO
+            Response.TipoCambio = TipoCambio.ToDTOV1
         End If
 
+        Response.Completed = True
         Me.Response = Response
-#Else
-        Throw New NotImplementedException("ISSUE_11 exchange rates")
-#End If
     End Function
 
 End Class

@@ -10,30 +10,30 @@ Public Class OperacionObtenerTipoCambioV2
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerTipoCambioV2)) = Function() Task(Of RespuestaObtenerTipoCambioV2).Factory.FromAsync(AddressOf Client.BeginObtenerTipoCambioV2, AddressOf Client.EndObtenerTipoCambioV2, Request, Nothing)
 
     Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_11 Then
         Dim Response As New RespuestaObtenerTipoCambioV2
         Dim Moneda As String = Request.Moneda
         If Moneda = Nothing Then
             Moneda = "USD"
         End If
 
-        Dim TipoCambio As TipoCambio = (Await db.TipoCambio.ToListAsync)?.FindAll(Function(tc As TipoCambio) tc.Moneda = Request.Moneda AndAlso tc.Fecha.Date = Request.Fecha.Date)?.LastOrDefault
+        Dim TipoCambio As TipoCambio = (Await db.TipoCambio.ToListAsync)?.FindAll(Function(tc As TipoCambio) tc.Moneda = Moneda AndAlso tc.Fecha.Date = Request.Fecha.Date)?.LastOrDefault
         If TipoCambio Is Nothing Then
-            Dim Cliente As Cliente = (Await db.Cliente.ToListAsync)?.Find(Function(cl As Cliente) cl.IDCliente = Request.IDCliente)
+            ' The caller is the client of the API key; the rate is read as Principal.V1 reads it,
+            ' from the published page, which also stores it.
+            Dim Cliente As Cliente = Await AutenticarClienteAsync(sync, db)
             If Cliente Is Nothing Then
                 Throw New Exception("No se ha encontrado Cliente")
-            ElseIf Not Cliente.RUT.Equals("30000000001") Then
-                Throw New Exception("No eres Informática Chaco")
             Else
-                Await Client.ObtenerTipoCambioAsync(sync, db)
-                Dim UltimoTipoCambio As TipoCambioDTOV2 = Client.Response.TipoCambio
+                Dim Obtenido = Await New Principal.V1.ObtenerTipoCambioSolicitud(Moneda, Request.Fecha) With {
+                    .Conexion = Connection, .ExcepcionHandler = Function(s, ex, sy) Task.FromException(Of Boolean)(ex)}.Ejecutar(sync)
+                Dim UltimoTipoCambio As TipoCambioDTOV2 = Obtenido.TipoCambio?.ToDTO
                 If UltimoTipoCambio IsNot Nothing Then
                     TipoCambio = (Await db.TipoCambio.ToListAsync)?.FindAll(Function(tc As TipoCambio) tc.Moneda = Moneda AndAlso tc.Fecha.Date = UltimoTipoCambio.Fecha.Date)?.LastOrDefault
                 End If
                 If TipoCambio Is Nothing Then
-                    Dim NewTC As TipoCambioDTOV2 = Client.Response.TipoCambio
+                    Dim NewTC As TipoCambioDTOV2 = UltimoTipoCambio
                     If NewTC Is Nothing Then
-                        Response.Error = Client.Response.Error
+                        Throw FaultException("No se encontro el Tipo de Cambio.")
                     Else
                         Response.TipoCambio = NewTC
                         Response.UltimoTipoCambio = UltimoTipoCambio
@@ -58,10 +58,8 @@ Public Class OperacionObtenerTipoCambioV2
             Response.TipoCambio = TipoCambio.ToDTO
         End If
 
+        Response.Completed = True
         Me.Response = Response
-#Else
-        Throw New NotImplementedException("ISSUE_11 exchange rates")
-#End If
     End Function
 
 End Class

@@ -159,4 +159,32 @@ Public Module PelmeRiaPCLModelsExtensions
         Return changelog
     End Function
 
+    ''' <summary>
+    ''' The rate as the V2 exchange-rate operation answers it.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Function ToDTO(tc As TipoCambio) As TipoCambioDTOV2
+        Return New TipoCambioDTOV2 With {.ID = tc.ID, .Moneda = tc.Moneda, .Fecha = tc.Fecha, .TipoCambioCompra = tc.TipoCambioCompra, .TipoCambioVenta = tc.TipoCambioVenta}
+    End Function
+
+    <Runtime.CompilerServices.Extension()>
+    Public Function ToDTO(tc As Principal.V1.TipoCambio) As TipoCambioDTOV2
+        Return New TipoCambioDTOV2 With {.ID = tc.ID, .Moneda = tc.Moneda, .Fecha = tc.Fecha, .TipoCambioCompra = tc.TipoCambioCompra, .TipoCambioVenta = tc.TipoCambioVenta}
+    End Function
+
+    <Runtime.CompilerServices.Extension()>
+    Public Function ToModel(dto As TipoCambioDTOV2) As TipoCambio
+        Return New TipoCambio With {.ID = dto.ID, .Moneda = dto.Moneda, .Fecha = dto.Fecha, .TipoCambioCompra = dto.TipoCambioCompra, .TipoCambioVenta = dto.TipoCambioVenta}
+    End Function
+
+    ''' <summary>
+    ''' The rate as the V1 operation answers it: the amounts as invariant text; its Fecha (a Short)
+    ''' carries no date and stays 0.
+    ''' </summary>
+    <Runtime.CompilerServices.Extension()>
+    Public Function ToDTOV1(tc As TipoCambio) As TipoCambioDTOV1
+        Return New TipoCambioDTOV1 With {.ID = tc.ID, .Moneda = tc.Moneda, .TipoCambioCompra = tc.TipoCambioCompra.ToString(Globalization.CultureInfo.InvariantCulture),
+                                         .TipoCambioVenta = tc.TipoCambioVenta.ToString(Globalization.CultureInfo.InvariantCulture)}
+    End Function
+
 End Module

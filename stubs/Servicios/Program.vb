@@ -4,6 +4,7 @@
 '   dotnet run --project stubs/Servicios -- --urls http://127.0.0.1:5080
 ' The database comes from PELMERIA_DB (default: the local pelmeria database).
 Imports Microsoft.AspNetCore.Builder
+Imports Microsoft.AspNetCore.Http
 Imports Microsoft.Extensions.DependencyInjection
 Imports SoapCore
 
@@ -25,6 +26,8 @@ Module Program
         Principal.V1.PrincipalConfiguracion.Conexion = Conexion.BaseDatos
         Archivos.V2.Configuracion.Conexion = Conexion.BaseDatos
         Backups.V2.Configuracion.Conexion = Conexion.BaseDatos
+        ' The exchange-rate page is this host's own replacement (Cotizaciones.vb).
+        Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), "http://127.0.0.1:5080/cotizaciones")
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
         ' WebApplication is both an application and an endpoint builder: the application form is meant.
@@ -33,6 +36,7 @@ Module Program
         pipeline.UseSoapEndpoint(Of PrincipalService)("/Principal/V1/PrincipalService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of ArchivosService)("/Archivos/V2/ArchivosService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of BackupsService)("/Backups/V2/BackupsService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        app.MapGet("/cotizaciones", New Func(Of IResult)(Function() Results.Content(Cotizaciones.Pagina(), "text/html; charset=utf-8")))
         app.Run()
     End Sub
 End Module

@@ -34,7 +34,7 @@ Namespace Principal.V1
                     Dim tipoCambio = (Await Principal.V1.TipoCambio.BuscarTodos(con, sync, Nothing, Nothing, {Me.Moneda}, {Me.Fecha.Date})).FirstOrDefault
                     If tipoCambio Is Nothing Then
                         Dim webClient As New WebClient
-                        Dim result As String = webClient.DownloadString("https://www.dnit.gov.py/web/portal-institucional/cotizaciones")
+                        Dim result As String = webClient.DownloadString(PrincipalConfiguracion.DireccionCotizaciones)
                         Dim year As String = Me.Fecha.Year
                         Dim month As String = ""
                         Select Case Fecha.Month
@@ -65,14 +65,14 @@ Namespace Principal.V1
                         End Select
                         ' Index 2 is the text after the second occurrence of this month's heading,
                         ' cut at the next month's heading; fewer than two occurrences throws.
-                        Dim result2 As String = result.Split($"Tipos de cambios del mes de {month} {year}")(2).Split("Tipos de cambios del mes de")(0)
-                        Dim result2Split As String() = result2.Split("<td align=""center"" colspan=""2"">")
+                        Dim result2 As String = result.Split({$"Tipos de cambios del mes de {month} {year}"}, StringSplitOptions.None)(2).Split({"Tipos de cambios del mes de"}, StringSplitOptions.None)(0)
+                        Dim result2Split As String() = result2.Split({"<td align=""center"" colspan=""2"">"}, StringSplitOptions.None)
                         Dim monedasList As New List(Of String)
                         ' Starts at 1 to skip the text before the first currency header cell.
                         For i = 1 To result2Split.Length - 1
                             ' The accented O arrives in more than one encoding, so variants are
                             ' normalized before matching.
-                            Dim parseado As String = result2Split(i).Split("</td>")(0).Replace("&Oacute;", "Ó").Replace("Ã""", "Ó")
+                            Dim parseado As String = result2Split(i).Split({"</td>"}, StringSplitOptions.None)(0).Replace("&Oacute;", "Ó").Replace("Ã""", "Ó")
                             If parseado.StartsWith("D") AndAlso parseado.EndsWith("LAR") AndAlso parseado.Length = 6 Then
                                 parseado = "DÓLAR"
                             End If
@@ -85,7 +85,7 @@ Namespace Principal.V1
                                 monedaIndex = monedasList.IndexOf("DÓLAR")
                         End Select
                         ' The day is padded to two digits, e.g. day 5 matches "05".
-                        Dim result3 As String() = result2.Split($"<td align=""center"">{Me.Fecha.Day:00}</td>")
+                        Dim result3 As String() = result2.Split({$"<td align=""center"">{Me.Fecha.Day:00}</td>"}, StringSplitOptions.None)
                         If result3.Count < 2 Then
                             Throw FaultException("Día no encontrado")
                         End If
