@@ -274,6 +274,31 @@ CREATE TABLE IF NOT EXISTS paquetedescargaarchivo (
   Checksum VARCHAR(200) NULL
 );
 
+-- RUC register: UtilidadesHorizon V1 (ruc, filled by LOAD DATA, so RStatus has its default) and the
+-- newest operations (rucv2).
+CREATE TABLE IF NOT EXISTS ruc (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  Numero INT NOT NULL,
+  DV SMALLINT NOT NULL,
+  Nombre VARCHAR(300) NULL,
+  INDEX (Numero)
+);
+
+CREATE TABLE IF NOT EXISTS rucv2 (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  Numero VARCHAR(20) NOT NULL,
+  DV SMALLINT NOT NULL,
+  NumeroConDV VARCHAR(25) NULL,
+  Nombre VARCHAR(300) NULL,
+  INDEX (Numero)
+);
+
 CREATE USER IF NOT EXISTS 'pelmeria'@'localhost' IDENTIFIED BY 'pelmeria';
 CREATE USER IF NOT EXISTS 'pelmeria'@'127.0.0.1' IDENTIFIED BY 'pelmeria';
 GRANT ALL ON pelmeria.* TO 'pelmeria'@'localhost';

@@ -59,8 +59,21 @@ Public Class OperacionObtenerDocumentosElectronicosV1
 
 #End Region
 
+    ''' <summary>
+    ''' The XML of each CDC as SIFEN gives it, counted on the client; a CDC SIFEN doesn't know
+    ''' faults with SIFEN's answer.
+    ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException
+        Dim cliente = Await AutenticarClienteAsync(sync, db)
+        Response.XMLList = New List(Of String)
+        For Each cdc In Request.CDCList
+            Dim sifen = SifenConsultaRUCClient.Sifen.ConsultarDE(cdc)
+            If sifen.xContenDE Is Nothing Then Throw FaultException($"{cdc}: {sifen.dCodRes} - {sifen.dMsgRes}")
+            Response.XMLList.Add(sifen.xContenDE)
+        Next
+        cliente.CantidadDocumentosElectronicosConsultados += Response.XMLList.Count
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Completed = True
     End Function
 
 End Class
@@ -215,8 +228,17 @@ End Class
 Partial Public Class OperacionValidarRUCListV1
     Inherits PelmeRiaOperacionV1(Of SolicitudValidarRUCListV1, RespuestaValidarRUCListV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionValidarRUCListV1.ProcessAsync: issue 12")
+    ''' <summary>
+    ''' A RUC whose check digit is wrong is invalid; the others are checked against the register as
+    ''' UtilidadesHorizon.V1.ValidarRUCs checks them.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim textoError As String = Nothing
+        Dim conDV = Request.RUCList.Where(Function(r) PelmeRiaPCLUtilidades.ValidarRUC(r, textoError)).ToList
+        Dim validacion = Await New UtilidadesHorizon.V1.ValidarRUCsSolicitud(conDV) With {
+            .Conexion = Connection, .ExcepcionHandler = Function(s, ex, sy) Task.FromException(Of Boolean)(ex)}.Ejecutar(sync)
+        Response.RUCInvalidoList = Request.RUCList.Except(conDV).Concat(validacion.RUCsNoExistentes).ToList
+        Response.Completed = True
     End Function
 
 #Region "Binding"
@@ -296,8 +318,44 @@ End Class
 Partial Public Class OperacionImportarRUCsV1
     Inherits PelmeRiaOperacionV1(Of SolicitudImportarRUCsV1, RespuestaImportarRUCsV1)
 
-    Public Overrides Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException("OperacionImportarRUCsV1.ProcessAsync: issue 12")
+    ''' <summary>
+    ''' Reads the published list of RUCs, a line "Nombre|Numero|DV" each as GuardarRUCs writes them,
+    ''' into rucv2: a new number is added and a changed name or check digit updated, each a change;
+    ''' a line without a number and a one-digit check digit is invalid, and so is an empty name.
+    ''' </summary>
+    Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Await AutenticarAdministradorAsync(sync, db)
+        Dim texto As String
+        Using descarga As New Net.Http.HttpClient
+            texto = Await descarga.GetStringAsync(SifenConsultaRUCClient.SifenConfiguracion.DireccionListaRUCs)
+        End Using
+        Dim registrados = (Await db.RUCV2.ToListAsyncSync(sync)).GroupBy(Function(r) r.Numero).ToDictionary(Function(g) g.Key, Function(g) g.First)
+        For Each linea In texto.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+            Dim campos = linea.Split("|"c)
+            Dim dv As Short
+            If campos.Length < 3 OrElse Not campos(1).Trim.EsNumero OrElse campos(2).Trim.Length <> 1 OrElse Not Short.TryParse(campos(2), dv) Then
+                Response.CantidadLineasInvalidas += 1
+            ElseIf String.IsNullOrWhiteSpace(campos(0)) Then
+                Response.CantidadNombresInvalidos += 1
+            Else
+                Dim numero = campos(1).Trim
+                Dim nombre = campos(0).Trim
+                Dim ruc As RUCV2 = Nothing
+                If Not registrados.TryGetValue(numero, ruc) Then
+                    ruc = New RUCV2 With {.Numero = numero}
+                    db.Add(ruc)
+                    registrados(numero) = ruc
+                ElseIf ruc.Nombre = nombre AndAlso ruc.DV = dv Then
+                    Continue For
+                End If
+                ruc.Nombre = nombre
+                ruc.DV = dv
+                ruc.NumeroConDV = $"{numero}-{dv}"
+                Response.CantidadCambios += 1
+            End If
+        Next
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Completed = True
     End Function
 
 #Region "Binding"

@@ -46,8 +46,15 @@ Public Class OperacionObtenerRUCV1
     ''' </summary>
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerRUCV1)) = Function() Task(Of RespuestaObtenerRUCV1).Factory.FromAsync(AddressOf Client.BeginObtenerRUCV1, AddressOf Client.EndObtenerRUCV1, Request, Nothing)
 
+    ''' <summary>
+    ''' The RUC as SIFEN answers it, with SIFEN's answer; one SIFEN doesn't know comes without RUC.
+    ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-        Throw New NotImplementedException
+        Await AutenticarClienteAsync(sync, db)
+        Dim consulta = SifenConsultaRUCClient.Sifen.ConsultarRUCEnDTO(Request.Numero)
+        Response.RUC = consulta.RUC
+        Response.RespuestaSIFEN = consulta.RespuestaSIFEN
+        Response.Completed = True
     End Function
 End Class
 

@@ -21,12 +21,18 @@ Module Program
         builder.Services.AddSingleton(Of PrincipalService)()
         builder.Services.AddSingleton(Of ArchivosService)()
         builder.Services.AddSingleton(Of BackupsService)()
+        builder.Services.AddSingleton(Of UtilidadesHorizonService)()
         ' The Principal V1 requests (and those built on them) read their connection and error
         ' handler from these shared settings; a request that fails here reaches the caller as a fault.
         Principal.V1.PrincipalConfiguracion.Conexion = Conexion.BaseDatos
         Archivos.V2.Configuracion.Conexion = Conexion.BaseDatos
         Backups.V2.Configuracion.Conexion = Conexion.BaseDatos
-        ' The exchange-rate page is this host's own replacement (Cotizaciones.vb).
+        UtilidadesHorizon.V1.Configuracion.Conexion = Conexion.BaseDatos & ";AllowLoadLocalInfile=true"
+        ' The tax office's pages and SIFEN are this host's own replacements (Cotizaciones.vb, Sifen.vb).
+        Dim propia = If(Environment.GetEnvironmentVariable("PELMERIA_HOST"), "http://127.0.0.1:5080")
+        SifenConsultaRUCClient.SifenConfiguracion.DireccionConsultaRUC = propia & "/sifen/consulta-ruc"
+        SifenConsultaRUCClient.SifenConfiguracion.DireccionConsultaDE = propia & "/sifen/consulta"
+        SifenConsultaRUCClient.SifenConfiguracion.DireccionListaRUCs = propia & "/rucs.txt"
         Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), "http://127.0.0.1:5080/cotizaciones")
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
@@ -36,7 +42,11 @@ Module Program
         pipeline.UseSoapEndpoint(Of PrincipalService)("/Principal/V1/PrincipalService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of ArchivosService)("/Archivos/V2/ArchivosService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of BackupsService)("/Backups/V2/BackupsService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        pipeline.UseSoapEndpoint(Of UtilidadesHorizonService)("/UtilidadesHorizon/V1/UtilidadesHorizonService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         app.MapGet("/cotizaciones", New Func(Of IResult)(Function() Results.Content(Cotizaciones.Pagina(), "text/html; charset=utf-8")))
+        app.MapGet("/rucs.txt", New Func(Of IResult)(Function() Results.Text(IO.File.ReadAllText(Sifen.Ruta("rucs.txt")), "text/plain; charset=utf-8")))
+        app.MapPost("/sifen/consulta-ruc", New Func(Of HttpRequest, Task(Of IResult))(Async Function(r) Results.Content(Sifen.ConsultaRUC(Await New IO.StreamReader(r.Body).ReadToEndAsync()), "text/xml; charset=utf-8")))
+        app.MapPost("/sifen/consulta", New Func(Of HttpRequest, Task(Of IResult))(Async Function(r) Results.Content(Sifen.ConsultaDE(Await New IO.StreamReader(r.Body).ReadToEndAsync()), "text/xml; charset=utf-8")))
         app.Run()
     End Sub
 End Module

@@ -7,18 +7,7 @@ Imports System.Threading.Tasks
 Imports PelmeRia.PCL.Utilidades.Version2
 
 Namespace UtilidadesHorizon.V1
-<ServiceContract()>
-Public Interface IUtilidadesHorizonService
-  <OperationContract()> Function ObtenerNumerosRUCs(ByVal datos As ObtenerNumerosRUCsSolicitud) As ObtenerNumerosRUCsRespuesta
-End Interface
-
-''' <summary>
-''' Awaitable twin of IUtilidadesHorizonService, used when sync is False; both operation signatures
-''' must stay matched.
-''' </summary>
-<ServiceContract()> Public Interface IUtilidadesHorizonServiceAsync
-  <OperationContract()> Function ObtenerNumerosRUCs(ByVal datos As ObtenerNumerosRUCsSolicitud) As Task(Of ObtenerNumerosRUCsRespuesta)
-End Interface
+' The service contracts stand in IUtilidadesHorizonService.2.vb, their fuller copy.
 
 #Region "Respuestas"
 <DataContract()>

@@ -26,7 +26,7 @@ Namespace UtilidadesHorizon.V1
                     If d.Length = 2 Then
                         Dim número As Integer
                         If Integer.TryParse(d(0), número) Then
-                            If d(1).Length = 1 AndAlso Integer.TryParse(d(1), DVDudoso) Then
+                            If d(1).Length = 1 AndAlso Short.TryParse(d(1), DVDudoso) Then
                                 RUCsBuscar.Add(RUC_)
                                 ' Despite its name, this list collects the base numbers, not check
                                 ' digits. The lookup fetches by number only, and the check digit
@@ -46,7 +46,7 @@ Namespace UtilidadesHorizon.V1
                 End If
             Next
             Dim RUCsExistentes As List(Of RUC)
-            Using conexión = New MySqlConnection(Conexion)
+            Using conexión = New MySqlConnection(If(Conexion, Configuracion.Conexion))
                 Try
                     conexión.Open()
                     RUCsExistentes = Await RUC.BuscarTodos(conexión, sync, Nothing, Nothing, DVDudosos)
@@ -83,12 +83,12 @@ Namespace UtilidadesHorizon.V1
         Public Async Function Ejecutar(sync As Boolean) As Task(Of ValidarRUCsRespuesta)
             Dim excepción As Exception
             Try
-                If Conexion.EsDireccionWeb Then
+                If If(Conexion, Configuracion.Conexion).EsDireccionWeb Then
                     If sync Then
-                        Dim ch As I = ObtenerChannel(Conexion, SegundosTimeout)
+                        Dim ch As IUtilidadesHorizonService = ObtenerChannel(If(Conexion, Configuracion.Conexion), SegundosTimeout)
                         Return ch.ValidarRUCs(Me)
                     Else
-                        Dim ach As IAsync = ObtenerAsyncChannel(Conexion, SegundosTimeout)
+                        Dim ach As IUtilidadesHorizonServiceAsync = ObtenerAsyncChannel(If(Conexion, Configuracion.Conexion), SegundosTimeout)
                         Return Await ach.ValidarRUCs(Me)
                     End If
                 Else
