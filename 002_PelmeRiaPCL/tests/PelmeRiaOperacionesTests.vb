@@ -2,8 +2,10 @@ Imports System.ServiceModel
 
 ''' <summary>
 ''' The newest-generation operations on clients, their programs and the log, through the host
-''' (stubs/Servicios hosting IPelmeRiaService) as a client program calls them.
+''' (stubs/Servicios hosting IPelmeRiaService) as a client program calls them. In the Principal V1
+''' collection, since a download package there gives every client a file.
 ''' </summary>
+<Collection("Principal V1")>
 Public Class PelmeRiaOperacionesTests
 
     Friend Shared Function PorServicio(Of T As {IOperation, IServiceOperation})(op As T, Optional apiKey As String = "") As T
