@@ -25,6 +25,13 @@ Public Class RalraLorClient
     Public Const CODIGO_YA_APLICADO As String = "La operación no se encuentra en estado pendiente, probablemente ya fue aplicado el código."
     Private Shared _mutex As New Threading.Mutex
 
+    ''' <summary>
+    ''' The API's addresses (production and tests) and the PKCS#8 PEM key the POST calls are signed with.
+    ''' </summary>
+    Public Shared Property DireccionProduccion As String = "https://api.ralralor.com.py/ralralor-api/"
+    Public Shared Property DireccionPruebas As String = "https://api-staging.ralralor.com.py/ralralor-api/"
+    Public Shared Property ArchivoClavePrivada As String = "C:\Firmas\RalraLor\clave-privada.pem"
+
     Public Sub New()
     End Sub
 
@@ -61,12 +68,12 @@ Public Class RalraLorClient
                                          ByVal pCooperativa As RalraLorEnums.CooperativaRalraLor,
                                          ByVal pDocumentNumber As String,
                                          ByVal pDocumentType As RalraLorEnums.DocumentTypes) As Task(Of RalraLorMember)
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         ' In the test environment both the base URL and the API key are replaced, so the caller's
         ' key is not used there.
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
 
@@ -115,10 +122,10 @@ Public Class RalraLorClient
                                            ByVal pAmbientePruebas As Boolean,
                                            ByVal pMembershipId As String,
                                            ByVal pCooperativa As RalraLorEnums.CooperativaRalraLor) As Task(Of List(Of RalraLorAccount))
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
 
@@ -158,10 +165,10 @@ Public Class RalraLorClient
     Public Async Function GetTransactionAsync(ByVal pAPIKey As String,
                                               ByVal pAmbientePruebas As Boolean,
                                               ByVal pGUID As String) As Task(Of RalraLorTransaction)
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
 
@@ -207,10 +214,10 @@ Public Class RalraLorClient
                                            ByVal pAmbientePruebas As Boolean,
                                            ByVal pCooperativa As RalraLorEnums.CooperativaRalraLor,
                                            ByVal pNumeroCuenta As String) As Task(Of List(Of RalraLorApprovalInfo))
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
 
@@ -264,10 +271,10 @@ Public Class RalraLorClient
                                              ByVal pCreditAccount As RalraLorAccount,
                                              ByVal pFechaHoraActual As Date,
                                              ByVal pImporte As Decimal) As Task(Of RalraLorRequestOperationResponse)
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
             ' In the test environment the caller's key is replaced by the operations test key,
             ' which is the one sent.
@@ -347,7 +354,7 @@ Public Class RalraLorClient
 
         ' The private key is read from disk on every call. A missing or unreadable file throws
         ' before any request is sent.
-        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText("C:\Firmas\RalraLor\clave-privada.pem"))
+        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText(ArchivoClavePrivada))
         Dim signingKey = New Microsoft.IdentityModel.Tokens.SigningCredentials(New RsaSecurityKey(rsaPrivateKey), SecurityAlgorithms.RsaSha256)
         signingKey.CryptoProviderFactory = New CryptoProviderFactory With {.CacheSignatureProviders = False}
 
@@ -442,10 +449,10 @@ Public Class RalraLorClient
                                                ByVal pSFAToken As String,
                                                ByVal pSFAType As String,
                                                ByVal pCodigoAprobacion As String) As Task(Of RalraLorTransaction)
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
         Dim dsUrl As String = String.Format("{0}aurora/trans/commit-operation", mUrl)
@@ -457,7 +464,7 @@ Public Class RalraLorClient
 
         Dim unixTimestampMillis As Long = New DateTimeOffset(DateTime.Now).ToUnixTimeSeconds() * 1000
 
-        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText("C:\Firmas\RalraLor\clave-privada.pem"))
+        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText(ArchivoClavePrivada))
         Dim signingKey = New Microsoft.IdentityModel.Tokens.SigningCredentials(New RsaSecurityKey(rsaPrivateKey), SecurityAlgorithms.RsaSha256)
         signingKey.CryptoProviderFactory = New CryptoProviderFactory With {.CacheSignatureProviders = False}
 
@@ -525,10 +532,10 @@ Public Class RalraLorClient
                                              ByVal pApprovalToken As String,
                                              ByVal pOperationID As String,
                                              ByVal pSFAToken As String) As Task(Of RalraLorRetryDeliveryResponse)
-        Dim mUrl = "https://api.ralralor.com.py/ralralor-api/"
+        Dim mUrl = DireccionProduccion
 
         If pAmbientePruebas Then
-            mUrl = "https://api-staging.ralralor.com.py/ralralor-api/"
+            mUrl = DireccionPruebas
             pAPIKey = "<API_KEY_PRUEBAS>"
         End If
         ' The SFA token goes in the path and the operation ID and approval token go in the query,
@@ -542,7 +549,7 @@ Public Class RalraLorClient
 
         Dim unixTimestampMillis As Long = New DateTimeOffset(DateTime.Now).ToUnixTimeSeconds() * 1000
 
-        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText("C:\Firmas\RalraLor\clave-privada.pem"))
+        Dim rsaPrivateKey As RSACryptoServiceProvider = Main.ImportPKCS8RSAPrivateKey(File.ReadAllText(ArchivoClavePrivada))
         Dim signingKey = New Microsoft.IdentityModel.Tokens.SigningCredentials(New RsaSecurityKey(rsaPrivateKey), SecurityAlgorithms.RsaSha256)
         signingKey.CryptoProviderFactory = New CryptoProviderFactory With {.CacheSignatureProviders = False}
 

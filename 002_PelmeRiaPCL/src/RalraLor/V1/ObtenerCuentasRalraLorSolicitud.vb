@@ -21,7 +21,7 @@ Namespace RalraLor.V1
 			Await PrevalidarAPIKey(False).ConfigureAwait(False)
 			Dim Documento As String
 			If RUCCI Is Nothing Then
-				Throw New FaultException(New FaultReason("RUC/CI no definido"))
+				Throw New FaultException("RUC/CI no definido")
 			ElseIf RUCCI.EsRUC Then
 				' Keeps only the part before the first hyphen, e.g. "80012345-6" gives "80012345".
 				Documento = RUCCI.Split("-")(0)
@@ -29,7 +29,7 @@ Namespace RalraLor.V1
 				Documento = RUCCI
 			Else
 				Await LogInformacion(False, $"RUC/CI inválido: {RUCCI}").ConfigureAwait(False)
-				Throw New FaultException(New FaultReason("RUC/CI inválido"))
+				Throw New FaultException("RUC/CI inválido")
 			End If
 			Dim Excepcion As Exception
 			Using Con As New MySqlClient.MySqlConnection(RalraLorServiceConfiguracion.Conexion)
@@ -50,7 +50,7 @@ Namespace RalraLor.V1
 						LogExcepcion(True, ex, "Ocurrió un error inesperado al llamar el servicio de RalraLor").GetAwaiter().GetResult()
 						' Unexpected errors become a FaultException with a generic reason; the
 						' details go only to the log.
-						Throw New FaultException(New FaultReason("Ocurrió un error inesperado al llamar el servicio de cobros"))
+						Throw New FaultException("Ocurrió un error inesperado al llamar el servicio de cobros")
 					End Try
 					Dim Cuentas As List(Of RalraLorAccount)
 					Try
@@ -63,7 +63,7 @@ Namespace RalraLor.V1
 						Throw ex
 					Catch ex As Exception
 						LogExcepcion(True, ex, "Ocurrió un error inesperado al llamar el servicio de RalraLor").GetAwaiter().GetResult()
-						Throw New FaultException(New FaultReason("Ocurrió un error inesperado al llamar el servicio de cobros"))
+						Throw New FaultException("Ocurrió un error inesperado al llamar el servicio de cobros")
 					End Try
 					Dim CuentasRalraLor As New List(Of CuentaRalraLor)
 					For Each Cuenta As RalraLorAccount In Cuentas

@@ -22,7 +22,7 @@ Namespace RalraLor.V1
             Await PrevalidarAPIKey(False).ConfigureAwait(False)
 
             If Me.NumeroCuenta Is Nothing Then
-                Throw New FaultException(New FaultReason("Numero cuenta no definida"))
+                Throw New FaultException("Numero cuenta no definida")
             End If
 
             Using mySqlConnection As New MySql.Data.MySqlClient.MySqlConnection(RalraLorServiceConfiguracion.Conexion)
@@ -47,7 +47,7 @@ Namespace RalraLor.V1
                         LogExcepcion(True, exgral, "Ocurrió un error inesperado al llamar el servicio de RalraLor").GetAwaiter().GetResult()
                         ' The caller only gets this generic reason; the underlying exception goes
                         ' to the log only.
-                        Throw New FaultException(New FaultReason("Ocurrió un error inesperado al llamar el servicio de cobros"))
+                        Throw New FaultException("Ocurrió un error inesperado al llamar el servicio de cobros")
                     End Try
                     ' FIN
 

@@ -86,7 +86,7 @@ Public Class CrearRalraLorServiceTransaccionSolicitud
                     Me.LogExcepcion(True, ex, "Ocurrió un error inesperado al llamar el servicio de RalraLor").GetAwaiter.GetResult()
                     ' Unexpected errors reach the caller only as this generic fault. The details
                     ' are written only to the log.
-                    Throw New FaultException(New FaultReason("Ocurrió un error al llamar el servicio de cobros"))
+                    Throw New FaultException("Ocurrió un error al llamar el servicio de cobros")
                 End Try
                 Await Me.TryLogDetalle(False, $"Se ha solicitado a RalraLor la transacción '{Transaccion}'").ConfigureAwait(False)
                 Await Me.TryLogDetalle(False, $"Guardando transacción solicitada '{Transaccion}'").ConfigureAwait(False)
@@ -100,7 +100,7 @@ Public Class CrearRalraLorServiceTransaccionSolicitud
                     Await Transaccion.Guardar(Connection, False).ConfigureAwait(False)
                 Catch ex As Exception
                     Me.LogExcepcion(True, ex, $"Ocurrió un error inesperado al guardar la transacción solicitada '{Transaccion}'").GetAwaiter.GetResult()
-                    Throw New FaultException(New FaultReason("Ocurrió un error al guardar la transacción solicitada"))
+                    Throw New FaultException("Ocurrió un error al guardar la transacción solicitada")
                 End Try
                 Await Me.TryLogDetalle(False, $"Se ha guardado la transacción solicitada '{Transaccion}'").ConfigureAwait(False)
                 Return New CrearRalraLorServiceTransaccionRespuesta(Transaccion)
