@@ -299,6 +299,27 @@ CREATE TABLE IF NOT EXISTS rucv2 (
   INDEX (Numero)
 );
 
+-- RalraLor V1: the collection transactions each API key asked for.
+CREATE TABLE IF NOT EXISTS broscotransaccion (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  IDAPIKey INT NOT NULL,
+  GUID VARCHAR(36) NOT NULL,
+  FechaCreacion DATETIME NOT NULL,
+  CooperativaDebito SMALLINT NOT NULL,
+  CuentaDebito VARCHAR(50) NULL,
+  NombreDebito VARCHAR(200) NULL,
+  Importe DECIMAL(18,3) NOT NULL,
+  DireccionAprobacion VARCHAR(100) NULL,
+  ApprovalToken VARCHAR(100) NULL,
+  OperationID VARCHAR(100) NULL,
+  SFAToken VARCHAR(100) NULL,
+  SFAType VARCHAR(50) NULL,
+  Estado SMALLINT NOT NULL DEFAULT 0
+);
+
 CREATE USER IF NOT EXISTS 'pelmeria'@'localhost' IDENTIFIED BY 'pelmeria';
 CREATE USER IF NOT EXISTS 'pelmeria'@'127.0.0.1' IDENTIFIED BY 'pelmeria';
 GRANT ALL ON pelmeria.* TO 'pelmeria'@'localhost';

@@ -22,6 +22,7 @@ Module Program
         builder.Services.AddSingleton(Of ArchivosService)()
         builder.Services.AddSingleton(Of BackupsService)()
         builder.Services.AddSingleton(Of UtilidadesHorizonService)()
+        builder.Services.AddSingleton(Of RalraLorService)()
         ' The Principal V1 requests (and those built on them) read their connection and error
         ' handler from these shared settings; a request that fails here reaches the caller as a fault.
         Principal.V1.PrincipalConfiguracion.Conexion = Conexion.BaseDatos
@@ -33,6 +34,10 @@ Module Program
         SifenConsultaRUCClient.SifenConfiguracion.DireccionConsultaRUC = propia & "/sifen/consulta-ruc"
         SifenConsultaRUCClient.SifenConfiguracion.DireccionConsultaDE = propia & "/sifen/consulta"
         SifenConsultaRUCClient.SifenConfiguracion.DireccionListaRUCs = propia & "/rucs.txt"
+        RalraLorClient.DireccionProduccion = propia & "/ralralor-api/"
+        RalraLorClient.DireccionPruebas = propia & "/ralralor-api/"
+        RalraLorClient.ArchivoClavePrivada = If(Environment.GetEnvironmentVariable("RALRALOR_CLAVE_PRIVADA"), IO.Path.Combine(IO.Path.GetTempPath(), "ralralor-clave-privada.pem"))
+        Global.PelmeRia.PCL.RalraLor.V1.RalraLorServiceConfiguracion.Conexion = Conexion.BaseDatos
         Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), "http://127.0.0.1:5080/cotizaciones")
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
@@ -42,7 +47,9 @@ Module Program
         pipeline.UseSoapEndpoint(Of PrincipalService)("/Principal/V1/PrincipalService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of ArchivosService)("/Archivos/V2/ArchivosService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of BackupsService)("/Backups/V2/BackupsService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        pipeline.UseSoapEndpoint(Of RalraLorService)("/RalraLor/V1/RalraLorService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of UtilidadesHorizonService)("/UtilidadesHorizon/V1/UtilidadesHorizonService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        RalraLorApi.Mapear(app)
         app.MapGet("/cotizaciones", New Func(Of IResult)(Function() Results.Content(Cotizaciones.Pagina(), "text/html; charset=utf-8")))
         app.MapGet("/rucs.txt", New Func(Of IResult)(Function() Results.Text(IO.File.ReadAllText(Sifen.Ruta("rucs.txt")), "text/plain; charset=utf-8")))
         app.MapPost("/sifen/consulta-ruc", New Func(Of HttpRequest, Task(Of IResult))(Async Function(r) Results.Content(Sifen.ConsultaRUC(Await New IO.StreamReader(r.Body).ReadToEndAsync()), "text/xml; charset=utf-8")))

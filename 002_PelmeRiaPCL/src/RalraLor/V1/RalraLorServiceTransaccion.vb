@@ -9,6 +9,7 @@ Namespace RalraLor.V1
     ''' Transaction record for the broscotransaccion table. ID = 0 marks a record that has not been
     ''' saved yet.
     ''' </summary>
+    <Runtime.Serialization.DataContract>
     Public Class RalraLorServiceTransaccion
         Inherits RalraLorServiceBaseModel
 #Region "Modelo"
