@@ -320,6 +320,29 @@ CREATE TABLE IF NOT EXISTS broscotransaccion (
   Estado SMALLINT NOT NULL DEFAULT 0
 );
 
+-- The newest RalraLor operations: each client's collection transactions.
+CREATE TABLE IF NOT EXISTS broscotransaccionv2 (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  IDCliente INT NOT NULL,
+  GUID VARCHAR(36) NOT NULL,
+  FechaCreacion DATETIME NOT NULL,
+  CooperativaDebito INT NOT NULL,
+  CuentaDebito VARCHAR(50) NULL,
+  CooperativaCredito INT NOT NULL,
+  CuentaCredito VARCHAR(50) NULL,
+  NombreDebito VARCHAR(200) NULL,
+  Importe DECIMAL(18,3) NOT NULL,
+  DireccionAprobacion VARCHAR(100) NULL,
+  ApprovalToken VARCHAR(100) NULL,
+  OperationID VARCHAR(100) NULL,
+  SFAToken VARCHAR(100) NULL,
+  SFAType VARCHAR(50) NULL,
+  Estado INT NOT NULL DEFAULT 0
+);
+
 CREATE USER IF NOT EXISTS 'pelmeria'@'localhost' IDENTIFIED BY 'pelmeria';
 CREATE USER IF NOT EXISTS 'pelmeria'@'127.0.0.1' IDENTIFIED BY 'pelmeria';
 GRANT ALL ON pelmeria.* TO 'pelmeria'@'localhost';

@@ -50,8 +50,23 @@ Public Class OperacionConfirmarTransaccionRalraLorV1
     ''' </summary>
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaConfirmarTransaccionRalraLorV1)) = Function() Task(Of RespuestaConfirmarTransaccionRalraLorV1).Factory.FromAsync(AddressOf Client.BeginConfirmarTransaccionRalraLorV1, AddressOf Client.EndConfirmarTransaccionRalraLorV1, Me.Request, Nothing)
 
+    ''' <summary>
+    ''' A code already applied reads the operation back from RalraLor instead.
+    ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-
+        Dim Cliente = Await AutenticarClienteAsync(sync, db)
+        Dim transaccion = Await RalraLorTransaccion.DelClienteAsync(sync, db, Cliente, Request.IDTransaccion)
+        Dim operacion As RalraLorTransaction
+        Try
+            operacion = Await RalraLorClient.Instance.CommitOperationAsync(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, transaccion.ApprovalToken, transaccion.OperationID, transaccion.SFAToken, transaccion.SFAType, Request.CodigoAprobacion)
+        Catch ex As FaultException When ex.Message = RalraLorClient.CODIGO_YA_APLICADO
+            operacion = Nothing
+        End Try
+        If operacion Is Nothing Then operacion = Await RalraLorClient.Instance.GetTransactionAsync(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, transaccion.GUID)
+        transaccion.Estado = RalraLorTransaccion.EstadoDe(operacion)
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Transaccion = transaccion.GenerarDTOV1
+        Response.Completed = True
     End Function
 End Class
 

@@ -62,7 +62,18 @@ Public Class OperacionObtenerTransaccionesRalraLorV1
     ''' </summary>
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerTransaccionesRalraLorV1)) = Function() Task(Of RespuestaObtenerTransaccionesRalraLorV1).Factory.FromAsync(AddressOf Client.BeginObtenerTransaccionesRalraLorV1, AddressOf Client.EndObtenerTransaccionesRalraLorV1, Me.Request, Nothing)
 
+    ''' <summary>
+    ''' The client's transactions; with IncluirDeOtrosAPIKeys, an administrator's of every client.
+    ''' </summary>
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
+        Dim Cliente = If(Request.IncluirDeOtrosAPIKeys, Await AutenticarAdministradorAsync(sync, db), Await AutenticarClienteAsync(sync, db))
+        Dim consulta = db.RalraLorTransaccion.Where(Function(t) Request.IncluirDeOtrosAPIKeys OrElse t.IDCliente = Cliente.ID)
+        If Request.IDs IsNot Nothing Then consulta = consulta.Where(Function(t) Request.IDs.Contains(t.ID))
+        If Request.IDDiferentes IsNot Nothing Then consulta = consulta.Where(Function(t) Not Request.IDDiferentes.Contains(t.ID))
+        If Request.CuentaDebito IsNot Nothing Then consulta = consulta.Where(Function(t) t.CuentaDebito = Request.CuentaDebito)
+        consulta = consulta.Where(Function(t) t.CooperativaDebito = CInt(Request.CooperativaDebito))
+        Response.TransaccionList = (Await consulta.ToListAsyncSync(sync)).Select(Function(t) t.GenerarDTOV1).ToList
+        Response.Completed = True
     End Function
 
 End Class

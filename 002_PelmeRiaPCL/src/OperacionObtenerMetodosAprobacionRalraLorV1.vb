@@ -24,7 +24,6 @@ Public Class OperacionObtenerMetodosAprobacionRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerMetodosAprobacionRalraLorV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_13 Then
         Try
             Await AutenticarClienteAsync(sync, db)
 
@@ -37,8 +36,6 @@ Public Class OperacionObtenerMetodosAprobacionRalraLorV1
             Dim approvals As List(Of RalraLorApprovalInfo)
 
             Try
-                Cliente.APIKeyRalralor = "YOUR_RALRALOR_API_KEY"
-                Cliente.AmbientePruebasRalraLor = 0
                 approvals = Await RalraLorClient.Instance.GetApprovalInfos(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, Request.Cooperativa.ObtenerCooperativaRalraLor(), Request.NumeroCuenta).ConfigureAwait(False)
             Catch ex As FaultException
                 LogDetalle(True, db, ex.Message).GetAwaiter().GetResult()
@@ -70,9 +67,6 @@ Public Class OperacionObtenerMetodosAprobacionRalraLorV1
         Catch e As Exception
             Throw
         End Try
-#Else
-        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
-#End If
     End Function
 
 End Class

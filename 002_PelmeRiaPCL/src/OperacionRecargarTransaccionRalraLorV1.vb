@@ -23,53 +23,17 @@ Public Class OperacionRecargarTransaccionRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaRecargarTransaccionRalraLorV1))
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_13 Then
+        Dim Cliente = Await AutenticarClienteAsync(sync, db)
+        Dim transaccion = Await RalraLorTransaccion.DelClienteAsync(sync, db, Cliente, Request.ID)
         Try
-            Await AutenticarClienteAsync(sync, db)
-
-            Dim transaccion As RalraLorTransaccion = Await db.RalraLorTransacciones.Include(Function(b) b.ProductoCliente).Where(Function(t) t.ID = Request.ID).FirstOrDefaultAsync()
-
-            If transaccion Is Nothing Then
-                Throw FaultException(String.Format("No existe la transacción de id {0}", Request.ID))
-            End If
-
-            Await LogDetalle(sync, db, String.Format("Recargando Transacción {0}", Request.ID))
-
-            Try
-                Dim estado As RalraLorJobStatusError = Await RalraLorClient.Instance.GetTransactionStatus(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, transaccion.RequestOperationID)
-
-                If estado.Error.HasError Then
-                    Throw FaultException(estado.Error.Message)
-                End If
-
-                If estado.Status Is Nothing Then
-                    Throw FaultException("Request result not defined")
-                End If
-
-                transaccion.Estado = estado.Status.StatusCode
-
-                db.SaveChanges()
-
-            Catch ex As FaultException
-                LogDetalle(True, db, ex.Message).GetAwaiter().GetResult()
-
-                Throw
-            Catch ex As Exception
-                LogExcepcion(True, db, "Ocurrió un error inesperado al llamar el servicio de RalraLor", ex).GetAwaiter().GetResult()
-                Throw New FaultException("Ocurrió un error inesperado al llamar el servicio de cobros")
-            End Try
-
-            Await RegistrarModificacion(transaccion, db)
-
-            Response.Transaccion = transaccion.GenerarDTOV1()
-
-            Response.Completed = True
-        Catch e As Exception
-            Throw
+            transaccion.Estado = RalraLorTransaccion.EstadoDe(Await RalraLorClient.Instance.GetTransactionAsync(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, transaccion.GUID))
+        Catch ex As FaultException When ex.Message = RalraLorClient.TRANSACCION_NO_EXISTE
+            ' RalraLor doesn't know the operation: it was never made or has been annulled.
+            transaccion.Estado = Principal.V1.PrincipalEnums.RalraLorServiceEstados.Anulado
         End Try
-#Else
-        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
-#End If
+        Await db.SaveChangesAsyncSync(sync)
+        Response.Transaccion = transaccion.GenerarDTOV1
+        Response.Completed = True
     End Function
 
 End Class

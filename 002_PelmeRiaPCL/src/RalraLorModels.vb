@@ -48,6 +48,30 @@ Public Class RalraLorTransaccion
     ''' </summary>
     Public Property Estado As Integer 'AS RalraLorServiceEstados
 
+    ''' <summary>
+    ''' The transaction as the operations answer it.
+    ''' </summary>
+    Public Function GenerarDTOV1() As RalraLorTransaccionDTOV1
+        Return New RalraLorTransaccionDTOV1 With {.ID = ID, .GUID = GUID, .FechaCreacion = FechaCreacion, .CooperativaDebito = CooperativaDebito, .CuentaDebito = CuentaDebito,
+            .NombreDebito = NombreDebito, .Importe = Importe, .DireccionAprobacion = DireccionAprobacion, .Estado = Estado}
+    End Function
+
+    ''' <summary>
+    ''' The client's stored transaction; another client's or a missing one faults.
+    ''' </summary>
+    Public Shared Async Function DelClienteAsync(sync As Boolean, db As PelmeRiaPCLDBContext, cliente As Cliente, id As Integer) As Task(Of RalraLorTransaccion)
+        Dim transaccion = Await db.RalraLorTransaccion.Where(Function(t) t.ID = id AndAlso t.IDCliente = cliente.ID).FirstOrDefaultAsyncSync(sync)
+        If transaccion Is Nothing Then Throw FaultException("Transacción no encontrada")
+        Return transaccion
+    End Function
+
+    ''' <summary>
+    ''' The state RalraLor's status gives: IN_REVIEW is in verification, STARTED (and any other) has its code confirmed.
+    ''' </summary>
+    Public Shared Function EstadoDe(operacion As RalraLorTransaction) As Integer
+        Return If(operacion.Status = "IN_REVIEW", RalraLorServiceEstados.EnVerificacion, RalraLorServiceEstados.CodigoConfirmado)
+    End Function
+
 #Region "Map"
 
     Public Shared Sub Map(modelBuilder As Microsoft.EntityFrameworkCore.ModelBuilder)
@@ -202,7 +226,6 @@ Public Class OperacionObtenerCuentasRalraLorV1
     Public Overrides Property AsyncMethod As Func(Of Task(Of RespuestaObtenerCuentasRalraLorV1)) = Function() Task(Of RespuestaObtenerCuentasRalraLorV1).Factory.FromAsync(Of SolicitudObtenerCuentasRalraLorV1)(AddressOf Client.BeginObtenerCuentasRalraLorV1, AddressOf Client.EndObtenerCuentasRalraLorV1, Me.Request, Nothing)
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-#If ISSUE_13 Then
 
         Dim Cliente As Cliente = Await AutenticarClienteAsync(sync, db)
 
@@ -278,9 +301,6 @@ Public Class OperacionObtenerCuentasRalraLorV1
         ' unset.
         Me.Response.Completed = True
 
-#Else
-        Throw New NotImplementedException("ISSUE_13 RalraLor operations")
-#End If
     End Function
 
 End Class

@@ -49,7 +49,11 @@ Public Class OperacionReenviarCodigoAprobacionRalraLorV1
     Overrides Property AsyncMethod As Func(Of Task(Of RespuestaReenviarCodigoAprobacionRalraLorV1)) = Function() Task(Of RespuestaReenviarCodigoAprobacionRalraLorV1).Factory.FromAsync(AddressOf Client.BeginReenviarCodigoAprobacionRalraLorV1, AddressOf Client.EndReenviarCodigoAprobacionRalraLorV1, Me.Request, Nothing)
 
     Public Overrides Async Function ProcessAsync(sync As Boolean, db As PelmeRiaPCLDBContext) As Task
-
+        Dim Cliente = Await AutenticarClienteAsync(sync, db)
+        Dim transaccion = Await RalraLorTransaccion.DelClienteAsync(sync, db, Cliente, Request.IDTransaccion)
+        Await RalraLorClient.Instance.RetryDeliveryAsync(Cliente.APIKeyRalralor, Cliente.AmbientePruebasRalraLor <> 0, transaccion.ApprovalToken, transaccion.OperationID, transaccion.SFAToken)
+        Response.Transaccion = transaccion.GenerarDTOV1
+        Response.Completed = True
     End Function
 
 End Class

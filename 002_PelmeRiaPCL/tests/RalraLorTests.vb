@@ -80,4 +80,37 @@ Public Class RalraLorTests
         Assert.Equal(PrincipalEnums.RalraLorServiceEstados.CodigoConfirmado, (Await New ConfirmarRalraLorServiceTransaccionSolicitud(transaccion.ID, segundo).Ejecutar(False)).Transaccion.Estado)
     End Function
 
+    Private Shared Comercio As String
+
+    Private Shared Function Servicio(Of T As {IOperation, IServiceOperation})(op As T) As T
+        Return PelmeRiaOperacionesTests.PorServicio(op, Comercio)
+    End Function
+
+    ''' <summary>
+    ''' The newest operations: the merchant's RalraLor data stand on its client.
+    ''' </summary>
+    <Fact>
+    Public Async Function TheNewestOperationsFindCreateConfirmResendReloadAndList() As Task
+        Dim apiKey = OperacionLocalTests.CrearCliente()
+        OperacionLocalTests.Ejecutar("UPDATE cliente SET APIKeyRalralor = 'clave-comercio-ralralor', CooperativaRalraLor = 0, NumeroCuentaRalraLor = '123456', " &
+                                     "NumeroDocumentoRalraLor = '80012345', TipoDocumentoRalraLor = 'RUC', NombreMiembroRalraLor = 'COMERCIAL DEL ESTE S.A.' WHERE APIKey = @p0", apiKey)
+        Comercio = apiKey
+
+        Assert.Equal(CuentaPagador, (Await Servicio(New SolicitudObtenerCuentasRalraLorV1 With {.Cooperativa = Cooperativa, .RUCCI = "1234567"}.Operacion()).ExecuteAsync()).CuentaList.Single.Numero)
+        Dim metodo = (Await Servicio(New SolicitudObtenerMetodosAprobacionRalraLorV1 With {.Cooperativa = Cooperativa, .NumeroCuenta = CuentaPagador}.Operacion()).ExecuteAsync()).MetodoAprobacionList.Single
+        Dim creada = (Await Servicio(New SolicitudCrearTransaccionRalraLorV1 With {.Cooperativa = Cooperativa, .NumeroCuenta = CuentaPagador, .Importe = 70000, .MetodoAprobacion = metodo}.Operacion()).ExecuteAsync()).Transaccion
+        Dim primero = Await Codigo()
+        Await Servicio(New SolicitudReenviarCodigoAprobacionRalraLorV1 With {.IDTransaccion = creada.ID}.Operacion()).ExecuteAsync()
+        Dim incorrecto = Await Assert.ThrowsAnyAsync(Of FaultException)(Function() Servicio(New SolicitudConfirmarTransaccionRalraLorV1 With {.IDTransaccion = creada.ID, .CodigoAprobacion = primero}.Operacion()).ExecuteAsync())
+        Dim confirmada = (Await Servicio(New SolicitudConfirmarTransaccionRalraLorV1 With {.IDTransaccion = creada.ID, .CodigoAprobacion = Await Codigo()}.Operacion()).ExecuteAsync()).Transaccion
+        OperacionLocalTests.Ejecutar("UPDATE broscotransaccionv2 SET Estado = 0 WHERE ID = @p0", creada.ID)
+        Dim recargada = (Await Servicio(New SolicitudRecargarTransaccionRalraLorV1 With {.ID = creada.ID}.Operacion()).ExecuteAsync()).Transaccion
+        Dim lista = (Await Servicio(New SolicitudObtenerTransaccionesRalraLorV1 With {.IDs = {creada.ID}.ToList, .CooperativaDebito = Cooperativa}.Operacion()).ExecuteAsync()).TransaccionList
+
+        Assert.Equal(CInt(PrincipalEnums.RalraLorServiceEstados.Solicitado), creada.Estado)
+        Assert.Equal("Código incorrecto", incorrecto.Message)
+        Assert.Equal({CInt(PrincipalEnums.RalraLorServiceEstados.CodigoConfirmado), CInt(PrincipalEnums.RalraLorServiceEstados.CodigoConfirmado)}, {confirmada.Estado, recargada.Estado})
+        Assert.Equal(70000D, lista.Single.Importe)
+    End Function
+
 End Class

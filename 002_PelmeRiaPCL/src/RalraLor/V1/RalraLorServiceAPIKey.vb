@@ -59,7 +59,7 @@ Namespace RalraLor.V1
                 ' placeholders.
                 For i As Integer = 1 To cmd.Parameters.Count
                     cmd.CommandText &= If(i = 1, "INSERT INTO broscoservice_apikey (", ", ") &
-                    $"{cmd.Parameters.Item(i - 1).ParameterName}" &
+                    $"`{cmd.Parameters.Item(i - 1).ParameterName}`" &
                     If(i <> cmd.Parameters.Count, "", ")")
                 Next
                 For i As Integer = 1 To cmd.Parameters.Count
@@ -74,7 +74,7 @@ Namespace RalraLor.V1
                 cmd.Parameters.AddWithValue("FH_Modificacion", FHModificacion)
                 For i As Integer = 1 To cmd.Parameters.Count
                     cmd.CommandText &= If(i = 1, "UPDATE broscoservice_apikey SET ", ", ") &
-                        $"{cmd.Parameters.Item(i - 1).ParameterName} = ?{cmd.Parameters(i - 1).ParameterName}" &
+                        $"`{cmd.Parameters.Item(i - 1).ParameterName}` = ?{cmd.Parameters(i - 1).ParameterName}" &
                         If(i <> cmd.Parameters.Count, "", " WHERE ID = ?ID")
                 Next
                 ' Added after the SET loop so ID appears only in the WHERE clause and is never
