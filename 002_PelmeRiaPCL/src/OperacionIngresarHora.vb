@@ -28,7 +28,6 @@ Public Class OperacionIngresarHora
     End Sub
 
     Public Overrides Async Function ProcesarAsync(ByVal [sync] As Boolean) As Task
-#If ISSUE_14 Then
         Dim _Titulo = ObtenerPeticionTitulo.Asignar(Me).Texto
         ' A null initial time falls back to 12:00; its 1/1/0001 date part is irrelevant because
         ' only Hour and Minute are read.
@@ -49,15 +48,12 @@ Public Class OperacionIngresarHora
         ' An hour and minute that cannot form a time are reported as "Hora inválida" instead of
         ' letting the exception escape.
         Try
-            Respuesta.Hora.ConHora(hora, minuto, 0)
+            Respuesta.Hora = Respuesta.Hora.ConHora(hora, minuto, 0)
         Catch
             Falta("Hora inválida")
         End Try
 
         Respuesta.Completado = True
-#Else
-        Throw New NotImplementedException("ISSUE_14 V1 date/time operations")
-#End If
     End Function
 
 

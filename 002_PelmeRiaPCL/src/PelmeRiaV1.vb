@@ -179,7 +179,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Fecha
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Sub PedirFecha(ByRef pFecha As Date, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pModificadores As Action(Of PeticionFechaV1) = Nothing)
         Dim mPeticion = PeticionFecha(pOperacion, pPrompt)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
@@ -196,7 +195,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Hora
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Sub PedirHora(ByRef pHora As Date, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pModificadores As Action(Of PeticionHoraV1) = Nothing)
         Dim mPeticion = PeticionHora(pOperacion, pPrompt)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
@@ -220,7 +218,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Número
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pNumero As Decimal, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionNumeroV1.Preset = PeticionNumeroV1.Preset.EnteroPositivoObligatorio, Optional pModificadores As Action(Of PeticionNumeroV1) = Nothing) As Decimal
         ' The request is built with the default preset and then given pPreset. Modifiers run after
         ' the preset and before the current value is applied.
@@ -233,7 +230,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Número
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pNumero As Integer, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionNumeroV1.Preset = PeticionNumeroV1.Preset.EnteroPositivoObligatorio, Optional pModificadores As Action(Of PeticionNumeroV1) = Nothing) As Integer
         ' CInt rounds to the nearest even number, so 2.5 becomes 2 and 3.5 becomes 4. It throws an
         ' OverflowException when the decimal is outside the Integer range.
@@ -254,7 +250,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Textos
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function PedirLista(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As List(Of T)
         Dim ObjetosSeleccionados As List(Of T) = Nothing
         Return PedirLista(ObjetosSeleccionados, pOperacion, pObjetos, pPrompt, pPreset, pPropiedadTexto, pModificadores)
@@ -262,7 +257,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Textos
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function PedirLista(Of T)(ByRef pObjetosSeleccionados As List(Of T), pOperacion As IOperacionV1, pObjetos As List(Of T), pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextosV1) = Nothing) As List(Of T)
         ' Without a text selector each object is shown through its ToString, so objects with equal
         ' ToString output cannot be told apart in the selection.
@@ -290,7 +284,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Texto
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(pOpciones As List(Of String), pOperacion As IOperacionV1, pPrompt As String, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As String
         Dim mPeticion = PeticionSeleccionarTexto(pOperacion, pPrompt, pOpciones)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)
@@ -300,7 +293,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Objeto
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As T
         Dim ObjetoSeleccionado As T = Nothing
         Return Pedir(ObjetoSeleccionado, pOperacion, pObjetos, pPrompt, pPropiedadTexto, pModificadores)
@@ -308,7 +300,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Objeto
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(Of T)(ByRef pObjetoSeleccionado As T, pOperacion As IOperacionV1, pObjetos As List(Of T), pPrompt As String, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As T
         ' Without a text selector each object is shown through its ToString. For base models that
         ' gives "Display (ID n)", so two items that share a Display still differ by ID.
@@ -351,7 +342,6 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide texto
     ''' </summary>
-    <Runtime.CompilerServices.Extension>
     Function Pedir(ByRef pTexto As String, pOperacion As IOperacionV1, ByVal pPrompt As String, Optional pPreset As PeticionTextoV1.Preset = PeticionTextoV1.Preset.AgrandarObligatorio, Optional pModificadores As Action(Of PeticionTextoV1) = Nothing) As String
         Dim mPeticion = PeticionTexto(pOperacion, pPrompt, PeticionTextoV1.Preset.AgrandarObligatorio).ConPreset(pPreset)
         If pModificadores IsNot Nothing Then Call pModificadores(mPeticion)

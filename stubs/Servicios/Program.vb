@@ -23,6 +23,7 @@ Module Program
         builder.Services.AddSingleton(Of BackupsService)()
         builder.Services.AddSingleton(Of UtilidadesHorizonService)()
         builder.Services.AddSingleton(Of RalraLorService)()
+        builder.Services.AddSingleton(Of UtilidadesService)()
         ' The Principal V1 requests (and those built on them) read their connection and error
         ' handler from these shared settings; a request that fails here reaches the caller as a fault.
         Principal.V1.PrincipalConfiguracion.Conexion = Conexion.BaseDatos
@@ -38,6 +39,12 @@ Module Program
         RalraLorClient.DireccionPruebas = propia & "/ralralor-api/"
         RalraLorClient.ArchivoClavePrivada = If(Environment.GetEnvironmentVariable("RALRALOR_CLAVE_PRIVADA"), IO.Path.Combine(IO.Path.GetTempPath(), "ralralor-clave-privada.pem"))
         Global.PelmeRia.PCL.RalraLor.V1.RalraLorServiceConfiguracion.Conexion = Conexion.BaseDatos
+        ' The directory of services this host answers, from here: its own addresses.
+        Utilidades.V1.Configuracion.Conexion = Conexion.BaseDatos
+        Principal.V1.Aplicacion.InformacionGlobal = New Utilidades.V1.InformacionGlobal With {
+            .DireccionPrincipalV1 = propia & "/Principal/V1/PrincipalService.svc", .DireccionArchivosV2 = propia & "/Archivos/V2/ArchivosService.svc",
+            .DireccionBackupsV2 = propia & "/Backups/V2/BackupsService.svc", .DireccionUtilidadesHorizonV1 = propia & "/UtilidadesHorizon/V1/UtilidadesHorizonService.svc",
+            .DireccionRalraLorV1 = propia & "/RalraLor/V1/RalraLorService.svc"}
         Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), "http://127.0.0.1:5080/cotizaciones")
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
@@ -47,6 +54,7 @@ Module Program
         pipeline.UseSoapEndpoint(Of PrincipalService)("/Principal/V1/PrincipalService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of ArchivosService)("/Archivos/V2/ArchivosService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of BackupsService)("/Backups/V2/BackupsService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
+        pipeline.UseSoapEndpoint(Of UtilidadesService)("/Utilidades/V1/UtilidadesService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of RalraLorService)("/RalraLor/V1/RalraLorService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         pipeline.UseSoapEndpoint(Of UtilidadesHorizonService)("/UtilidadesHorizon/V1/UtilidadesHorizonService.svc", New SoapEncoderOptions(), SoapSerializer.DataContractSerializer)
         RalraLorApi.Mapear(app)
