@@ -18,6 +18,7 @@ mysqladmin -uroot status >/dev/null 2>&1 || service mariadb start
 for i in $(seq 1 30); do mysqladmin -uroot status >/dev/null 2>&1 && break; sleep 1; done
 mysql -uroot < 002_PelmeRiaPCL/sql/pelmeria.sql
 mysql -uroot < 001_HorizonLauncher/sql/horizon.sql
+mysql -uroot < 002_PelmeRiaPCL/sql/horizon-erp.sql
 dotnet build stubs/Servicios/Servicios.vbproj
 dotnet build 001_HorizonLauncher/src/HorizonLauncher.vbproj
 dotnet stubs/Servicios/bin/Debug/net10.0/Servicios.dll --urls http://127.0.0.1:5080 &

@@ -82,7 +82,14 @@ Public NotInheritable Class EncriptacionTexto
 
 				Using cd As ICryptoTransform = rijndael.CreateDecryptor(CType(_clave.Clone, Byte()), CType(_claveInicializacion.Clone, Byte()))
 					Using cs As New CryptoStream(msDesencriptado, cd, CryptoStreamMode.Read)
-						cs.Read(arrTextoDesencriptado, 0, arrTextoDesencriptado.Length)
+						' A read may return less than asked (one block at a time on .NET), so it is repeated
+						' until the stream ends.
+						Dim leidos = 0
+						Dim cantidad As Integer
+						Do
+							cantidad = cs.Read(arrTextoDesencriptado, leidos, arrTextoDesencriptado.Length - leidos)
+							leidos += cantidad
+						Loop While cantidad > 0
 					End Using
 				End Using
 			End Using

@@ -26,12 +26,14 @@ Public Class MedidorTiempo
         _ultimaMedicion = ahora
 
         Dim ms = tiempoDesdeUltimaMedida.TotalMilliseconds
+        If ms >= _logearAPartirDeMS Then Trace.WriteLine($"{_texto} {pTexto}: {ms:0} ms")
 
     End Sub
 
     Public Sub FinalizarMedida()
         ' Measured from construction, independent of any Medir calls.
         Dim MSTotal = (DateTime.Now - _inicio)
+        If MSTotal.TotalMilliseconds >= _logearAPartirDeMS Then Trace.WriteLine($"{_texto}: {MSTotal.TotalMilliseconds:0} ms en total")
     End Sub
 
 End Class

@@ -53,13 +53,13 @@ Public Class NumeroComprobante13Digitos
             Dim numero = ""
             ' Fewer than three hyphen parts make Split(...)(2) throw IndexOutOfRangeException.
             numero = String.Format("{0}{1}", pNumeroComprobante.Split("-")(2), numero)
-            ' Padding applies to the accumulated string, not to each part. Full-width parts
-            ' like "001-002-0000345" reach exactly 13 digits and split back unchanged.
-            While numero.Length < 3
+            ' Each part is padded as it is added from the right: the receipt to 7 digits, with the
+            ' point to 10, with the establishment to 13, so "1-2-345" gives "001-002-0000345".
+            While numero.Length < 7
                 numero = String.Format("0{0}", numero)
             End While
             numero = String.Format("{0}{1}", pNumeroComprobante.Split("-")(1), numero)
-            While numero.Length < 6
+            While numero.Length < 10
                 numero = String.Format("0{0}", numero)
             End While
             numero = String.Format("{0}{1}", pNumeroComprobante.Split("-")(0), numero)

@@ -113,12 +113,23 @@ Public Module OperationExtensions
     End Function
     <System.Runtime.CompilerServices.Extension()>
     Async Function AssignAsync(Of T As Input)(ByVal input As T, ByVal sync As Boolean, Optional ByVal responded As Boolean = False) As Task(Of T)
-        ' Appends a container on every call without checking the identifier, then checks the
-        ' group's form prompt again.
-        input.InputGroup.InputContainers.Add(input.CreateInputContainer)
+        ' Every input of the form gets its container once, so an answer to any of them finds one,
+        ' then the form prompt is checked again.
+        input.InputGroup.FormPrompt.AgregarContenedores()
         Await input.InputGroup.FormPrompt.AssignPromptAsync(sync, responded)
         Return input
     End Function
+    ''' <summary>
+    ''' Adds the container of each input of the form that has none yet.
+    ''' </summary>
+    <System.Runtime.CompilerServices.Extension()>
+    Friend Sub AgregarContenedores(formulario As FormPrompt)
+        For Each grupo In formulario.InputGroups
+            For Each entrada In grupo.Inputs.Where(Function(i) Not grupo.InputContainers.Any(Function(c) Equals(c.Identifier, i.Identifier)))
+                grupo.InputContainers.Add(entrada.CreateInputContainer)
+            Next
+        Next
+    End Sub
     <System.Runtime.CompilerServices.Extension()>
     Public Function WithConnection(Of T As IServiceOperation)(ByVal operation As T, ByVal connection As String) As T
         operation.Connection = connection

@@ -30,11 +30,7 @@ Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicit
   ''' answers.
   ''' </summary>
   Public Async Function PedirFormularioAsync(sync As Boolean, formulario As FormPrompt) As Task
-    For Each grupo In formulario.InputGroups
-      For Each entrada In grupo.Inputs
-        grupo.InputContainers.Add(entrada.CreateInputContainer)
-      Next
-    Next
+    formulario.AgregarContenedores()
     Await formulario.AssignPromptAsync(sync)
     HandlePrompts()
   End Function
