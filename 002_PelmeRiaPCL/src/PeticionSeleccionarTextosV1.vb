@@ -54,10 +54,10 @@ Public Class PeticionSeleccionarTextosV1
 
 
     ''' <summary>
-    ''' The answer's Textos are not copied and nothing is checked here, so Falta is never set
-    ''' and Textos keeps the value sent to the client.
+    ''' The answer's Textos are copied; nothing is checked here, so Falta is never set.
     ''' </summary>
     Overrides Sub PreprocesarRespuesta(ByVal pPeticionRespuesta As PeticionSeleccionarTextosV1)
+        Textos = pPeticionRespuesta.Textos
     End Sub
 
     Overrides Sub ProcesarRespuesta(ByVal pResponsePrompt As PeticionSeleccionarTextosV1)

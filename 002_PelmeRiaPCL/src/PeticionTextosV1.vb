@@ -36,10 +36,10 @@ Public Class PeticionTextosV1
     End Sub
 
     ''' <summary>
-    ''' Nothing from the answer is copied or checked here, so Falta is never set and Textos
-    ''' keeps whatever it already held.
+    ''' The answer's Textos are copied; nothing is checked here, so Falta is never set.
     ''' </summary>
     Overrides Sub PreprocesarRespuesta(ByVal pPeticionRespuesta As PeticionTextosV1)
+        Textos = pPeticionRespuesta.Textos
     End Sub
 
 End Class

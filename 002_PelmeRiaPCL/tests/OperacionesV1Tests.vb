@@ -14,6 +14,10 @@ Public Class OperacionesV1Tests
                            Dim peticion = PeticionNumeroV1.Deserializar(contenedor.Peticion)
                            peticion.Numero = valores(peticion.Prompt)
                            contenedor.Peticion = peticion.Serializar
+                       ElseIf contenedor.Nombre = NameOf(PeticionSeleccionarTextosV1) Then
+                           Dim peticion = PeticionSeleccionarTextosV1.Deserializar(contenedor.Peticion)
+                           peticion.Textos = peticion.Opciones.Where(Function(o) valores.ContainsKey(o)).ToList
+                           contenedor.Peticion = peticion.Serializar
                        ElseIf contenedor.Nombre = NameOf(PeticionOpcionesV1) Then
                            Dim peticion = PeticionOpcionesV1.Deserializar(contenedor.Peticion)
                            If peticion.Falta IsNot Nothing Then Return Task.FromResult(IOperacionV1.RespuestaProcesarPromptCollection.Erroneo)
@@ -26,7 +30,7 @@ Public Class OperacionesV1Tests
     End Function
 
     Private Shared Function Preparar(Of T As {IOperacionV1})(operacion As T, valores As Dictionary(Of String, Decimal)) As T
-        operacion.Solicitud.PeticionesImplementadas = {NameOf(PeticionNumeroV1), NameOf(PeticionOpcionesV1)}.ToList
+        operacion.Solicitud.PeticionesImplementadas = {NameOf(PeticionNumeroV1), NameOf(PeticionOpcionesV1), NameOf(PeticionSeleccionarTextosV1)}.ToList
         operacion.ProcesadorFormulario = Responder(valores)
         Return operacion
     End Function
@@ -48,6 +52,28 @@ Public Class OperacionesV1Tests
 
         Assert.True(hora.Completado)
         Assert.Equal((17, 45), (hora.Hora.Hour, hora.Hora.Minute))
+    End Sub
+
+    ''' <summary>
+    ''' An operation that has the user choose branches from a list.
+    ''' </summary>
+    Private Class OperacionElegirSucursales
+        Inherits OperacionLocalV1
+        Public Elegidas As List(Of String)
+        Public Overrides Async Function ProcesarAsync(sync As Boolean) As Task
+            Elegidas = PedirLista({"Centro", "Norte", "Sur"}.ToList, Me, "Sucursales")
+            ProcesarPeticionesAsignadas()
+            Respuesta.Completado = True
+            Await Task.CompletedTask
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub AListChoiceKeepsTheChosenTexts()
+        Dim operacion = Preparar(New OperacionElegirSucursales, New Dictionary(Of String, Decimal) From {{"Norte", 0}, {"Sur", 0}})
+        operacion.Ejecutar()
+
+        Assert.Equal({"Norte", "Sur"}, operacion.Elegidas)
     End Sub
 
 End Class
