@@ -45,7 +45,7 @@ Module Program
             .DireccionPrincipalV1 = propia & "/Principal/V1/PrincipalService.svc", .DireccionArchivosV2 = propia & "/Archivos/V2/ArchivosService.svc",
             .DireccionBackupsV2 = propia & "/Backups/V2/BackupsService.svc", .DireccionUtilidadesHorizonV1 = propia & "/UtilidadesHorizon/V1/UtilidadesHorizonService.svc",
             .DireccionRalraLorV1 = propia & "/RalraLor/V1/RalraLorService.svc"}
-        Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), "http://127.0.0.1:5080/cotizaciones")
+        Principal.V1.PrincipalConfiguracion.DireccionCotizaciones = If(Environment.GetEnvironmentVariable("PELMERIA_COTIZACIONES"), propia & "/cotizaciones")
         Principal.V1.Aplicacion.ExcepcionHandler = Function(solicitud, ex, sync) Task.FromException(Of Boolean)(ex)
         Dim app = builder.Build()
         ' WebApplication is both an application and an endpoint builder: the application form is meant.
