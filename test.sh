@@ -7,7 +7,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export DEBIAN_FRONTEND=noninteractive MONO_IOMAP=all
 missing=""
-for p in mono-devel mariadb-server xvfb xauth; do
+for p in mono-devel mariadb-server xvfb xauth xdotool; do
   dpkg -s "$p" >/dev/null 2>&1 || missing="$missing $p"
 done
 if [ -n "$missing" ]; then
@@ -26,14 +26,11 @@ servicios=$!
 trap 'kill $servicios' EXIT
 for i in $(seq 1 60); do (exec 3<>/dev/tcp/127.0.0.1/5080) 2>/dev/null && break; sleep 1; done
 if [ "${1:-}" = start ]; then
-  mysql -uroot < stubs/datos-ejemplo.sql
   # The sample version's program, Horizon.Principal.exe, is the stand-in, stored in the file service.
   dotnet build stubs/HorizonPrincipal/HorizonPrincipal.vbproj
   exe=stubs/HorizonPrincipal/bin/Debug/net48/Horizon.Principal.exe
-  suma=$(md5sum "$exe" | cut -d' ' -f1)
-  mysql -uroot pelmeria -e "UPDATE versionhorizonarchivo SET Checksum = '$suma' WHERE ID = 1;
-    REPLACE INTO archivo (ID, Nombre, Checksum, EsCompleto) VALUES (1, 'Horizon.Principal.exe', '$suma', 1);
-    REPLACE INTO partearchivo (ID, IDArchivo, Orden, Bytes) VALUES (1, 1, 0, 0x$(od -An -v -tx1 "$exe" | tr -d ' \n'))"
+  mysql -uroot pelmeria -e "SET @suma = '$(md5sum "$exe" | cut -d' ' -f1)', @programa = 0x$(od -An -v -tx1 "$exe" | tr -d ' \n');
+    SOURCE stubs/datos-ejemplo.sql"
   (cd 001_HorizonLauncher/src/bin/Debug/net48 && mono HorizonLauncher.exe)
   exit
 fi

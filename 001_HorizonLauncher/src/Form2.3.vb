@@ -18,9 +18,10 @@ Partial Public Class Form2
     End Sub
 
     ''' <summary>
-    ''' Every service call goes to the address the settings name.
+    ''' Every service call goes to the address the settings name. The load runs once the window is
+    ''' shown: under Mono a form disabled (PopupCargando) before it is first shown takes no input again.
     ''' </summary>
-    Private Async Sub Form2_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Async Sub Form2_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         HorizonLauncherAplicacion.Instance.MainForm = Me
         HorizonLauncherAplicacion.Instance.LabelEstado = LabelEstado
         LeerAjustes()

@@ -38,9 +38,29 @@ Public Class AccionesTests
         Return CType(form.WebView21.Controls(id), TextBox)
     End Function
 
+    ''' <summary>
+    ''' The settings as the launcher's first start finds them: none saved. Under Mono the saved
+    ''' user settings are the newest user.config in the user's local data.
+    ''' </summary>
+    Private Shared Sub PrimerInicio()
+        Ajustes.Save()
+        Dim guardados = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)).GetFiles("user.config", IO.SearchOption.AllDirectories)
+        guardados.OrderBy(Function(f) f.LastWriteTimeUtc).Last.Delete()
+        Ajustes.Reload()
+    End Sub
+
+    ''' <summary>
+    ''' The settings the next start reads: a new settings object reads the saved ones.
+    ''' </summary>
+    Private Shared Function SiguienteInicio() As String()
+        Dim siguiente As New Global.Horizon.Launcher.My.MySettings
+        Return {siguiente.Servidor, siguiente.Puerto, siguiente.BaseDatosPrincipal, siguiente.MantenerAbierto.ToString}
+    End Function
+
     <Fact>
     Public Sub ApplyStoresTheTypedSettingsAndReloads()
         InicioTests.PrepararDatos()
+        PrimerInicio()
         Using form = InicioTests.Abrir()
             Try
                 Entrada(form, "server").Text = "localhost"
@@ -48,15 +68,14 @@ Public Class AccionesTests
 
                 Assert.Empty(Pulsar(form, "btn-apply"))
 
-                Assert.Equal("localhost", Ajustes.Servidor)
+                Assert.Equal({"localhost", "3306", "horizon", "False"}, SiguienteInicio())
                 Assert.Equal("localhost", HorizonLauncherAplicacion.Instance.Servidor)
                 Assert.NotSame(html, form.WebView21.Html)
                 Assert.Contains("value=""localhost""", form.WebView21.Html)
 
                 Entrada(form, "server").Text = "servidor-inexistente.invalid"
                 Assert.Contains("Problema con la conexión al servidor", Pulsar(form, "btn-apply"))
-                Ajustes.Reload()
-                Assert.Equal("servidor-inexistente.invalid", Ajustes.Servidor)
+                Assert.Equal("servidor-inexistente.invalid", SiguienteInicio()(0))
                 Assert.Equal("servidor-inexistente.invalid", Entrada(form, "server").Text)
             Finally
                 Ajustes.Reset()
@@ -64,22 +83,37 @@ Public Class AccionesTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The launcher started as its Sub Main starts it; its check box clicked with the X server's
+    ''' pointer, as a user clicks (Debian's xdotool).
+    ''' </summary>
     <Fact>
     Public Sub KeepOpenTogglesOncePerClickAndIsKept()
         InicioTests.PrepararDatos()
-        Using form = InicioTests.Abrir()
-            Try
-                Dim antes = HorizonLauncherAplicacion.Instance.MantenerAbierto
+        PrimerInicio()
+        Dim form As New Form2
+        Dim clic As Process = Nothing
+        Dim limite = Date.Now.AddSeconds(30)
+        Dim reloj As New Timer With {.Interval = 200}
+        AddHandler reloj.Tick, Sub()
+                                   Dim casilla = form.WebView21.Controls("keepOpen")
+                                   If clic Is Nothing AndAlso casilla IsNot Nothing AndAlso form.Enabled Then
+                                       Dim punto = casilla.PointToScreen(New Drawing.Point(casilla.Width \ 2, casilla.Height \ 2))
+                                       clic = Process.Start("xdotool", $"mousemove {punto.X} {punto.Y} click 1")
+                                       limite = Date.Now.AddSeconds(2)
+                                   End If
+                                   If Date.Now > limite Then form.Close()
+                               End Sub
+        reloj.Start()
+        Try
+            Application.Run(form)
 
-                Pulsar(form, "keepOpen")
-
-                Assert.Equal(Not antes, HorizonLauncherAplicacion.Instance.MantenerAbierto)
-                Ajustes.Reload()
-                Assert.Equal(Not antes, Ajustes.MantenerAbierto)
-            Finally
-                Ajustes.Reset()
-            End Try
-        End Using
+            Assert.True(HorizonLauncherAplicacion.Instance.MantenerAbierto)
+            Assert.Equal({"127.0.0.1", "3306", "horizon", "True"}, SiguienteInicio())
+        Finally
+            reloj.Stop()
+            Ajustes.Reset()
+        End Try
     End Sub
 
     <Fact>
