@@ -205,10 +205,10 @@ Public Class Cliente
             Do While If(sync, dr.Read, Await dr.ReadAsync)
                 Dim o As New Cliente With {.ID = dr.GetInt32(0), .FH_Creacion = dr.GetDateTime(1), .RStatus = 1}
                 If Not dr.IsDBNull(2) Then o.FH_Modificacion = dr.GetDateTime(2)
+                ' A NULL column reads as Nothing, not as the constructor's default.
                 For n = 0 To Columnas.Length - 1
-                    If dr.IsDBNull(n + 3) Then Continue For
                     Dim propiedad = GetType(Cliente).GetProperty(Columnas(n))
-                    propiedad.SetValue(o, Convert.ChangeType(dr.GetValue(n + 3), If(Nullable.GetUnderlyingType(propiedad.PropertyType), propiedad.PropertyType)))
+                    propiedad.SetValue(o, If(dr.IsDBNull(n + 3), Nothing, Convert.ChangeType(dr.GetValue(n + 3), If(Nullable.GetUnderlyingType(propiedad.PropertyType), propiedad.PropertyType))))
                 Next
                 lista.Add(o)
             Loop

@@ -19,13 +19,13 @@ Public Class OperacionObtenerTipoCambioV2
         Dim TipoCambio As TipoCambio = (Await db.TipoCambio.ToListAsync)?.FindAll(Function(tc As TipoCambio) tc.Moneda = Moneda AndAlso tc.Fecha.Date = Request.Fecha.Date)?.LastOrDefault
         If TipoCambio Is Nothing Then
             ' The caller is the client of the API key; the rate is read as Principal.V1 reads it,
-            ' from the published page, which also stores it.
+            ' from the published page, which also stores it. A failure there leaves no rate.
             Dim Cliente As Cliente = Await AutenticarClienteAsync(sync, db)
             If Cliente Is Nothing Then
                 Throw New Exception("No se ha encontrado Cliente")
             Else
                 Dim Obtenido = Await New Principal.V1.ObtenerTipoCambioSolicitud(Moneda, Request.Fecha) With {
-                    .Conexion = Connection, .ExcepcionHandler = Function(s, ex, sy) Task.FromException(Of Boolean)(ex)}.Ejecutar(sync)
+                    .Conexion = Connection, .ExcepcionHandler = Function(s, ex, sy) Task.FromResult(False)}.Ejecutar(sync)
                 Dim UltimoTipoCambio As TipoCambioDTOV2 = Obtenido.TipoCambio?.ToDTO
                 If UltimoTipoCambio IsNot Nothing Then
                     TipoCambio = (Await db.TipoCambio.ToListAsync)?.FindAll(Function(tc As TipoCambio) tc.Moneda = Moneda AndAlso tc.Fecha.Date = UltimoTipoCambio.Fecha.Date)?.LastOrDefault

@@ -209,10 +209,15 @@ Public Module PelmeRiaPCLExtensions
     End Function
 
     ''' <summary>
-    ''' Takes pOrigen's values into pThis, which is returned.
+    ''' Takes pOrigen's values into pThis, which is returned. Of a data contract only its data
+    ''' members are taken: the others never travel, so the stored record (pThis) keeps them.
     ''' </summary>
     <Extension> Public Function CopiarDe(Of T As Class)(pThis As T, pOrigen As T) As T
-        Return pOrigen.Copiar(pThis)
+        Dim contrato = pOrigen.GetType.IsDefined(GetType(DataContractAttribute), False)
+        For Each propiedad In pOrigen.GetType.GetProperties.Where(Function(p) p.CanRead AndAlso p.CanWrite AndAlso p.GetIndexParameters.Length = 0)
+            If Not contrato OrElse propiedad.IsDefined(GetType(DataMemberAttribute), True) Then propiedad.SetValue(pThis, propiedad.GetValue(pOrigen))
+        Next
+        Return pThis
     End Function
 
     ''' <summary>

@@ -43,6 +43,8 @@ Public Class BackupsTests
         Assert.Equal("No se puede borrar una unidad control si todavia existen unidades control relacionadas",
                      Await PrincipalTests.Falla(Function() New Backups.V2.GuardarUnidadControlSolicitud(padre).Ejecutar(False)))
         Assert.Equal(1, CInt(PrincipalTests.Leer("SELECT RStatus FROM unidadcontrol WHERE ID = @p0", padre.ID)))
+        Assert.StartsWith("No se ha podido encontrar el objeto UnidadControl",
+                          Await PrincipalTests.Falla(Function() GuardarUnidad(New Backups.V2.UnidadControl With {.ID = Integer.MaxValue, .Direccion = "Datos"})))
     End Function
 
     <Fact>

@@ -54,6 +54,9 @@ Public Class PrincipalTests
 
         Assert.Equal(id, CInt(Leer("SELECT IDCliente FROM token WHERE GUID = @p0 AND RStatus = 1", Aplicacion.DatosSolicitud.Token)))
         Assert.NotEmpty(CStr(Leer("SELECT APIKey FROM cliente WHERE ID = @p0", id)))
+        ' The first login creates the network password; the client's NULL columns stay NULL.
+        Assert.NotEmpty(CStr(Leer("SELECT ContraseniaRedEncoded FROM cliente WHERE ID = @p0", id)))
+        Assert.Equal(1, CInt(Leer("SELECT DireccionActualizacion IS NULL AND ServidorBD IS NULL AND ContraseniaBD IS NULL FROM cliente WHERE ID = @p0", id)))
         Dim descripcion = "logear " & Guid.NewGuid.ToString("N")
         Await New LogearSolicitud(Principal.V1.Log.NivelLog.Informacion, descripcion).Ejecutar(False)
         Assert.Equal(id, CInt(Leer("SELECT IDCliente FROM log WHERE Descripcion = @p0", descripcion)))
@@ -174,9 +177,12 @@ Public Class PrincipalTests
         Dim id = Await Entrar(administrador:=True)
         Dim clave = Guid.NewGuid.ToString("N")
         Dim apiKey = (Await New GuardarAPIKeySolicitud(New APIKey With {.Nombre = "Integración", .APIKey = clave, .IDCliente = id}).Ejecutar(False)).APIKey
-        Dim ralraLor = (Await New GuardarRalraLorAPIKeySolicitud(New RalraLorAPIKey With {.Nombre = "Cobros", .Key = clave, .APIKeyRalraLor = "k"}).Ejecutar(False)).APIKey
+        Dim ralraLorID = OperacionLocalTests.Ejecutar("INSERT INTO broscoapikey (Nombre, `Key`, APIKeyRalraLor) VALUES ('Cobros', @p0, 'rk4-cobros')", clave)
+        Dim ralraLor = (Await New ObtenerRalraLorAPIKeysSolicitud With {.IDs = {ralraLorID}.ToList}.Ejecutar(False)).APIKeys.Single
         ralraLor.Nombre = "Cobros en línea"
         Await New GuardarRalraLorAPIKeySolicitud(ralraLor).Ejecutar(False)
+        ' The RalraLor credential doesn't travel; the save keeps the stored one.
+        Assert.Equal("rk4-cobros", CStr(Leer("SELECT APIKeyRalraLor FROM broscoapikey WHERE ID = @p0", ralraLorID)))
 
         Aplicacion.DatosSolicitud.Token = Nothing
         Assert.Equal(apiKey.ID, (Await New ObtenerAPIKeysSolicitud With {.Key = clave}.Ejecutar(False)).APIKeys.Single.ID)

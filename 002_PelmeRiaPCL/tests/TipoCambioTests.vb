@@ -62,6 +62,11 @@ Public Class TipoCambioTests
         Dim v1 = Await PelmeRiaOperacionesTests.PorServicio(New SolicitudObtenerTipoCambioV1 With {.Moneda = "USD", .Fecha = fecha}.Operacion()).ExecuteAsync()
         Assert.Equal({"7305", "7345"}, {v1.TipoCambio.TipoCambioCompra, v1.TipoCambio.TipoCambioVenta}.Select(Function(t) CDec(t).ToString("0")).ToArray)
 
+        For Each faltante In {("EUR", fecha), ("USD", New Date(2026, 10, 15))}
+            Olvidar(faltante.Item1, faltante.Item2)
+            Dim sinCotizacion = Await Assert.ThrowsAnyAsync(Of FaultException)(Function() PelmeRiaOperacionesTests.PorServicio(New SolicitudObtenerTipoCambioV2 With {.Moneda = faltante.Item1, .Fecha = faltante.Item2}.Operacion(), apiKey).ExecuteAsync())
+            Assert.Equal("No se encontro el Tipo de Cambio.", sinCotizacion.Message)
+        Next
         Dim sinTipo = Await Assert.ThrowsAnyAsync(Of FaultException)(Function() PelmeRiaOperacionesTests.PorServicio(New SolicitudObtenerTipoCambioV1 With {.Moneda = "XXX", .Fecha = fecha}.Operacion()).ExecuteAsync())
         Assert.Equal("No se encontro el Tipo de Cambio.", sinTipo.Message)
     End Function

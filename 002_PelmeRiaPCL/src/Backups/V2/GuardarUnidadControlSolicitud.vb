@@ -41,12 +41,11 @@ Namespace Backups.V2
 								Me.UnidadControl = Me.UnidadControl.Copiar
 							Else
 								Actual = (Await UnidadControl.BuscarTodos(Connection, sync,
-									CList(Me.UnidadControl.ID), Nothing, Nothing, Nothing)).FirstOrDefault
+									CList(Me.UnidadControl.ID), Nothing, Nothing, Nothing)).FirstOrDefault.AsegurarEncontrado
 								IDClienteProgramaViejo = Actual.IDClientePrograma
 								' The stored record is the base: after the checks, the request's
 								' values are copied onto it and it replaces the request's object.
 								Me.UnidadControl = Actual.
-									AsegurarEncontrado.
 									VerificarNoModificado(Me.UnidadControl).
 									CopiarDe(Me.UnidadControl)
 							End If
