@@ -220,6 +220,15 @@ CREATE TABLE IF NOT EXISTS ziphistorico (
   TamanioKB INT NOT NULL DEFAULT 0
 );
 
+-- The backup program's settings (ConfiguracionBackupStudio), one row.
+CREATE TABLE IF NOT EXISTS configuracionbackupstudio (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  ContraseniaCertificadoEncriptado TEXT NULL
+);
+
 -- Archivos V2: stored files and their parts, DB change scripts, download packages.
 CREATE TABLE IF NOT EXISTS archivo (
   ID INT AUTO_INCREMENT PRIMARY KEY,
@@ -299,7 +308,21 @@ CREATE TABLE IF NOT EXISTS rucv2 (
   INDEX (Numero)
 );
 
--- RalraLor V1: the collection transactions each API key asked for.
+-- RalraLor V1: the service's API keys (RalraLorServiceAPIKey), and the collection transactions
+-- each API key asked for.
+CREATE TABLE IF NOT EXISTS broscoservice_apikey (
+  ID INT AUTO_INCREMENT PRIMARY KEY,
+  RStatus SMALLINT NOT NULL DEFAULT 1,
+  FH_Creacion DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
+  FH_Modificacion DATETIME NULL,
+  Nombre VARCHAR(200) NULL,
+  `Key` VARCHAR(200) NULL,
+  NumeroCuenta VARCHAR(50) NULL,
+  CooperativaCuenta SMALLINT NOT NULL DEFAULT 0,
+  APIKeyRalraLor VARCHAR(200) NULL,
+  AmbientePruebasRalraLor SMALLINT NOT NULL DEFAULT 0
+);
+
 CREATE TABLE IF NOT EXISTS broscotransaccion (
   ID INT AUTO_INCREMENT PRIMARY KEY,
   RStatus SMALLINT NOT NULL DEFAULT 1,

@@ -60,11 +60,13 @@ Public Class ArchivosTests
     Public Async Function ChangeScriptsAreSavedChangedAndListed() As Task
         Await PrincipalTests.Entrar(administrador:=True)
         Dim cambio = (Await New GuardarCambioBDSolicitud(New CambioBD With {.VersionCodigo = 10205000, .Fecha = Date.Today, .Comando = "ALTER TABLE articulo ADD Peso DECIMAL(18,3)"}).Ejecutar(False)).CambioBD
-        cambio.Comando = "ALTER TABLE articulo ADD Peso DECIMAL(18,4)"
+        ' Seven lines with CRLF ends: the text goes through the host unchanged, and shows five lines and "...".
+        cambio.Comando = String.Join(vbCrLf, Enumerable.Range(1, 7).Select(Function(n) $"ALTER TABLE articulo ADD Peso{n} DECIMAL(18,4);"))
         Await New GuardarCambioBDSolicitud(cambio).Ejecutar(False)
 
         Dim guardado = (Await New ObtenerCambioBDsSolicitud With {.IDs = {cambio.ID}.ToList}.Ejecutar(False)).CambioBDs.Single
-        Assert.Equal("ALTER TABLE articulo ADD Peso DECIMAL(18,4)", guardado.Comando)
+        Assert.Equal(cambio.Comando, guardado.Comando)
+        Assert.Equal(6, guardado.ComandoDisplay.Split({vbCrLf}, StringSplitOptions.None).Length)
         Assert.Equal(10205000, guardado.VersionCodigo)
     End Function
 

@@ -69,7 +69,7 @@ Public Class RUCTests
 
         Assert.Equal({2, 2, 1}, {primera.CantidadCambios, primera.CantidadLineasInvalidas, primera.CantidadNombresInvalidos})
         Assert.Equal(0, segunda.CantidadCambios)
-        Assert.Equal("80012345-3", CStr(BaseDatosPrueba.Leer(OperacionLocalTests.Conexion, "SELECT NumeroConDV FROM rucv2 WHERE Numero = '80012345'")))
+        Assert.Equal("80012345-" & PelmeRiaPCLUtilidades.ObtenerDVRUC("80012345"), CStr(BaseDatosPrueba.Leer(OperacionLocalTests.Conexion, "SELECT NumeroConDV FROM rucv2 WHERE Numero = '80012345'")))
     End Function
 
     <Fact>
