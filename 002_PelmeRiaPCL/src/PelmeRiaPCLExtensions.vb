@@ -198,26 +198,24 @@ Public Module PelmeRiaPCLExtensions
 #Region "Modelos"
     ''' <summary>
     ''' Copies every public read/write property of pThis onto pDestino and returns pDestino; without
-    ''' a destination the copy goes to a new instance of the same type.
+    ''' a destination the copy goes to a new instance of the same type. With pSoloLoQueViaja, of a
+    ''' data contract only its data members are copied: the others never travel.
     ''' </summary>
-    <Extension> Public Function Copiar(Of T As Class)(pThis As T, Optional pDestino As T = Nothing) As T
+    <Extension> Public Function Copiar(Of T As Class)(pThis As T, Optional pDestino As T = Nothing, Optional pSoloLoQueViaja As Boolean = False) As T
         If pDestino Is Nothing Then pDestino = DirectCast(Activator.CreateInstance(pThis.GetType), T)
+        Dim contrato = pSoloLoQueViaja AndAlso pThis.GetType.IsDefined(GetType(DataContractAttribute), False)
         For Each propiedad In pThis.GetType.GetProperties.Where(Function(p) p.CanRead AndAlso p.CanWrite AndAlso p.GetIndexParameters.Length = 0)
-            propiedad.SetValue(pDestino, propiedad.GetValue(pThis))
+            If Not contrato OrElse propiedad.IsDefined(GetType(DataMemberAttribute), True) Then propiedad.SetValue(pDestino, propiedad.GetValue(pThis))
         Next
         Return pDestino
     End Function
 
     ''' <summary>
     ''' Takes pOrigen's values into pThis, which is returned. Of a data contract only its data
-    ''' members are taken: the others never travel, so the stored record (pThis) keeps them.
+    ''' members are taken, so the stored record (pThis) keeps what a request can't send.
     ''' </summary>
     <Extension> Public Function CopiarDe(Of T As Class)(pThis As T, pOrigen As T) As T
-        Dim contrato = pOrigen.GetType.IsDefined(GetType(DataContractAttribute), False)
-        For Each propiedad In pOrigen.GetType.GetProperties.Where(Function(p) p.CanRead AndAlso p.CanWrite AndAlso p.GetIndexParameters.Length = 0)
-            If Not contrato OrElse propiedad.IsDefined(GetType(DataMemberAttribute), True) Then propiedad.SetValue(pThis, propiedad.GetValue(pOrigen))
-        Next
-        Return pThis
+        Return pOrigen.Copiar(pThis, True)
     End Function
 
     ''' <summary>
