@@ -40,9 +40,12 @@ Public Class AccionesTests
 
     ''' <summary>
     ''' The settings as the launcher's first start finds them: none saved. Under Mono the saved
-    ''' user settings are the newest user.config in the user's local data.
+    ''' user settings are the newest user.config in the user's local data. A save writes only the
+    ''' values read in this run, so they are read first: the save then writes the file, whether or
+    ''' not one was there, and that file is deleted.
     ''' </summary>
     Private Shared Sub PrimerInicio()
+        Dim leido = Ajustes.Servidor
         Ajustes.Save()
         Dim guardados = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)).GetFiles("user.config", IO.SearchOption.AllDirectories)
         guardados.OrderBy(Function(f) f.LastWriteTimeUtc).Last.Delete()
