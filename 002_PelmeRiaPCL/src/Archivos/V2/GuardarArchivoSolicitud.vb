@@ -60,13 +60,13 @@ Public Class GuardarArchivoSolicitud
     End Function
 
     Public Overloads Async Function Ejecutar(sync As Boolean) As Task(Of GuardarArchivoRespuesta)
-        ' A connection that is not a web address is handled directly against the database.
-        If Not Configuracion.Conexion.EsDireccionWeb Then
-            Return Await Procesar(sync)
-        End If
-
         Dim excepcion As Exception = Nothing
         Try
+
+            ' A connection that is not a web address is handled directly against the database.
+            If Not Configuracion.Conexion.EsDireccionWeb Then
+                Return Await Procesar(sync)
+            End If
 
             If sync Then
                 Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarArchivo(Me)
