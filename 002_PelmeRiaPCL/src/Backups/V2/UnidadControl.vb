@@ -98,6 +98,9 @@ Namespace Backups.V2
                     Exit Do
                 End If
                 uc = pUnidadesControl.Where(Function(u) u.ID = uc.IDUnidadControl.Value).FirstOrDefault
+                If uc Is Nothing Then
+                    Exit Do
+                End If
             Loop
 
             Return IO.Path.Combine(milista.ToArray)
