@@ -65,7 +65,7 @@ Public Class NumberInput
         Me.Evaluators.Add(Async Function(req, res)
                               ' Compares the request value with the response value directly, so
                               ' this check does not depend on the copy below.
-                              If Me.IsReadOnly AndAlso (DirectCast(req, NumberInput).Number <> DirectCast(res, NumberInput).Number) Then Return "Cannot be changed"
+                              If Me.IsReadOnly AndAlso Not Nullable.Equals(DirectCast(req, NumberInput).Number, DirectCast(res, NumberInput).Number) Then Return "Cannot be changed"
                               Return Nothing
                           End Function)
         ' Copies the submitted value in. The required and bound checks after it read Me.Number, so

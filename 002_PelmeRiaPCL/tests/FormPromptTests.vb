@@ -20,7 +20,7 @@ Public Class FormPromptTests
     ''' <summary>
     ''' The caller fills each input of the asked form.
     ''' </summary>
-    Private Shared Function Responder(contenedor As PromptContainer, cantidad As Decimal) As PromptContainer
+    Private Shared Function Responder(contenedor As PromptContainer, cantidad As Decimal?) As PromptContainer
         Dim formulario = FormPrompt.Deserialize(contenedor.SerializedPrompt)
         For Each entrada In formulario.InputGroups.SelectMany(Function(g) g.InputContainers)
             Select Case entrada.Name
@@ -55,6 +55,17 @@ Public Class FormPromptTests
         Assert.Equal((3D, New Date(2026, 12, 24), New Date(2026, 12, 23, 18, 30, 0), True), (respuestas.Cantidad.Number.Value, respuestas.Entrega.Fecha.Value, respuestas.Aviso.FechaHora.Value, respuestas.Urgente.Checked))
         Assert.Equal({"Norte"}, respuestas.Sucursales.Texts)
         Assert.Equal("At least 1", FormPrompt.Deserialize(Assert.Single(rechazo.PromptContainers).SerializedPrompt).Fault)
+    End Function
+
+    <Fact>
+    Public Async Function AReadOnlyNumberCannotBeEmptied() As Task
+        Dim primera = New SolicitudNuevoClienteV1().Operacion()
+        Await primera.FormPrompt("Pedido").NumberInput("Cantidad").WithNumber(5).ReadOnly().AssignAsync(False)
+        Dim vaciada = Rerun(Responder(Assert.Single(primera.PromptContainers), Nothing))
+
+        Await vaciada.FormPrompt("Pedido").NumberInput("Cantidad").WithNumber(5).ReadOnly().AssignAsync(False)
+
+        Assert.Equal("Cannot be changed", FormPrompt.Deserialize(Assert.Single(vaciada.PromptContainers).SerializedPrompt).Fault)
     End Function
 
 End Class
