@@ -76,7 +76,7 @@ Public MustInherit Class OperacionV1(Of TRespuesta As RespuestaV1)
     ''' </summary>
     Public Sub AsegurarEncontrado(pObjeto As Object)
         If pObjeto Is Nothing Then
-            Fault(FaltaV1.CodigoFault.No_se_ha_podido_encontrar_el_objeto, String.Format("No se ha podido encontrar el objeto {0} en la base de datos. Probablemente ha sido borrado desde otro programa.", pObjeto.GetType.Name))
+            Fault(FaltaV1.CodigoFault.No_se_ha_podido_encontrar_el_objeto, "No se ha podido encontrar el objeto en la base de datos. Probablemente ha sido borrado desde otro programa.")
         End If
     End Sub
     ''' <summary>
@@ -132,7 +132,7 @@ Public MustInherit Class OperacionV1(Of TRespuesta As RespuestaV1)
     '''<param name="message">Mensaje complementario</param>
     Public Sub Excepcion(ex As Exception, message As String)
         If ProcesadorMensajes IsNot Nothing Then
-            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Excepcion, message))
+            ProcesadorMensajes.Invoke(New MensajeProcesandoV1(ProcessingMessageImportance.Excepcion, String.Format("{0}{1}{2}", message, Environment.NewLine, ex)))
         End If
     End Sub
 
