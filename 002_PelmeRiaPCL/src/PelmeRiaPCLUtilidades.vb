@@ -1,4 +1,5 @@
 Imports System.ComponentModel.DataAnnotations
+Imports System.Data.Common
 Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
@@ -254,10 +255,15 @@ Public Class PelmeRiaPCLUtilidades
 
     Public Shared Function ObtenerODBCConnectionString(pServidor As String, pPuerto As String, pUsuario As String, pContrasenia As String, pBaseDatos As String) As String
 
-        ' The values are inserted as given, so a value containing ';' would split into extra
-        ' keys.
-        Return String.Format("Server={0};Port={1};Uid={2};Pwd={3};Database={4}", pServidor, pPuerto, pUsuario, pContrasenia,
-pBaseDatos)
+        ' ODBC rules put a value in braces where needed, so a value containing ';' stays
+        ' within its own key.
+        Dim builder As New DbConnectionStringBuilder(True)
+        builder("Server") = pServidor
+        builder("Port") = pPuerto
+        builder("Uid") = pUsuario
+        builder("Pwd") = pContrasenia
+        builder("Database") = pBaseDatos
+        Return builder.ConnectionString
     End Function
 
     ''' <summary>
