@@ -250,7 +250,7 @@ Public Module OperacionesExtensionesV1
     ''' <summary>
     ''' Pide Selección de Textos
     ''' </summary>
-    Function PedirLista(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextoV1) = Nothing) As List(Of T)
+    Function PedirLista(Of T)(pObjetos As List(Of T), pOperacion As IOperacionV1, pPrompt As String, Optional pPreset As PeticionSeleccionarTextosV1.Preset = PeticionSeleccionarTextosV1.Preset.Predeterminado, Optional pPropiedadTexto As Func(Of T, String) = Nothing, Optional pModificadores As Action(Of PeticionSeleccionarTextosV1) = Nothing) As List(Of T)
         Dim ObjetosSeleccionados As List(Of T) = Nothing
         Return PedirLista(ObjetosSeleccionados, pOperacion, pObjetos, pPrompt, pPreset, pPropiedadTexto, pModificadores)
     End Function
