@@ -153,8 +153,8 @@ Public Class PeticionTextoV1
 			Exit Sub
 		End If
 
-		' This runs whatever MinLength or PermitirWhiteSpace is set to.
-		If Not Texto.IsNullOrEmpty AndAlso Texto.IsNullOrWhiteSpace() Then
+		' This runs whatever MinLength is set to, unless PermitirWhiteSpace is True.
+		If Not PermitirWhiteSpace AndAlso Not Texto.IsNullOrEmpty AndAlso Texto.IsNullOrWhiteSpace() Then
 			Falta = "No debe quedar en blanco"
 			Exit Sub
 		End If
