@@ -32,7 +32,8 @@ Namespace Principal.V1
 
 #Else
         Public Async Function Guardar(cn As MySql.Data.MySqlClient.MySqlConnection, sync As Boolean) As Task
-            With cn.CreateCommand
+            Using lCmd = cn.CreateCommand
+            With lCmd
                 .Parameters.AddWithValue("Nombre", Me.Nombre)
                 .Parameters.AddWithValue("APIKey", Me.APIKey)
                 .Parameters.AddWithValue("IDCliente", Me.IDCliente)
@@ -70,6 +71,7 @@ Namespace Principal.V1
                 ' Only inserts take the generated key, because updated rows keep their nonzero ID.
                 If Me.ID = 0 Then Me.ID = .LastInsertedId
             End With
+            End Using
         End Function
 #End If
 
