@@ -68,7 +68,7 @@ Namespace Principal.V1
         ''' <param name="cn">Conexión abierta a la base de datos.</param>
         ''' <param name="sync">Si es <see langword="True"/>, se ejecuta de manera sincrónica.</param>
         Public Async Function Guardar(cn As MySqlConnection, sync As Boolean) As Task
-            Dim cmd As MySqlCommand = cn.CreateCommand
+            Using cmd As MySqlCommand = cn.CreateCommand
             cmd.Parameters.AddWithValue("VersionCodigo", VersionCodigo)
             cmd.Parameters.AddWithValue("Fecha", Fecha)
             cmd.Parameters.AddWithValue("Tipo", Tipo)
@@ -115,6 +115,7 @@ Namespace Principal.V1
             ' Only a new record still has ID = 0 here, so the generated key is copied back into
             ' the instance only after an insert.
             If ID = 0 Then ID = CInt(cmd.LastInsertedId)
+            End Using
         End Function
 
         ''' <summary>
