@@ -80,8 +80,10 @@ Public Class BackupsTests
 
     <Fact>
     Public Async Function ANonAdministratorCannotReadOrSaveBackups() As Task
-        Await PrincipalTests.Entrar()
+        Dim id = Await PrincipalTests.Entrar()
 
+        Assert.Equal(SolicitudServicio.ERROR_NO_AUTORIZADO, Await PrincipalTests.Falla(Function() New Backups.V2.ObtenerZipHistoricosSolicitud().Ejecutar(False)))
+        OperacionLocalTests.Ejecutar("DELETE FROM cliente WHERE ID = @p0", id)
         Assert.Equal(SolicitudServicio.ERROR_NO_AUTORIZADO, Await PrincipalTests.Falla(Function() New Backups.V2.ObtenerZipHistoricosSolicitud().Ejecutar(False)))
     End Function
 

@@ -36,14 +36,14 @@ Namespace Principal.V1
                                 ' Ownership is checked against the stored owner, so a
                                 ' non-administrator cannot claim someone else's program by sending
                                 ' a different IDCliente.
-                                If LoginUsuario.EsAdministrador = 0 AndAlso ClienteProgramaFinal.IDCliente <> LoginUsuario.ID Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
+                                If LoginUsuario Is Nothing OrElse (LoginUsuario.EsAdministrador = 0 AndAlso ClienteProgramaFinal.IDCliente <> LoginUsuario.ID) Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
                                 Me.ClientePrograma = ClienteProgramaFinal.CopiarDe(Me.ClientePrograma)
                             End If
 
 
                             ' This check runs again after the merge, and it is the only ownership
                             ' check for new records (ID = 0).
-                            If LoginUsuario.EsAdministrador = 0 AndAlso Me.ClientePrograma.IDCliente <> LoginUsuario.ID Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
+                            If LoginUsuario Is Nothing OrElse (LoginUsuario.EsAdministrador = 0 AndAlso Me.ClientePrograma.IDCliente <> LoginUsuario.ID) Then Throw New FaultException("Su usuario no cuenta con los permisos necesarios para realizar la accion.")
 
                             If Me.ClientePrograma.RStatus = RStatus.Eliminado Then
                                 ' Deletion is refused while any control unit still references this

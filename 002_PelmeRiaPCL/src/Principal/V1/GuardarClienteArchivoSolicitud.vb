@@ -21,7 +21,7 @@ Namespace Principal.V1
                     Dim r = Await Autenticar(cn, sync)
                     ' A non-admin may only save files for the customer whose ID matches theirs;
                     ' this checks the incoming IDCliente.
-                    If r.EsAdministrador = 0 AndAlso r.ID <> Me.ClienteArchivo.IDCliente Then
+                    If r Is Nothing OrElse (r.EsAdministrador = 0 AndAlso r.ID <> Me.ClienteArchivo.IDCliente) Then
                         Throw New FaultException(New FaultReason("Su usuario no cuenta con los permisos necesarios para realizar la accion."), Nothing, "")
                     End If
                     Using tr As MySqlTransaction = cn.BeginTransaction

@@ -21,7 +21,7 @@ Namespace Principal.V1
                 Dim clienteLogueado As Cliente = Await Autenticar(conn, sync)
                 ' Only administrators may save a record other than their own; EsAdministrador 0
                 ' means not an administrator.
-                If clienteLogueado.EsAdministrador = 0 AndAlso clienteLogueado.ID <> Cliente.ID Then
+                If clienteLogueado Is Nothing OrElse (clienteLogueado.EsAdministrador = 0 AndAlso clienteLogueado.ID <> Cliente.ID) Then
                     Throw New FaultException(New FaultReason("Su usuario no cuenta con los permisos necesarios para realizar la accion."), Nothing, "")
                 End If
 

@@ -102,9 +102,9 @@ Namespace Principal.V1
             ' Me.Cliente is set before the administrator check, so a rejected caller still has
             ' Cliente set and any log written afterwards records that client's ID.
             Me.Cliente = Await Me.Autenticar(cn, sync)
-            ' Only eBinario.No is rejected; any other value lets the caller through as an
-            ' administrator.
-            If (Me.Cliente.EsAdministrador = eBinario.No) Then Throw New FaultException(New FaultReason(ERROR_NO_AUTORIZADO), Nothing, "")
+            ' Besides a missing client, only eBinario.No is rejected; any other value lets the
+            ' caller through as an administrator.
+            If (Me.Cliente Is Nothing OrElse Me.Cliente.EsAdministrador = eBinario.No) Then Throw New FaultException(New FaultReason(ERROR_NO_AUTORIZADO), Nothing, "")
             Return Me.Cliente
         End Function
 
