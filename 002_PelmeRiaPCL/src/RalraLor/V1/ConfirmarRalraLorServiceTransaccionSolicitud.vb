@@ -19,7 +19,7 @@ Namespace RalraLor.V1
 
         Private Async Function Procesar() As Task(Of ConfirmarRalraLorServiceTransaccionRespuesta)
             Await PrevalidarAPIKey(False).ConfigureAwait(False)
-            Using conexion As New MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+            Using conexion As New MySqlConnection(ObtenerConexion())
                 conexion.Open()
                 Try
                     Dim apiKey As RalraLorAPIKey = Await AutenticarAPIKeyRalraLorService(conexion, False).ConfigureAwait(False)

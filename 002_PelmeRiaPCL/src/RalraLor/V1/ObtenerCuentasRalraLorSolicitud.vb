@@ -32,7 +32,7 @@ Namespace RalraLor.V1
 				Throw New FaultException("RUC/CI inválido")
 			End If
 			Dim Excepcion As Exception
-			Using Con As New MySqlClient.MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+			Using Con As New MySqlClient.MySqlConnection(ObtenerConexion())
 				Con.Open()
 				Try
 					Dim APIKey As RalraLorAPIKey = Await AutenticarAPIKeyRalraLorService(Con, False).ConfigureAwait(False)

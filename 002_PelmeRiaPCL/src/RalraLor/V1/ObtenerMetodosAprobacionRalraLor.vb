@@ -25,7 +25,7 @@ Namespace RalraLor.V1
                 Throw New FaultException("Numero cuenta no definida")
             End If
 
-            Using mySqlConnection As New MySql.Data.MySqlClient.MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+            Using mySqlConnection As New MySql.Data.MySqlClient.MySqlConnection(ObtenerConexion())
                 ' Opened outside the Try, so a failed Open propagates directly instead of being
                 ' captured into ex.
                 mySqlConnection.Open()

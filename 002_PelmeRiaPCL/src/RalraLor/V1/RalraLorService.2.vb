@@ -46,7 +46,7 @@ Public Class CrearRalraLorServiceTransaccionSolicitud
     Private Async Function Procesar() As Task(Of CrearRalraLorServiceTransaccionRespuesta)
         Await Me.PrevalidarAPIKey(False).ConfigureAwait(False)
         Dim Excepcion As Exception = Nothing
-        Using Connection As New MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+        Using Connection As New MySqlConnection(ObtenerConexion())
             Connection.Open()
             Try
                 Dim RalraLorAPIKey As RalraLorAPIKey = Await Me.AutenticarAPIKeyRalraLorService(Connection, False).ConfigureAwait(False)

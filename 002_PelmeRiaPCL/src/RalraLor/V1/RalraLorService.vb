@@ -51,7 +51,7 @@ Namespace RalraLor.V1
             End If
 
             ' Establecer la conexión
-            Using mySQLConexion As New MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+            Using mySQLConexion As New MySqlConnection(ObtenerConexion())
 
                 ' Abrir la conexión
                 mySQLConexion.Open()

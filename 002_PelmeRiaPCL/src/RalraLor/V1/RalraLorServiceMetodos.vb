@@ -42,7 +42,7 @@ Namespace RalraLor.V1
             Dim excepcion As Exception = Nothing
             ' Runs before any database connection is opened.
             Await PrevalidarAPIKey(False).ConfigureAwait(False)
-            Dim conexion As MySqlConnection = New MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+            Dim conexion As MySqlConnection = New MySqlConnection(ObtenerConexion())
             Try
                 conexion.Open()
                 Try

@@ -15,7 +15,7 @@ Namespace RalraLor.V1
             Await PrevalidarAPIKey(False).ConfigureAwait(False)
 
             Dim excepcionSolicitud As Exception
-            Dim conexionSolicitud As New MySql.Data.MySqlClient.MySqlConnection(RalraLorServiceConfiguracion.Conexion)
+            Dim conexionSolicitud As New MySql.Data.MySqlClient.MySqlConnection(ObtenerConexion())
 
             Using conexionSolicitud
                 conexionSolicitud.Open()
