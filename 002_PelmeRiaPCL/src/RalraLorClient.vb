@@ -100,7 +100,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -110,7 +110,7 @@ Public Class RalraLorClient
         Dim resperu As RalraLorMember
         Try
             ' A body of literal null deserializes to Nothing, which is returned as is.
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMember)(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMember)(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -145,7 +145,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -154,7 +154,7 @@ Public Class RalraLorClient
 
         Dim resperu As List(Of RalraLorAccount)
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of List(Of RalraLorAccount))(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of List(Of RalraLorAccount))(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -186,7 +186,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -202,7 +202,7 @@ Public Class RalraLorClient
 
         Dim resperu As RalraLorTransaction
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorTransaction)(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorTransaction)(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -237,7 +237,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -252,7 +252,7 @@ Public Class RalraLorClient
 
         Dim resperu As List(Of RalraLorApprovalInfo)
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of List(Of RalraLorApprovalInfo))(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of List(Of RalraLorApprovalInfo))(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Response:{3}{4}", vbCrLf, dsUrl, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -388,6 +388,7 @@ Public Class RalraLorClient
         ' "header.payload". Any change to the header or payload strings after this point makes the
         ' signature fail to verify.
         Dim signatureBytes As Byte() = rsaAlgorithm.SignData(dataBytes, 0, dataBytes.Length, HashAlgorithmName.SHA256, RSASignaturePadding.Pkcs1)
+        rsaPrivateKey.Dispose()
         Dim encodedSignature As String = Base64UrlEncode(signatureBytes)
         Dim EncodedAuthHeader As String = String.Format("{0}.{1}", unsignedToken, encodedSignature)
 
@@ -417,15 +418,15 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
             End Try
             If resp.Code = "aur1135" OrElse resp.Message = "El valor de contacto no coincide." Then
                 Throw PelmeRiaPCLExtensions.FaultException("Los datos de contacto no corresponden")
-            ElseIf resp.Code = "ic1002" OrElse resp.Message.Contains("ConnectTimeoutException when calling -> ") Then
+            ElseIf resp.Code = "ic1002" OrElse (resp.Message IsNot Nothing AndAlso resp.Message.Contains("ConnectTimeoutException when calling -> ")) Then
                 Throw PelmeRiaPCLExtensions.FaultException("Timeout de conexión en el servicio de RalraLor")
-            ElseIf resp.Code = "aur1900" OrElse resp.Message.Contains("Invalid JWT") Then
+            ElseIf resp.Code = "aur1900" OrElse (resp.Message IsNot Nothing AndAlso resp.Message.Contains("Invalid JWT")) Then
                 Throw PelmeRiaPCLExtensions.FaultException("Problema con token de autenticación")
             Else
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. Código de error desconocido: {0}{1}URL: {2}{3}Request:{4}{5}{6}Response:{7}{8}", resp.Code, vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
@@ -434,7 +435,7 @@ Public Class RalraLorClient
 
         Dim resperu As RalraLorRequestOperationResponse
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorRequestOperationResponse)(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorRequestOperationResponse)(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -485,6 +486,7 @@ Public Class RalraLorClient
 
         ' Serialize the token to a string
         Dim EncodedAuthHeader = tokenHandler.WriteToken(token)
+        rsaPrivateKey.Dispose()
 
         get_httpclient.DefaultRequestHeaders.Add("Authorization", EncodedAuthHeader)
 
@@ -500,7 +502,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -519,7 +521,7 @@ Public Class RalraLorClient
 
         Dim resperu As RalraLorTransaction
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorTransaction)(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorTransaction)(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
         End Try
@@ -566,6 +568,7 @@ Public Class RalraLorClient
 
         ' Serialize the token to a string
         Dim EncodedAuthHeader = tokenHandler.WriteToken(token)
+        rsaPrivateKey.Dispose()
 
         get_httpclient.DefaultRequestHeaders.Add("Authorization", EncodedAuthHeader)
 
@@ -582,7 +585,7 @@ Public Class RalraLorClient
         If getresponse.StatusCode <> Net.HttpStatusCode.OK Then
             Dim resp As RalraLorMensajeError
             Try
-                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(JsonDocument.Parse(jsonString))
+                resp = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorMensajeError)(jsonString)
             Catch ex As Exception
                 Throw New Exception(String.Format("Respuesta no esperada del servicio de RalraLor. No se ha podido deserializar el mensaje de error.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
             End Try
@@ -599,7 +602,7 @@ Public Class RalraLorClient
 
         Dim resperu As RalraLorRetryDeliveryResponse
         Try
-            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorRetryDeliveryResponse)(JsonDocument.Parse(jsonString))
+            resperu = System.Text.Json.JsonSerializer.Deserialize(Of RalraLorRetryDeliveryResponse)(jsonString)
         Catch ex As Exception
             Throw New Exception(String.Format("Error al deserializar respuesta del servicio de RalraLor.{0}URL: {1}{2}Request:{3}{4}{5}Response:{6}{7}", vbCrLf, dsUrl, vbCrLf, vbCrLf, json, vbCrLf, vbCrLf, jsonString))
         End Try
