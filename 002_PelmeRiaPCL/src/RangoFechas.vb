@@ -72,6 +72,7 @@ Public Class RangoFechas
         Dim d = Inicio_DateTime
         While d <= Fin_DateTime
             Yield d
+            If Fin_DateTime - d < TimeSpan.FromDays(1) Then Exit While
             d = d.AddDays(1)
         End While
     End Function
