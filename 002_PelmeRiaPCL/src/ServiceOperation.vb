@@ -49,6 +49,9 @@ Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicit
         Catch ex As FaultException 'Errores propios, ya existe el mensaje de fault
           Throw
         Catch ex As Exception 'Errores no contemplados
+          For Each entry In db.ChangeTracker.Entries().ToList()
+            entry.State = EntityState.Detached
+          Next
           ' VB does not allow Await inside Catch, so the log entry is written synchronously.
           LogExcepcion(True, db, "Ocurrió un error inesperado en la operación", ex).GetAwaiter.GetResult()
           Throw PelmeRiaPCLExtensions.FaultException("Ocurrió un error inesperado en la operación")
@@ -66,7 +69,7 @@ Partial Public MustInherit Class ServiceOperation(Of TRequest As PelmeRiaSolicit
         Throw
       End Try
     End If
-    If PromptHandlers.NotNullAndAny AndAlso Response IsNot Nothing AndAlso Response.PromptContainers IsNot Nothing Then
+    If PromptHandlers.NotNullAndAny AndAlso Response IsNot Nothing AndAlso Response.PromptContainers IsNot Nothing AndAlso Response.PromptContainers.Any() Then
       ' Response containers replace request containers with the same Identifier. For example,
       ' request A,B and response B',C give the list A,B',C.
       For Each respCont In Response.PromptContainers
