@@ -90,10 +90,10 @@ Public Class RUCTests
         Dim numero = NumeroNuevo()
         Dim dv = CShort(PelmeRiaPCLUtilidades.ObtenerDVRUC(numero.ToString))
 
-        Await New UtilidadesHorizon.V1.GuardarRUCsSolicitud({New UtilidadesHorizon.V1.RUC With {.Numero = numero, .DV = dv, .Nombre = "Cargado"}}.ToList).Ejecutar(False)
+        Await New UtilidadesHorizon.V1.GuardarRUCsSolicitud({New UtilidadesHorizon.V1.RUC With {.Numero = numero, .DV = dv, .Nombre = "Cargado | Centro\Sur"}}.ToList).Ejecutar(False)
 
         Assert.Contains(numero, (Await New UtilidadesHorizon.V1.ObtenerNumerosRUCsSolicitud().Ejecutar(False)).Numeros)
-        Assert.Equal("Cargado", (Await New UtilidadesHorizon.V1.ObtenerRUCsSolicitud(numero).Ejecutar(False)).RUCs.Single.Nombre)
+        Assert.Equal("Cargado | Centro\Sur", (Await New UtilidadesHorizon.V1.ObtenerRUCsSolicitud(numero).Ejecutar(False)).RUCs.Single.Nombre)
         Dim validacion = Await New UtilidadesHorizon.V1.ValidarRUCsSolicitud({$"{numero}-{dv}", $"{numero}-{(dv + 1) Mod 10}", "44444401-7"}.ToList).Ejecutar(False)
         Assert.Equal({$"{numero}-{(dv + 1) Mod 10}"}, validacion.RUCsNoExistentes)
     End Function

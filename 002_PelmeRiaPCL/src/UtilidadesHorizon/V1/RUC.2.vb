@@ -105,6 +105,7 @@ Namespace UtilidadesHorizon.V1
 
             ' The writer is closed when the Using ends, before the load reads the file. An empty
             ' list writes an empty file and the load still reports True.
+            Try
             Using writer As New StreamWriter(pathFile)
                 For Each registro In RUCs
                     cantidad += 1
@@ -112,9 +113,9 @@ Namespace UtilidadesHorizon.V1
                     If sync Then
                         ' Field order and the '|' separator must match the column list and FIELDS
                         ' TERMINATED BY in the LOAD DATA statement.
-                        writer.WriteLine($"{registro.Nombre}|{registro.Numero}|{registro.DV}|{fechaSQL}")
+                        writer.WriteLine($"{EscaparCampo(registro.Nombre)}|{registro.Numero}|{registro.DV}|{fechaSQL}")
                     Else
-                        Await writer.WriteLineAsync($"{registro.Nombre}|{registro.Numero}|{registro.DV}|{fechaSQL}")
+                        Await writer.WriteLineAsync($"{EscaparCampo(registro.Nombre)}|{registro.Numero}|{registro.DV}|{fechaSQL}")
                     End If
                 Next
             End Using
@@ -141,6 +142,14 @@ Namespace UtilidadesHorizon.V1
                     conn.Close()
                 End Try
             End Using
+            Finally
+                If File.Exists(pathFile) Then File.Delete(pathFile)
+            End Try
+        End Function
+
+        Private Shared Function EscaparCampo(valor As String) As String
+            If valor Is Nothing Then Return valor
+            Return valor.Replace("\", "\\").Replace("|", "\|").Replace(vbCr, "\r").Replace(vbLf, "\n")
         End Function
 
         Public Async Function Ejecutar(sync As Boolean) As Task(Of GuardarRUCsRespuesta)
