@@ -13,7 +13,7 @@ Partial Public Class Form2
 
     Private Async Function AplicarConexion(pMensaje As Action(Of String)) As Task
 
-        Dim conn As String = String.Format("server={0};port={1};uid=horizon;pwd=<password>;database={2}", My.Settings.Servidor, My.Settings.Puerto, My.Settings.BaseDatosPrincipal)
+        Dim conn As String = String.Format("server={0};port={1};uid={3};pwd={4};database={2}", My.Settings.Servidor, My.Settings.Puerto, My.Settings.BaseDatosPrincipal, My.Settings.UsuarioBD, My.Settings.ContraseniaBD)
 
         pMensaje.Invoke("Leyendo API Key ...")
 
@@ -39,7 +39,7 @@ Partial Public Class Form2
             ' MySqlException is rethrown unchanged.
             If ex.Message = "Unable to connect to any of the specified MySQL hosts." Then
                 Throw PelmeRiaPCLExtensions.FaultException("Problema con la conexión al servidor")
-            ElseIf ex.Message.Contains("Access denied for user 'horizon'") Then
+            ElseIf ex.Message.Contains($"Access denied for user '{My.Settings.UsuarioBD}'") Then
                 Throw PelmeRiaPCLExtensions.FaultException("Base de datos no existe o permisos insuficientes")
             ElseIf ex.Message = "Table 'horizon.opcionessistema' doesn't exist" Then
                 Throw PelmeRiaPCLExtensions.FaultException("Base de datos incompleto")

@@ -45,7 +45,7 @@ Public NotInheritable Class EncriptacionTexto
 	End Sub
 
 	Public Shared Function Encriptar(cadenaOriginal As String) As String
-		Dim arrTextoOriginal() As Byte = System.Text.Encoding.ASCII.GetBytes(cadenaOriginal)
+		Dim arrTextoOriginal() As Byte = System.Text.Encoding.UTF8.GetBytes(cadenaOriginal)
 		Dim arrTextoEncriptado() As Byte = {}
 
 		Using msEncriptado As New IO.MemoryStream(arrTextoOriginal.Length)
@@ -95,7 +95,7 @@ Public NotInheritable Class EncriptacionTexto
 			End Using
 		End Using
 
-		Dim roundTrip As String = System.Text.Encoding.ASCII.GetString(arrTextoDesencriptado)
+		Dim roundTrip As String = System.Text.Encoding.UTF8.GetString(arrTextoDesencriptado)
 		Dim l As Integer = roundTrip.IndexOf(Convert.ToChar(0))
 
 		If l = -1 Then

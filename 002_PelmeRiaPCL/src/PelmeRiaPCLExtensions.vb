@@ -51,6 +51,43 @@ Public Module PelmeRiaPCLExtensions
     Public Function FaultException(pMensaje As String) As ServiceModel.FaultException
         Return New ServiceModel.FaultException(pMensaje)
     End Function
+
+    ''' <summary>
+    ''' The channel of a factory that serves it alone: once the channel is closed or aborted, its
+    ''' factory is released too.
+    ''' </summary>
+    <Extension> Public Function CrearCanal(Of TCanal)(pFabrica As ServiceModel.ChannelFactory(Of TCanal)) As TCanal
+        Dim canal As TCanal = pFabrica.CreateChannel()
+        AddHandler DirectCast(canal, ServiceModel.ICommunicationObject).Closed, Sub(s, e) pFabrica.Abort()
+        Return canal
+    End Function
+
+    ''' <summary>
+    ''' Makes a request's one call on its channel, then closes the channel, or aborts it when the
+    ''' call or the close failed.
+    ''' </summary>
+    <Extension> Public Function Llamar(Of TCanal, TRespuesta)(pCanal As TCanal, pLlamada As Func(Of TCanal, TRespuesta)) As TRespuesta
+        Try
+            Dim respuesta As TRespuesta = pLlamada(pCanal)
+            DirectCast(pCanal, ServiceModel.ICommunicationObject).Close()
+            Return respuesta
+        Finally
+            DirectCast(pCanal, ServiceModel.ICommunicationObject).Abort()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Llamar for the task-based contracts.
+    ''' </summary>
+    <Extension> Public Async Function LlamarAsync(Of TCanal, TRespuesta)(pCanal As TCanal, pLlamada As Func(Of TCanal, Task(Of TRespuesta))) As Task(Of TRespuesta)
+        Try
+            Dim respuesta As TRespuesta = Await pLlamada(pCanal)
+            DirectCast(pCanal, ServiceModel.ICommunicationObject).Close()
+            Return respuesta
+        Finally
+            DirectCast(pCanal, ServiceModel.ICommunicationObject).Abort()
+        End Try
+    End Function
 #End Region
 
 #Region "Textos"

@@ -62,6 +62,23 @@ Public Class PrincipalTests
         Assert.Equal(id, CInt(Leer("SELECT IDCliente FROM log WHERE Descripcion = @p0", descripcion)))
     End Function
 
+    ''' <summary>
+    ''' A request made through the host closes its channel and the channel's factory, so no
+    ''' connection to the host stays open after it; only another collection's call in flight may.
+    ''' </summary>
+    <Fact>
+    Public Async Function RequestsThroughTheHostLeaveNoConnectionOpen() As Task
+        Await Entrar()
+        Dim abiertas = Function() Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections().
+            Count(Function(c) c.RemoteEndPoint.Port = New Uri(Servicio).Port AndAlso c.State = Net.NetworkInformation.TcpState.Established)
+        Dim antes = abiertas()
+        For i = 1 To 10
+            Await New ObtenerTipoCambiosSolicitud With {.Monedas = New List(Of String) From {"USD"}}.Ejecutar(False)
+            Await New ObtenerTipoCambiosSolicitud With {.Monedas = New List(Of String) From {"USD"}}.Ejecutar(True)
+        Next
+        Assert.InRange(abiertas() - antes, Integer.MinValue, 5)
+    End Function
+
     <Fact>
     Public Async Function WrongPasswordBadTokenAndNonAdministratorFault() As Task
         Await Entrar()

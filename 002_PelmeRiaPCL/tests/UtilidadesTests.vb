@@ -37,9 +37,9 @@ Public Class UtilidadesTests
     Public Sub TextsAreEncryptedAndReadBackAndNumbersMonthsRangesAndTimesAreKept()
         EncriptacionTexto.Clave = "clave de prueba"
         EncriptacionTexto.ClaveInicializacion = "vector"
-        Dim cifrado = EncriptacionTexto.Encriptar("contrasenia-BD-123")
-        Assert.NotEqual("contrasenia-BD-123", cifrado)
-        Assert.Equal("contrasenia-BD-123", EncriptacionTexto.DesEncriptar(cifrado))
+        Dim cifrado = EncriptacionTexto.Encriptar("contraseña-BD-123")
+        Assert.NotEqual("contraseña-BD-123", cifrado)
+        Assert.Equal("contraseña-BD-123", EncriptacionTexto.DesEncriptar(cifrado))
 
         Assert.Equal(("001-002-0000123", 10020000123L), (New NumeroComprobante13Digitos("1-2-123").NumeroCombinadoConGuiones, New NumeroComprobante13Digitos("10020000123").NumeroCombinado))
         Dim mes As New AnioMes(2026, 11)

@@ -81,6 +81,22 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("horizon")>
+        Public ReadOnly Property UsuarioBD() As String
+            Get
+                Return CType(Me("UsuarioBD"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("<password>")>
+        Public ReadOnly Property ContraseniaBD() As String
+            Get
+                Return CType(Me("ContraseniaBD"), String)
+            End Get
+        End Property
+
     End Class
 End Namespace
 

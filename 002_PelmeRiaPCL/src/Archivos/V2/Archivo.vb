@@ -19,12 +19,12 @@ Namespace Archivos.V2
         <Runtime.CompilerServices.Extension()>
         Public Function ObtenerChannel(ByVal pDireccion As String, ByVal pSegundosTimeout As Decimal?) As IArchivosService
             ' Each call builds a new factory and channel for the given address and timeout.
-            Return New ChannelFactory(Of IArchivosService)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel()
+            Return New ChannelFactory(Of IArchivosService)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CrearCanal
         End Function
         <DebuggerStepThrough()>
         <Runtime.CompilerServices.Extension()>
         Public Function ObtenerAsyncChannel(ByVal pDireccion As String, ByVal pSegundosTimeout As Decimal?) As IArchivosServiceAsync
-            Return New ChannelFactory(Of IArchivosServiceAsync)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel()
+            Return New ChannelFactory(Of IArchivosServiceAsync)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion)).CrearCanal
         End Function
 
         ''' <summary>

@@ -79,9 +79,9 @@ Namespace Archivos.V2
                 If Configuracion.Conexion.EsDireccionWeb Then
 
                     If sync Then
-                        Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).GuardarCambioBD(Me)
+                        Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.GuardarCambioBD(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).GuardarCambioBD(Me)
+                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarCambioBD(Me))
                     End If
                 Else
                     Return Await Procesar(sync)

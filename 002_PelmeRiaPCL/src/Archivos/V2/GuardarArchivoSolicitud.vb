@@ -69,9 +69,9 @@ Public Class GuardarArchivoSolicitud
             End If
 
             If sync Then
-                Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarArchivo(Me)
+                Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarArchivo(Me))
             Else
-                Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarArchivo(Me)
+                Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarArchivo(Me))
             End If
 
         Catch ex As Exception

@@ -89,9 +89,9 @@ Public Class GuardarPaqueteDescargaArchivoSolicitud
          ' database.
          If Configuracion.Conexion.EsDireccionWeb() Then
             If sync Then
-               Return Extensions.ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarPaqueteDescargaArchivo(Me)
+               Return Extensions.ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarPaqueteDescargaArchivo(Me))
             Else
-               Return Await Extensions.ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarPaqueteDescargaArchivo(Me)
+               Return Await Extensions.ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarPaqueteDescargaArchivo(Me))
             End If
          Else
             Return Await Procesar(sync)

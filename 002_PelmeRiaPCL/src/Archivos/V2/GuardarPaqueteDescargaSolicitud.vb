@@ -64,10 +64,10 @@ Namespace Archivos.V2
 					Return If(sync,
 						Configuracion.Conexion.
 							ObtenerChannel(SegundosTimeout).
-							GuardarPaqueteDescarga(Me),
+							Llamar(Function(canal) canal.GuardarPaqueteDescarga(Me)),
 						Await Configuracion.Conexion.
 							ObtenerAsyncChannel(SegundosTimeout).
-							GuardarPaqueteDescarga(Me)
+							LlamarAsync(Function(canal) canal.GuardarPaqueteDescarga(Me))
 					)
 				Else
 					Return Await Procesar(sync)

@@ -71,9 +71,9 @@ Namespace Archivos.V2
     If EsDireccionWeb(Configuracion.Conexion) Then
      Dim Respuesta As GuardarParteArchivoRespuesta
      If sync Then
-      Respuesta = ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarParteArchivo(Me)
+      Respuesta = ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarParteArchivo(Me))
      Else
-      Respuesta = Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarParteArchivo(Me)
+      Respuesta = Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarParteArchivo(Me))
      End If
      Return Respuesta
     Else

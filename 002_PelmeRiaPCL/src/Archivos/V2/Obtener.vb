@@ -50,9 +50,9 @@ Namespace Archivos.V2
 					' The sync path calls the blocking channel directly so no await is involved;
 					' the async channel is used otherwise.
 					If sync Then
-						Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).ObtenerParteArchivos(Me)
+						Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerParteArchivos(Me))
 					Else
-						Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerParteArchivos(Me)
+						Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerParteArchivos(Me))
 					End If
 				Else
 					Return Await Procesar(sync)

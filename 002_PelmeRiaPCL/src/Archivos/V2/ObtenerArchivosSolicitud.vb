@@ -45,9 +45,9 @@ Inherits SolicitudServicio
       If Configuracion.Conexion.EsDireccionWeb Then
         If sync Then
           ' The sync path blocks on the channel call instead of awaiting it.
-          Return Extensions.ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).ObtenerArchivos(Me)
+          Return Extensions.ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerArchivos(Me))
         Else
-          Return Await Extensions.ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).ObtenerArchivos(Me)
+          Return Await Extensions.ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerArchivos(Me))
         End If
       Else
         Return Await Me.Procesar(sync)

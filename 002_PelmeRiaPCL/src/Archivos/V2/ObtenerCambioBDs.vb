@@ -60,9 +60,9 @@ Namespace Archivos.V2
         ' directly.
         If Configuracion.Conexion.EsDireccionWeb Then
           If sync Then
-            Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).ObtenerCambioBDs(Me)
+            Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerCambioBDs(Me))
           Else
-            Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerCambioBDs(Me)
+            Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerCambioBDs(Me))
           End If
         Else
           Return Await Me.Procesar(sync)

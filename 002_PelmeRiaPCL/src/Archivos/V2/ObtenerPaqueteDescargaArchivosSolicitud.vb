@@ -43,9 +43,9 @@ Namespace Archivos.V2
                 ' authentication and search run remotely.
                 If Configuracion.Conexion.EsDireccionWeb Then
                     If sync Then
-                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).ObtenerPaqueteDescargaArchivos(Me)
+                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.ObtenerPaqueteDescargaArchivos(Me))
                     Else
-                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).ObtenerPaqueteDescargaArchivos(Me)
+                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerPaqueteDescargaArchivos(Me))
                     End If
 
                 Else

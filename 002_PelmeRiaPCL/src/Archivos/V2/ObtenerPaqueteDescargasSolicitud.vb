@@ -87,11 +87,11 @@ Namespace Archivos.V2
                     If sync Then
                         Return Configuracion.Conexion.
                                              ObtenerChannel(SegundosTimeout).
-                                             ObtenerPaqueteDescargas(Me)
+                                             Llamar(Function(canal) canal.ObtenerPaqueteDescargas(Me))
                     Else
                         Return Await Configuracion.Conexion.
                                                    ObtenerAsyncChannel(SegundosTimeout).
-                                                   ObtenerPaqueteDescargas(Me)
+                                                   LlamarAsync(Function(canal) canal.ObtenerPaqueteDescargas(Me))
                     End If
                 Else
                     Return Await Me.Procesar(sync)

@@ -101,9 +101,9 @@ Namespace Backups.V2
                 If EsDireccionWeb(Configuracion.Conexion) Then
 
                     If sync Then
-                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).EliminarZipHistorico(Me)
+                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.EliminarZipHistorico(Me))
                     Else
-                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).EliminarZipHistorico(Me)
+                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.EliminarZipHistorico(Me))
                     End If
 
                 Else

@@ -12,7 +12,7 @@ Namespace Backups.V2
             Dim binding As Channels.Binding = PelmeRiaPCLExtensions.ObtenerBinding(pDireccion, pSegundosTimeout)
             Dim endPoint As New EndpointAddress(pDireccion)
             Dim channelFactory As New ChannelFactory(Of IBackupsService)(binding, endPoint)
-            Return channelFactory.CreateChannel()
+            Return channelFactory.CrearCanal
         End Function
 
         <System.Diagnostics.DebuggerStepThrough>
@@ -21,7 +21,7 @@ Namespace Backups.V2
             Dim binding As Channels.Binding = PelmeRiaPCLExtensions.ObtenerBinding(pDireccion, pSegundosTimeout)
             Dim endPoint As New EndpointAddress(pDireccion)
             Dim channelFactory As New ChannelFactory(Of IBackupsServiceAsync)(binding, endPoint)
-            Return channelFactory.CreateChannel()
+            Return channelFactory.CrearCanal
         End Function
 
         Public Class Backup

@@ -68,9 +68,9 @@ Namespace Backups.V2
                 ' A web address forwards the request over WCF, and Procesar never runs here.
                 If EsDireccionWeb(Configuracion.Conexion) Then
                     If sync Then
-                        Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarUnidadControlHistorico(Me)
+                        Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarUnidadControlHistorico(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).GuardarUnidadControlHistorico(Me)
+                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarUnidadControlHistorico(Me))
                     End If
                 End If
 

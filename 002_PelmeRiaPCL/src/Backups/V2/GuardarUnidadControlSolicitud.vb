@@ -103,9 +103,9 @@ Namespace Backups.V2
 			Try
 				If Configuracion.Conexion.EsDireccionWeb Then
 					If sync Then
-						Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).GuardarUnidadControl(Me)
+						Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarUnidadControl(Me))
 					Else
-						Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).GuardarUnidadControl(Me)
+						Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarUnidadControl(Me))
 					End If
 				Else
 					Return Await Me.Procesar(sync)

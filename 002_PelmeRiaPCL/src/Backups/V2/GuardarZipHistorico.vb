@@ -59,9 +59,9 @@ Namespace Backups.V2
                 ' blocking and the awaitable channel.
                 If Configuracion.Conexion.EsDireccionWeb Then
                     If Sync Then
-                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).GuardarZipHistorico(Me)
+                        Return Configuracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.GuardarZipHistorico(Me))
                     Else
-                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).GuardarZipHistorico(Me)
+                        Return Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarZipHistorico(Me))
                     End If
                 Else
                     Return Await Procesar(Sync)

@@ -99,9 +99,9 @@ Namespace Backups.V2
                     If sync Then
                         ' With sync set, the blocking channel call is used, and its result is
                         ' returned without awaiting.
-                        Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).ObtenerUnidadControlHistoricos(Me)
+                        Return ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerUnidadControlHistoricos(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).ObtenerUnidadControlHistoricos(Me)
+                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerUnidadControlHistoricos(Me))
                     End If
                 Else
                     Return Await Me.Procesar(sync)

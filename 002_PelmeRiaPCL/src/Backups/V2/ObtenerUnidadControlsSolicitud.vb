@@ -69,11 +69,11 @@ Namespace Backups.V2
                     If sync Then
                         Return Extensions.
                                 ObtenerChannel(Configuracion.Conexion, Me.SegundosTimeout).
-                                ObtenerUnidadControls(Me)
+                                Llamar(Function(canal) canal.ObtenerUnidadControls(Me))
                     Else
                         Return Await Extensions.
                                 ObtenerAsyncChannel(Configuracion.Conexion, Me.SegundosTimeout).
-                                ObtenerUnidadControls(Me)
+                                LlamarAsync(Function(canal) canal.ObtenerUnidadControls(Me))
                     End If
 
                 Else

@@ -51,9 +51,9 @@ Namespace Backups.V2
                 ' Anything else is opened as a MySQL connection.
                 If EsDireccionWeb(Configuracion.Conexion) Then
                     If sync Then
-                        Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).ObtenerZipHistoricos(Me)
+                        Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerZipHistoricos(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).ObtenerZipHistoricos(Me)
+                        Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerZipHistoricos(Me))
                     End If
                 Else
                     Return Await Procesar(sync)

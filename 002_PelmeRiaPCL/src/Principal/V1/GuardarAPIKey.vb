@@ -58,9 +58,9 @@ Namespace Principal.V1
         ' against the database.
         If EsDireccionWeb(PrincipalConfiguracion.Conexion) Then
           If sync Then
-            Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarAPIKey(Me)
+            Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.GuardarAPIKey(Me))
           Else
-            Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarAPIKey(Me)
+            Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarAPIKey(Me))
           End If
         Else
           Await Me.LogDetalle(sync, "Procesando solicitud")

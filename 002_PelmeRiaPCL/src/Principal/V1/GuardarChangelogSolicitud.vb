@@ -83,9 +83,9 @@ Namespace Principal.V1
 				If EsDireccionWeb(PrincipalConfiguracion.Conexion) Then
 
 					If sync Then
-						Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarChangelog(Me)
+						Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.GuardarChangelog(Me))
 					Else
-						Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarChangelog(Me)
+						Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarChangelog(Me))
 					End If
 
 				Else

@@ -69,9 +69,9 @@ Namespace Principal.V1
                 ' of the database.
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
                     If sync Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).GuardarClienteArchivo(Me)
+                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarClienteArchivo(Me))
                     Else
-                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).GuardarClienteArchivo(Me)
+                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarClienteArchivo(Me))
                     End If
                 Else
                     Return Await Me.Procesar(sync)

@@ -81,9 +81,9 @@ Namespace Principal.V1
                 ' only on a direct database connection.
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
                     If sync Then
-                        Return PrincipalConfiguracion.Conexion.ObtenerChannel(Me.SegundosTimeout).GuardarClientePrograma(Me)
+                        Return PrincipalConfiguracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarClientePrograma(Me))
                     Else
-                        Return Await (PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).GuardarClientePrograma(Me))
+                        Return Await (PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarClientePrograma(Me)))
                     End If
                 Else
                     Return Await Me.Procesar(sync)

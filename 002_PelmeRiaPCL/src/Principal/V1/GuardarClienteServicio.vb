@@ -81,9 +81,9 @@ Namespace Principal.V1
             ' saving locally.
             If EsDireccionWeb(PrincipalConfiguracion.Conexion) Then
                 If sync Then
-                    Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarCliente(Me)
+                    Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.GuardarCliente(Me))
                 Else
-                    Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).GuardarCliente(Me)
+                    Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarCliente(Me))
                 End If
             End If
 

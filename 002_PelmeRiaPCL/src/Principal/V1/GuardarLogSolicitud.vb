@@ -60,9 +60,9 @@ Namespace Principal.V1
             Try
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb() Then
                     If sync Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).GuardarLog(Me)
+                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarLog(Me))
                     Else
-                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).GuardarLog(Me)
+                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarLog(Me))
                     End If
                 End If
 

@@ -50,9 +50,9 @@ Public Class GuardarRalraLorAPIKeySolicitud
             ' Remote configurations send the request to the web service instead.
             If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
                 If sync Then
-                    Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).GuardarRalraLorAPIKey(Me)
+                    Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.GuardarRalraLorAPIKey(Me))
                 Else
-                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).GuardarRalraLorAPIKey(Me)
+                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarRalraLorAPIKey(Me))
                 End If
             Else
                 Await LogDetalle(sync, "Procesando solicitud")

@@ -49,9 +49,9 @@ Public Class GuardarTipoCambioSolicitud
     Try
       ' A web address sends this same request to the remote service instead of the database.
       If PrincipalConfiguracion.Conexion.EsDireccionWeb() Then
-        If sync Then Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).GuardarTipoCambio(Me)
+        If sync Then Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.GuardarTipoCambio(Me))
 
-        Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).GuardarTipoCambio(Me)
+        Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarTipoCambio(Me))
       End If
 
       Await LogDetalle(sync, "Procesando solicitud")

@@ -77,11 +77,11 @@ Namespace Principal.V1
             Try 
                 If (PelmeRiaPCLExtensions.EsDireccionWeb(PrincipalConfiguracion.Conexion) = true) Then
                     If (sync = true) Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, CType(Me.SegundosTimeout,System.Nullable(Of Decimal))).Logear(Me)
+                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, CType(Me.SegundosTimeout,System.Nullable(Of Decimal))).Llamar(Function(canal) canal.Logear(Me))
                         
                     End If
                     
-                    Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, CType(Me.SegundosTimeout,System.Nullable(Of Decimal))).Logear(Me)
+                    Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, CType(Me.SegundosTimeout,System.Nullable(Of Decimal))).LlamarAsync(Function(canal) canal.Logear(Me))
                     
                 End If
                 

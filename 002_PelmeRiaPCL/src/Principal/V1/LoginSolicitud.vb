@@ -104,9 +104,9 @@ Namespace Principal.V1
                 ' service, so Procesar never runs locally in that case.
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
                     If sync Then
-                        Return ConToken(PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me))
+                        Return ConToken(PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.Login(Me)))
                     Else
-                        Return ConToken(Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Login(Me))
+                        Return ConToken(Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.Login(Me)))
                     End If
                 End If
 

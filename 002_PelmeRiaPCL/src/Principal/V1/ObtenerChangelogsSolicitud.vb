@@ -44,9 +44,9 @@ Namespace Principal.V1
 				If EsDireccionWeb(PrincipalConfiguracion.Conexion) Then
 
 					If sync Then
-						Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).ObtenerChangelogs(Me)
+						Return ObtenerChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerChangelogs(Me))
 					Else
-						Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).ObtenerChangelogs(Me)
+						Return Await ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerChangelogs(Me))
 					End If
 
 				Else

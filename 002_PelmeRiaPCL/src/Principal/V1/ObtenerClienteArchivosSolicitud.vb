@@ -59,9 +59,9 @@ Namespace Principal.V1
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
 
                     If sync Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerClienteArchivos(Me)
+                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerClienteArchivos(Me))
                     Else
-                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerClienteArchivos(Me)
+                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerClienteArchivos(Me))
                     End If
 
 

@@ -35,8 +35,8 @@ Namespace Principal.V1
                 ' With a web address, the request itself goes to the remote service; the local
                 ' query runs only otherwise.
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
-                    If sync Then Return PrincipalConfiguracion.Conexion.ObtenerChannel(Me.SegundosTimeout).ObtenerClienteProgramas(Me)
-                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerClienteProgramas(Me)
+                    If sync Then Return PrincipalConfiguracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerClienteProgramas(Me))
+                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerClienteProgramas(Me))
                 End If
                 Return Await Me.Procesar(sync)
             Catch ex As Exception

@@ -43,9 +43,9 @@ Partial Public Class ObtenerClientesSolicitud
             If PrincipalConfiguracion.Conexion.EsDireccionWeb Then
 
                 If sync Then
-                    Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).ObtenerClientes(Me)
+                    Return PrincipalConfiguracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.ObtenerClientes(Me))
                 Else
-                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).ObtenerClientes(Me)
+                    Return Await PrincipalConfiguracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerClientes(Me))
                 End If
 
             End If

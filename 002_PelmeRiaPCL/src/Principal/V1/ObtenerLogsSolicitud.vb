@@ -81,9 +81,9 @@ Namespace Principal.V1
             Try
                 If PrincipalConfiguracion.Conexion.EsDireccionWeb() Then
                     If sync Then
-                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerLogs(Me)
+                        Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerLogs(Me))
                     Else
-                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerLogs(Me)
+                        Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerLogs(Me))
                     End If
                 End If
 

@@ -32,9 +32,9 @@ Namespace Principal.V1
 			Try
 				If ObtenerConexion.EsDireccionWeb Then
 					If sync Then
-						Return PrincipalExtensions.ObtenerChannel(ObtenerConexion, SegundosTimeout).ObtenerRalraLorAPIKeys(Me)
+						Return PrincipalExtensions.ObtenerChannel(ObtenerConexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerRalraLorAPIKeys(Me))
 					Else
-						Return Await PrincipalExtensions.ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).ObtenerRalraLorAPIKeys(Me)
+						Return Await PrincipalExtensions.ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerRalraLorAPIKeys(Me))
 					End If
 				Else
 					Return Await Procesar(sync)

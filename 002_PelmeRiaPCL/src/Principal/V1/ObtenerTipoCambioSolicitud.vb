@@ -118,9 +118,9 @@ Namespace Principal.V1
                 ' service.
                 If EsDireccionWeb(ObtenerConexion) Then
                     If sync Then
-                        Return ObtenerChannel(ObtenerConexion, SegundosTimeout).ObtenerTipoCambio(Me)
+                        Return ObtenerChannel(ObtenerConexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerTipoCambio(Me))
                     Else
-                        Return (Await ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).ObtenerTipoCambio(Me))
+                        Return (Await ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerTipoCambio(Me)))
                     End If
                 End If
                 Await LogDetalle(sync, "Procesando solicitud")

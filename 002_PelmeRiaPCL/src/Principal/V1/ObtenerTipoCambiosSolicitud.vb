@@ -41,9 +41,9 @@ Public Class ObtenerTipoCambiosSolicitud
                 'Direccion web, ejecuto el servicio como cliente
                 If sync Then
                     ' Sync callers use the blocking channel, so nothing is awaited.
-                    Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerTipoCambios(Me)
+                    Return PrincipalExtensions.ObtenerChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerTipoCambios(Me))
                 End If
-                Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).ObtenerTipoCambios(Me)
+                Return Await PrincipalExtensions.ObtenerAsyncChannel(PrincipalConfiguracion.Conexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerTipoCambios(Me))
             Else
                 'Direccion directa, estoy en un servidor local
                 Await Me.LogDetalle(sync, "Procesando solicitud")

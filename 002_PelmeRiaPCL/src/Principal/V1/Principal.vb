@@ -44,9 +44,9 @@ Namespace Principal.V1
             Try
                 If Me.ObtenerConexion.EsDireccionWeb Then
                     If sync Then
-                        Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).ObtenerAPIKeys(Me)
+                        Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerAPIKeys(Me))
                     Else
-                        Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerAPIKeys(Me)
+                        Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerAPIKeys(Me))
                     End If
                 Else
                     Return Await Me.Procesar(sync)

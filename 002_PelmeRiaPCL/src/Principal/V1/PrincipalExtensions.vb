@@ -14,14 +14,14 @@ Public Module PrincipalExtensions
         ' The same address string chooses the binding and serves as the endpoint.
         Dim b As Binding = pDireccion.ObtenerBinding(pSegundosTimeout)
         Dim ep As New EndpointAddress(pDireccion)
-        Return New ChannelFactory(Of IPrincipalService)(b, ep).CreateChannel
+        Return New ChannelFactory(Of IPrincipalService)(b, ep).CrearCanal
     End Function
     <DebuggerStepThrough()>
     <Extension()>
     Public Function ObtenerAsyncChannel(pDireccion As String, pSegundosTimeout? As Decimal) As IPrincipalServiceAsync
         Dim b As Binding = pDireccion.ObtenerBinding(pSegundosTimeout)
         Dim ep As New EndpointAddress(pDireccion)
-        Return New ChannelFactory(Of IPrincipalServiceAsync)(b, ep).CreateChannel
+        Return New ChannelFactory(Of IPrincipalServiceAsync)(b, ep).CrearCanal
     End Function
 End Module
 End Namespace

@@ -105,9 +105,9 @@ Namespace RalraLor.V1
                 ' then runs on the remote side.
                 If ObtenerConexion().EsDireccionWeb() Then
                     If sync Then
-                        Return ObtenerChannel(ObtenerConexion(), SegundosTimeout).ConfirmarRalraLorServiceTransaccion(Me)
+                        Return ObtenerChannel(ObtenerConexion(), SegundosTimeout).Llamar(Function(canal) canal.ConfirmarRalraLorServiceTransaccion(Me))
                     End If
-                    Return Await ObtenerAsyncChannel(ObtenerConexion(), SegundosTimeout).ConfirmarRalraLorServiceTransaccion(Me)
+                    Return Await ObtenerAsyncChannel(ObtenerConexion(), SegundosTimeout).LlamarAsync(Function(canal) canal.ConfirmarRalraLorServiceTransaccion(Me))
                 End If
                 Return Await Procesar().ConfigureAwait(False)
             Catch ex As Exception

@@ -123,9 +123,9 @@ Public Class CrearRalraLorServiceTransaccionSolicitud
             ' Procesar. Only a local connection runs it in this process.
             If Me.ObtenerConexion.EsDireccionWeb Then
                 If sync Then
-                    Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).CrearRalraLorServiceTransaccion(Me)
+                    Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.CrearRalraLorServiceTransaccion(Me))
                 Else
-                    Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).CrearRalraLorServiceTransaccion(Me)
+                    Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.CrearRalraLorServiceTransaccion(Me))
                 End If
             Else
                 Return Await Me.Procesar().ConfigureAwait(False)

@@ -95,9 +95,9 @@ Namespace RalraLor.V1
 			Try
 				If ObtenerConexion().EsDireccionWeb Then
 					If sync Then
-						Return ObtenerConexion().ObtenerChannel(SegundosTimeout).ObtenerCuentasRalraLor(Me)
+						Return ObtenerConexion().ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.ObtenerCuentasRalraLor(Me))
 					Else
-						Return Await ObtenerConexion().ObtenerAsyncChannel(SegundosTimeout).ObtenerCuentasRalraLor(Me)
+						Return Await ObtenerConexion().ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerCuentasRalraLor(Me))
 					End If
 				Else
 					Return Await Procesar().ConfigureAwait(False)

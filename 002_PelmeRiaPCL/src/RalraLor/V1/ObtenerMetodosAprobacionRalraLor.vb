@@ -89,9 +89,9 @@ Namespace RalraLor.V1
                 ' against MySQL.
                 If ObtenerConexion.EsDireccionWeb() Then
                     If sync Then
-                        Return ObtenerChannel(ObtenerConexion, SegundosTimeout).ObtenerMetodosAprobacionRalraLor(Me)
+                        Return ObtenerChannel(ObtenerConexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerMetodosAprobacionRalraLor(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).ObtenerMetodosAprobacionRalraLor(Me)
+                        Return Await ObtenerAsyncChannel(ObtenerConexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerMetodosAprobacionRalraLor(Me))
                     End If
                 Else
                     Return Await Procesar().ConfigureAwait(False)

@@ -106,10 +106,10 @@ Namespace RalraLor.V1
                     ' its task completes synchronously.
                     If sync Then
                         ' Ejecutar la solicitud a través del Channel de forma SÍNCRONA
-                        Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).ObtenerRalraLorServiceTransacciones(Me)
+                        Return Me.ObtenerConexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerRalraLorServiceTransacciones(Me))
                     Else
                         ' Ejecutar la solicitud a través del Channel de forma ASÍNCRONA
-                        Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerRalraLorServiceTransacciones(Me)
+                        Return Await Me.ObtenerConexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerRalraLorServiceTransacciones(Me))
                     End If
                 Else
                     ' Ejecutar de forma local 

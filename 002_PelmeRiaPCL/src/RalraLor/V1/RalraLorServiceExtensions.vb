@@ -15,14 +15,14 @@ Namespace RalraLor.V1
         Public Function ObtenerChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IRalraLorService
             ' A new ChannelFactory is built on every call. Its binding is derived from the address
             ' and the optional timeout.
-            Return New ChannelFactory(Of IRalraLorService)(pDireccion.ObtenerBinding(pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel
+            Return New ChannelFactory(Of IRalraLorService)(pDireccion.ObtenerBinding(pSegundosTimeout), New EndpointAddress(pDireccion)).CrearCanal
         End Function
 
         <DebuggerStepThrough>
         <Extension()>
         Public Function ObtenerAsyncChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IRalraLorServiceAsync
             ' Async counterpart using the same endpoint and binding rules.
-            Return New ChannelFactory(Of IRalraLorServiceAsync)(pDireccion.ObtenerBinding(pSegundosTimeout), New EndpointAddress(pDireccion)).CreateChannel
+            Return New ChannelFactory(Of IRalraLorServiceAsync)(pDireccion.ObtenerBinding(pSegundosTimeout), New EndpointAddress(pDireccion)).CrearCanal
         End Function
 
         <DebuggerStepThrough>

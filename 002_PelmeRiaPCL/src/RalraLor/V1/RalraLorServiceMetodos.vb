@@ -91,9 +91,9 @@ Namespace RalraLor.V1
                 ' processes it against the local database.
                 If PelmeRiaPCLExtensions.EsDireccionWeb(ObtenerConexion()) Then
                     If sync Then
-                        Return RalraLorServiceExtensions.ObtenerChannel(ObtenerConexion(), SegundosTimeout).ReenviarCodigoAprobacionRalraLorServiceTransaccion(Me)
+                        Return RalraLorServiceExtensions.ObtenerChannel(ObtenerConexion(), SegundosTimeout).Llamar(Function(canal) canal.ReenviarCodigoAprobacionRalraLorServiceTransaccion(Me))
                     End If
-                    Return Await RalraLorServiceExtensions.ObtenerAsyncChannel(ObtenerConexion(), SegundosTimeout).ReenviarCodigoAprobacionRalraLorServiceTransaccion(Me)
+                    Return Await RalraLorServiceExtensions.ObtenerAsyncChannel(ObtenerConexion(), SegundosTimeout).LlamarAsync(Function(canal) canal.ReenviarCodigoAprobacionRalraLorServiceTransaccion(Me))
                 End If
                 Return Await Procesar().ConfigureAwait(False)
             Catch ex As Exception

@@ -132,9 +132,9 @@ Namespace RalraLor.V1
                 ' locally against the database.
                 If Me.ObtenerConexion.EsDireccionWeb Then
                     If sync = True Then
-                        Return ObtenerChannel(Me.ObtenerConexion, Me.SegundosTimeout).RecargarTransaccion(Me)
+                        Return ObtenerChannel(Me.ObtenerConexion, Me.SegundosTimeout).Llamar(Function(canal) canal.RecargarTransaccion(Me))
                     Else
-                        Return Await ObtenerAsyncChannel(Me.ObtenerConexion, Me.SegundosTimeout).RecargarTransaccion(Me)
+                        Return Await ObtenerAsyncChannel(Me.ObtenerConexion, Me.SegundosTimeout).LlamarAsync(Function(canal) canal.RecargarTransaccion(Me))
                     End If
                 Else
                     Return Await Procesar().ConfigureAwait(False)

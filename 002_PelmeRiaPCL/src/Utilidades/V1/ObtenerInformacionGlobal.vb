@@ -14,8 +14,8 @@ Namespace Utilidades.V1
             Dim excepcion As Exception
             Try
                 If Configuracion.Conexion.EsDireccionWeb Then
-                    Dim respuesta = If(sync, Configuracion.Conexion.ObtenerChannel(SegundosTimeout).ObtenerInformacionGlobal(Me),
-                                       Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).ObtenerInformacionGlobal(Me))
+                    Dim respuesta = If(sync, Configuracion.Conexion.ObtenerChannel(SegundosTimeout).Llamar(Function(canal) canal.ObtenerInformacionGlobal(Me)),
+                                       Await Configuracion.Conexion.ObtenerAsyncChannel(SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerInformacionGlobal(Me)))
                     Principal.V1.Aplicacion.InformacionGlobal = respuesta.InformacionGlobal
                     Return respuesta
                 End If

@@ -11,12 +11,12 @@ Module Extensions
   Public Function ObtenerChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IUtilidadesHorizonService
     ' Builds a new ChannelFactory on every call; the same address chooses both the binding and the
     ' endpoint.
-    Return (New ChannelFactory(Of IUtilidadesHorizonService)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion))).CreateChannel
+    Return (New ChannelFactory(Of IUtilidadesHorizonService)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion))).CrearCanal
   End Function
   <DebuggerStepThrough()>
   <Runtime.CompilerServices.Extension()>
   Public Function ObtenerAsyncChannel(pDireccion As String, pSegundosTimeout As Decimal?) As IUtilidadesHorizonServiceAsync
-    Return (New ChannelFactory(Of IUtilidadesHorizonServiceAsync)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion))).CreateChannel
+    Return (New ChannelFactory(Of IUtilidadesHorizonServiceAsync)(ObtenerBinding(pDireccion, pSegundosTimeout), New EndpointAddress(pDireccion))).CrearCanal
   End Function
 End Module
 End Namespace

@@ -42,9 +42,9 @@ Public Class ObtenerNumerosRUCsSolicitud
       ' string.
       If EsDireccionWeb(Configuracion.Conexion) Then
         If sync Then
-          Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).ObtenerNumerosRUCs(Me)
+          Return ObtenerChannel(Configuracion.Conexion, SegundosTimeout).Llamar(Function(canal) canal.ObtenerNumerosRUCs(Me))
         Else
-          Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).ObtenerNumerosRUCs(Me)
+          Return Await ObtenerAsyncChannel(Configuracion.Conexion, SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerNumerosRUCs(Me))
         End If
       End If
 

@@ -44,8 +44,8 @@ Namespace UtilidadesHorizon.V1
 
             Try
                 If Configuracion.Conexion.EsDireccionWeb Then
-                    If sync Then Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).ObtenerRUCs(Me)
-                    Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).ObtenerRUCs(Me)
+                    If sync Then Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.ObtenerRUCs(Me))
+                    Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.ObtenerRUCs(Me))
                 End If
 
                 Return Await Procesar(sync, Configuracion.Conexion)
@@ -157,8 +157,8 @@ Namespace UtilidadesHorizon.V1
 
             Try
                 If Configuracion.Conexion.EsDireccionWeb Then
-                    If sync Then Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).GuardarRUCs(Me)
-                    Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).GuardarRUCs(Me)
+                    If sync Then Return Configuracion.Conexion.ObtenerChannel(Me.SegundosTimeout).Llamar(Function(canal) canal.GuardarRUCs(Me))
+                    Return Await Configuracion.Conexion.ObtenerAsyncChannel(Me.SegundosTimeout).LlamarAsync(Function(canal) canal.GuardarRUCs(Me))
                 End If
 
                 ' Only the local path logs this.

@@ -86,10 +86,10 @@ Namespace UtilidadesHorizon.V1
                 If If(Conexion, Configuracion.Conexion).EsDireccionWeb Then
                     If sync Then
                         Dim ch As IUtilidadesHorizonService = ObtenerChannel(If(Conexion, Configuracion.Conexion), SegundosTimeout)
-                        Return ch.ValidarRUCs(Me)
+                        Return ch.Llamar(Function(canal) canal.ValidarRUCs(Me))
                     Else
                         Dim ach As IUtilidadesHorizonServiceAsync = ObtenerAsyncChannel(If(Conexion, Configuracion.Conexion), SegundosTimeout)
-                        Return Await ach.ValidarRUCs(Me)
+                        Return Await ach.LlamarAsync(Function(canal) canal.ValidarRUCs(Me))
                     End If
                 Else
                     Return Await Procesar(sync)
